@@ -1,0 +1,159 @@
+Namespace Flashcards
+Partial Friend Class CardRepository
+
+    Friend Function GetMediaIdsByLesson(ByVal lessonId As Integer) As Dictionary(Of String, String)
+        Dim dt As DataTable = Nothing
+        Dim dr As DataRow = Nothing
+        Dim dField As New Dictionary(Of String, String)
+        Dim nFile As String = ""
+        Dim sq As String = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIABbAE0AZQBkAGkAYQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgBdACwAIABbAE0AZQBkAGkAYQBGAGkAbABlAEEAbgBzAHcAZQByAF0ALAAgAFsAUABpAGMAdAB1AHIAZQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgBdACwAIABbAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgBdACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQAIAA=")
+        sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABMAGUAcwBzAG8AbgAgAD0AIAA=") & lessonId
+        dt = Me._database.ozk(sq)
+        If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
+        For Each dr In dt.Rows
+            For i As Integer = 0 To 3
+                nFile = dr(i).ToString
+                If nFile.Length >= 32 Then If Not dField.ContainsKey(nFile) Then dField.Add(nFile, "")
+            Next
+        Next
+        Return dField
+    End Function
+
+    Friend Function GetMediaIdsBySubject(ByVal subjectId As Integer) As Dictionary(Of String, String)
+        Dim dt As DataTable = Nothing
+        Dim dr As DataRow = Nothing
+        Dim dField As New Dictionary(Of String, String)
+        Dim nFile As String = ""
+        Dim sq As String = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIABbAE0AZQBkAGkAYQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgBdACwAIABbAE0AZQBkAGkAYQBGAGkAbABlAEEAbgBzAHcAZQByAF0ALAAgAFsAUABpAGMAdAB1AHIAZQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgBdACwAIABbAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgBdACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQAIAA=")
+        sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABbAEwAZQBzAHMAbwBuAF0AIABJAE4AIAA=")
+        sq &= TextHelpers.DecodeBase64Unicode("IAAoAFMARQBMAEUAQwBUACAAaQBkACAARgBSAE8ATQAgAHQAYQBiAEwAZQBzAHMAbwBuAA==")
+        sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABTAHUAYgBqAGUAYwB0ACAAPQAgAA==") & subjectId & TextHelpers.DecodeBase64Unicode("KQA=")
+        dt = Me._database.ozk(sq)
+        If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
+        For Each dr In dt.Rows
+            For i As Integer = 0 To 3
+                nFile = dr(i).ToString
+                If nFile.Length >= 32 Then If Not dField.ContainsKey(nFile) Then dField.Add(nFile, "")
+            Next
+        Next
+        Return dField
+    End Function
+
+    Friend Function FindUnreferencedMedia(ByVal cardIds As Long(), ByRef mediaFiles As Dictionary(Of String, String)) As Boolean
+        Dim dt As DataTable
+        Dim sq As String
+        Dim aField As String
+        Dim andok As Integer
+        Dim i As Integer
+        Dim h As Integer
+        Dim dr As DataRow
+
+        dt = Nothing
+        aField = ""
+        sq = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIAB0AGEAYgBDAGEAcgBkAC4AWwBQAGkAYwB0AHUAcgBlAEYAaQBsAGUAUQB1AGUAcwB0AGkAbwBuAF0ALAAgAHQAYQBiAEMAYQByAGQALgBbAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgBdACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQAIAA=")
+        andok = 0
+        For h = 0 To cardIds.Length - 1
+            If cardIds(h) > 0 Then
+                If andok = 0 Then
+                    sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIAAoAHQAYQBiAEMAYQByAGQALgBpAGQAIAA9ACAA") & cardIds(h).ToString
+                Else
+                    sq &= TextHelpers.DecodeBase64Unicode("IABPAFIAIAB0AGEAYgBDAGEAcgBkAC4AaQBkACAAPQAgAA==") & cardIds(h).ToString
+                End If
+                andok += 1
+            End If
+        Next
+        If andok > 0 Then
+            sq &= TextHelpers.DecodeBase64Unicode("KQAgAEEATgBEACAAKAB0AGEAYgBDAGEAcgBkAC4AWwBQAGkAYwB0AHUAcgBlAEYAaQBsAGUAUQB1AGUAcwB0AGkAbwBuAF0AIABOAE8AVAAgAEkATgAgACgAUwBFAEwARQBDAFQAIAB0AGEAYgBDAGEAcgBkAC4AWwBQAGkAYwB0AHUAcgBlAEYAaQBsAGUAQQBuAHMAdwBlAHIAXQAgAEYAUgBPAE0AIAB0AGEAYgBDAGEAcgBkACAAVwBIAEUAUgBFACAAdABhAGIAQwBhAHIAZAAuAFsAUABpAGMAdAB1AHIAZQBGAGkAbABlAEEAbgBzAHcAZQByAF0AIABOAE8AVAAgAEwASQBLAEUAIAAnACcAKQA=")
+            sq &= TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAHQAYQBiAEMAYQByAGQALgBbAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgBdACAATgBPAFQAIABJAE4AIAAoAFMARQBMAEUAQwBUACAAdABhAGIAQwBhAHIAZAAuAFsAUABpAGMAdAB1AHIAZQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgBdACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQAIABXAEgARQBSAEUAIAB0AGEAYgBDAGEAcgBkAC4AWwBQAGkAYwB0AHUAcgBlAEYAaQBsAGUAUQB1AGUAcwB0AGkAbwBuAF0AIABOAE8AVAAgAEwASQBLAEUAIAAnACcAKQApAA==")
+        End If
+        If andok = 0 Then Return False
+
+        dt = Me._database.ozk(sq)
+        If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
+
+        For Each dr In dt.Rows
+            For i = 0 To 1
+                aField = dr(i).ToString
+                If aField.Length >= 32 Then If Not mediaFiles.ContainsKey(aField) Then mediaFiles.Add(aField, "")
+            Next
+        Next
+
+        Return True
+    End Function
+
+    Friend Function GetMediaIdsByUser(ByVal userId As Integer) As Dictionary(Of String, String)
+        Dim dr As DataRow
+        Dim dt As DataTable = Nothing
+        Dim dField As New Dictionary(Of String, String)
+        Dim nFile As String = ""
+        Dim sq As String = ""
+
+        sq = TextHelpers.DecodeBase64Unicode("")
+        sq &= TextHelpers.DecodeBase64Unicode("IABGAFIATwBNACAAKAAoAHQAYQBiAEMAYQByAGQA")
+        sq &= TextHelpers.DecodeBase64Unicode("IABJAE4ATgBFAFIAIABKAE8ASQBOACAAdABhAGIATABlAHMAcwBvAG4A")
+        sq &= TextHelpers.DecodeBase64Unicode("IABPAE4AIAB0AGEAYgBDAGEAcgBkAC4AWwBMAGUAcwBzAG8AbgBdACAAPQAgAHQAYQBiAEwAZQBzAHMAbwBuAC4AaQBkACkA")
+        sq &= TextHelpers.DecodeBase64Unicode("IABJAE4ATgBFAFIAIABKAE8ASQBOACAAdABhAGIAUwB1AGIAagBlAGMAdAA=")
+        sq &= TextHelpers.DecodeBase64Unicode("IABPAE4AIAB0AGEAYgBMAGUAcwBzAG8AbgAuAFsAUwB1AGIAagBlAGMAdABdACAAPQAgAHQAYQBiAFMAdQBiAGoAZQBjAHQALgBpAGQAKQA=")
+        sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBVAHMAZQByAF0AIAA9ACAA") & userId
+        dt = Me._database.ozk(sq)
+        If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
+        For Each dr In dt.Rows
+            For i As Integer = 0 To 3
+                nFile = dr(i).ToString
+                If nFile.Length >= 32 Then If Not dField.ContainsKey(nFile) Then dField.Add(nFile, "")
+            Next
+        Next
+        Return dField
+    End Function
+
+    Friend Function LoadStudyTable(ByVal userId As Integer) As DataTable
+        Dim dt As DataTable
+        Dim sq As String
+
+        sq = ""
+        dt = Nothing
+        sq = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBpAGQAXQAgAEEAcwAgAFMAdQBiAGoAZQBjAHQASQBkACwAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBTAHUAYgBqAGUAYwB0AF0AIABBAHMAIABTAHUAYgBqAGUAYwB0AE4AYQBtAGUALAAgAHQAYQBiAEwAZQBzAHMAbwBuAC4AWwBpAGQAXQAgAEEAUwAgAEwAZQBzAHMAbwBuAEkAZAAsACAAdABhAGIATABlAHMAcwBvAG4ALgBbAEwAZQBzAHMAbwBuAF0AIABBAFMAIABMAGUAcwBzAG8AbgBOAGEAbQBlACwAIAB0AGEAYgBDAGEAcgBkAC4AWwBOAGUAeAB0AEQAYQB0AGUAXQAgAEEAcwAgAFsATgBlAHgAdABEAGEAdABlAF0ALAAgAHQAYQBiAEMAYQByAGQALgBbAEwAZQB2AGUAbABdACAAQQBTACAATABlAHYAZQBsAA==")
+        sq &= TextHelpers.DecodeBase64Unicode("IABGAFIATwBNACAAKAAoAHQAYQBiAEMAYQByAGQA")
+        sq &= TextHelpers.DecodeBase64Unicode("IABSAEkARwBIAFQAIABPAFUAVABFAFIAIABKAE8ASQBOACAAdABhAGIATABlAHMAcwBvAG4A")
+        sq &= TextHelpers.DecodeBase64Unicode("IABPAE4AIAB0AGEAYgBDAGEAcgBkAC4AWwBMAGUAcwBzAG8AbgBdACAAPQAgAHQAYQBiAEwAZQBzAHMAbwBuAC4AaQBkACkA")
+        sq &= TextHelpers.DecodeBase64Unicode("IABJAE4ATgBFAFIAIABKAE8ASQBOACAAdABhAGIAUwB1AGIAagBlAGMAdAA=")
+        sq &= TextHelpers.DecodeBase64Unicode("IABPAE4AIAB0AGEAYgBMAGUAcwBzAG8AbgAuAFsAUwB1AGIAagBlAGMAdABdACAAPQAgAHQAYQBiAFMAdQBiAGoAZQBjAHQALgBpAGQAKQA=")
+        sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBVAHMAZQByAF0AIAA9ACAA") & userId
+        sq &= TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBTAHUAYgBqAGUAYwB0AF0ALAAgAHQAYQBiAEwAZQBzAHMAbwBuAC4AWwBMAGUAcwBzAG8AbgBdACwAIAB0AGEAYgBDAGEAcgBkAC4AWwBOAGUAeAB0AEQAYQB0AGUAXQA=")
+        dt = Me._database.ozk(sq)
+        Return dt
+    End Function
+
+    Friend Function LoadUserSubjects(ByVal userId As Integer) As DataTable
+        Dim dt As DataTable
+        Dim sq As String
+
+        sq = ""
+        dt = Nothing
+        sq = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBpAGQAXQAgAEEAcwAgAFMAdQBiAGoAZQBjAHQASQBkACwAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBTAHUAYgBqAGUAYwB0AF0AIABBAHMAIABTAHUAYgBqAGUAYwB0AE4AYQBtAGUALAAgAHQAYQBiAEwAZQBzAHMAbwBuAC4AWwBpAGQAXQAgAEEAUwAgAEwAZQBzAHMAbwBuAEkAZAAsACAAdABhAGIATABlAHMAcwBvAG4ALgBbAEwAZQBzAHMAbwBuAF0AIABBAFMAIABMAGUAcwBzAG8AbgBOAGEAbQBlAA==")
+        sq &= TextHelpers.DecodeBase64Unicode("IABGAFIATwBNACAAKAAgAHQAYQBiAEwAZQBzAHMAbwBuAA==")
+        sq &= TextHelpers.DecodeBase64Unicode("IABJAE4ATgBFAFIAIABKAE8ASQBOACAAdABhAGIAUwB1AGIAagBlAGMAdAA=")
+        sq &= TextHelpers.DecodeBase64Unicode("IABPAE4AIAB0AGEAYgBMAGUAcwBzAG8AbgAuAFsAUwB1AGIAagBlAGMAdABdACAAPQAgAHQAYQBiAFMAdQBiAGoAZQBjAHQALgBpAGQAKQA=")
+        sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBVAHMAZQByAF0AIAA9ACAA") & userId
+        sq &= TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBTAHUAYgBqAGUAYwB0AF0ALAAgAHQAYQBiAEwAZQBzAHMAbwBuAC4AWwBMAGUAcwBzAG8AbgBdAA==")
+        dt = Me._database.ozk(sq)
+        Return dt
+    End Function
+
+    Friend Function GetAllContentIds() As Dictionary(Of String, String)
+        Dim sq As String = ""
+        Dim dt As DataTable = Nothing
+        Dim nByy As New Dictionary(Of String, String)
+        Dim dr As DataRow
+
+        sq = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIABDAG8AbgB0AGUAbgB0AEkAZAAgAEYAUgBPAE0AIAB0AGEAYgBDAGEAcgBkAA==")
+        dt = Me._database.ozk(sq)
+        If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
+        For Each dr In dt.Rows
+            If nByy.ContainsKey(dr(0).ToString) = False Then nByy.Add(dr(0).ToString, "")
+        Next
+        Return nByy
+    End Function
+
+End Class
+End Namespace

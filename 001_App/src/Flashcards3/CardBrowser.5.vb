@@ -1,0 +1,6 @@
+Namespace Flashcards3
+Partial Public Class CardBrowser
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace

@@ -1,0 +1,5 @@
+Namespace Ui
+Public Class InputForm
+
+End Class
+End Namespace

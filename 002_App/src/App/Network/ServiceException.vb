@@ -1,0 +1,17 @@
+Namespace App.Network
+    Public Class ServiceException
+        Inherits System.Exception
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(ByVal message As String)
+            MyBase.New(message)
+        End Sub
+
+        Public Sub New(ByVal message As String, ByVal innerException As System.Exception)
+            MyBase.New(message, innerException)
+        End Sub
+    End Class
+End Namespace
