@@ -8,6 +8,8 @@ Public Class ImageButton
   Public Sub New()
     mIsClick = False
     Me.Size = New Size(21, 21)
+    ' Takes no focus on a click, as on the device, so the focused text box stays focused.
+    Me.SetStyle(ControlStyles.Selectable, False)
   End Sub
 
   ''' <summary>

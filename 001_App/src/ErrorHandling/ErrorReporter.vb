@@ -1,6 +1,6 @@
 Imports Importing
 
-Namespace ErrorHandling
+Namespace ErrorHandling2
 Public Partial Class ErrorReporter
     Public Sub New()
         MyBase.New()

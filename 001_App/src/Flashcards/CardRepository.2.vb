@@ -52,17 +52,17 @@ Partial Friend Class CardRepository
             End If
             card = Nothing
             card = Me.ReadCard(row)
-            Select Case card.gm
+            Select Case card.Retries
                 Case 1
-                    cards.Add(card.gc, card)
+                    cards.Add(card.Position, card)
                 Case 2
-                    interactions.Add(card.gc, card)
+                    interactions.Add(card.Position, card)
                 Case 3
-                    examples.Add(card.gc, card)
+                    examples.Add(card.Position, card)
                 Case 4
-                    feedbacks.Add(card.gc, card)
+                    feedbacks.Add(card.Position, card)
                 Case 5
-                    references.Add(card.gc, card)
+                    references.Add(card.Position, card)
                 Case 6
                     'tam: khong co trang Mindset
             End Select
@@ -118,8 +118,8 @@ Partial Friend Class CardRepository
         For Each row As System.Data.DataRow In table.Rows
             card = Nothing
             card = Me.ReadCard(row)
-            If Not result.ContainsKey(card.gc) Then
-                result.Add(card.gc, card)
+            If Not result.ContainsKey(card.Position) Then
+                result.Add(card.Position, card)
             End If
         Next
         Return result
@@ -136,18 +136,18 @@ Partial Friend Class CardRepository
         Dim card As Domain.Card
         For Each row As System.Data.DataRow In table.Rows
             card = New Domain.Card
-            card.gc = CType(row(TextHelpers.DecodeBase64Unicode("")), Long)
-            card.gh = row(TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA")).ToString
-            card.gg = row(TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA==")).ToString
-            card.gl = CDate((row(TextHelpers.DecodeBase64Unicode("TABhAHMAdABEAGEAdABlAA==")).ToString))
-            card.gm = CInt((row(TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAA==")).ToString))
-            card.gk = CDate((row(TextHelpers.DecodeBase64Unicode("")).ToString))
-            card.gj = CDate((row(TextHelpers.DecodeBase64Unicode("")).ToString))
-            card.gn = CBool(row(TextHelpers.DecodeBase64Unicode("UgBlAHYAZQByAHMAZQA=")))
-            card.hg = row(TextHelpers.DecodeBase64Unicode("TABpAGMAZQBuAGMAZQBJAGQA")).ToString().Trim()
+            card.Position = CType(row(0), Long)
+            card.Label = row(TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA")).ToString
+            card.Title = row(TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA==")).ToString
+            card.LastUpdated = CDate((row(TextHelpers.DecodeBase64Unicode("TABhAHMAdABEAGEAdABlAA==")).ToString))
+            card.Retries = CInt((row(TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAA==")).ToString))
+            card.TodayDate = CDate((row(8).ToString))
+            card.CreatedAt = CDate((row(22).ToString))
+            card.Compressed = CBool(row(TextHelpers.DecodeBase64Unicode("UgBlAHYAZQByAHMAZQA=")))
+            card.Version = row(TextHelpers.DecodeBase64Unicode("TABpAGMAZQBuAGMAZQBJAGQA")).ToString().Trim()
 
-            If Not result.ContainsKey(card.gc) Then
-                result.Add(card.gc, card)
+            If Not result.ContainsKey(card.Position) Then
+                result.Add(card.Position, card)
             End If
         Next
         Return result
@@ -218,23 +218,23 @@ Partial Friend Class CardRepository
             End If
             card = Nothing
             card = Me.ReadCard(row)
-            Select Case card.gm
+            Select Case card.Retries
                 Case 0
                     If Not excludeNew Then
-                        cards.Add(card.gc, card)
+                        cards.Add(card.Position, card)
                     End If
                 Case 1
-                    cards.Add(card.gc, card)
+                    cards.Add(card.Position, card)
                 Case 2
-                    interactions.Add(card.gc, card)
+                    interactions.Add(card.Position, card)
                 Case 3
-                    examples.Add(card.gc, card)
+                    examples.Add(card.Position, card)
                 Case 4
-                    feedbacks.Add(card.gc, card)
+                    feedbacks.Add(card.Position, card)
                 Case 5
-                    references.Add(card.gc, card)
+                    references.Add(card.Position, card)
                 Case 6
-                    references.Add(card.gc, card)
+                    references.Add(card.Position, card)
             End Select
 
 
@@ -356,17 +356,17 @@ Partial Friend Class CardRepository
             End If
             card = Nothing
             card = Me.ReadCard(row)
-            Select Case card.gm
+            Select Case card.Retries
                 Case 1
-                    cards.Add(card.gc, card)
+                    cards.Add(card.Position, card)
                 Case 2
-                    interactions.Add(card.gc, card)
+                    interactions.Add(card.Position, card)
                 Case 3
-                    examples.Add(card.gc, card)
+                    examples.Add(card.Position, card)
                 Case 4
-                    feedbacks.Add(card.gc, card)
+                    feedbacks.Add(card.Position, card)
                 Case 5
-                    references.Add(card.gc, card)
+                    references.Add(card.Position, card)
                 Case 6
                     'tam: khong co trang Mindset
             End Select
@@ -429,7 +429,7 @@ Partial Friend Class CardRepository
         For Each row As System.Data.DataRow In table.Rows
             card = Nothing
             card = Me.ReadCard(row)
-            result.Add(card.gc, card)
+            result.Add(card.Position, card)
         Next
         Return result
     End Function

@@ -94,25 +94,25 @@ Namespace Flashcards
                 ' levels 0 and 1 share list0, 2 to 4 each have their own list, and 5 and 6 share
                 ' listOld. Any other level is dropped without error. Add throws if the same cardId
                 ' comes back twice in one result.
-                Select Case card.currentLevel
+                Select Case card.Retries
                     Case 0
                         If Not onlyStarted Then
                             ' the keys are card ids as text, so the groups sort as strings and
                             ' "10" comes before "9".
-                            list0.Add(CStr(card.cardId), card)
+                            list0.Add(CStr(card.Position), card)
                         End If
                     Case 1
-                        list0.Add(CStr(card.cardId), card)
+                        list0.Add(CStr(card.Position), card)
                     Case 2
-                        list1.Add(CStr(card.cardId), card)
+                        list1.Add(CStr(card.Position), card)
                     Case 3
-                        list2.Add(CStr(card.cardId), card)
+                        list2.Add(CStr(card.Position), card)
                     Case 4
-                        list3.Add(CStr(card.cardId), card)
+                        list3.Add(CStr(card.Position), card)
                     Case 5
-                        listOld.Add(CStr(card.cardId), card)
+                        listOld.Add(CStr(card.Position), card)
                     Case 6
-                        listOld.Add(CStr(card.cardId), card)
+                        listOld.Add(CStr(card.Position), card)
                 End Select
             Next
 

@@ -16,35 +16,35 @@ Namespace Flashcards
 
             params = New Dictionary(Of String, Object)
             sSQL = TextHelpers.DecodeBase64Unicode("VQBQAEQAQQBUAEUAIAB0AGEAYgBDAGEAcgBkACAAUwBFAFQA")
-            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("IABRAHUAZQBzAHQAaQBvAG4AIAA9ACAAJwA="), ReplaceValue(card.Answer, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwAsACAA")))
-            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("IABBAG4AcwB3AGUAcgAgAD0AIAAnAA=="), ReplaceValue(card.Question, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
+            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("IABRAHUAZQBzAHQAaQBvAG4AIAA9ACAAJwA="), ReplaceValue(card.Label, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwAsACAA")))
+            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("IABBAG4AcwB3AGUAcgAgAD0AIAAnAA=="), ReplaceValue(card.Title, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
             sSQL = CStr(JoinTwoValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAHIAdABmAFEAdQBlAHMAdABpAG8AbgAgAD0AIABAAHIAdABmAFEAdQBlAHMAdABpAG8AbgAgAA==")))
             sSQL = CStr(JoinTwoValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAHIAdABmAEEAbgBzAHcAZQByACAAPQAgAEAAcgB0AGYAQQBuAHMAdwBlAHIAIAA=")))
-            sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAE8AdwBuAGUAcgAgAD0AIAA="), IntToLabel(ToIntegerValue(ChooseIf(card.PicOwner <> 0, 0, 1)))))
-            sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFMAbwB1AG4AZABPAHcAbgBlAHIAIAA9ACAA"), IntToLabel(ToIntegerValue(ChooseIf(card.SoundOwner <> 0, 0, 1)))))
-            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAE0AZQBkAGkAYQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgAgAD0AIAAnAA=="), Replace(card.MediaFileAnswer, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
-            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode(""), Replace(card.MediaFileQuestion, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
-            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBRAHUAZQBzAHQAaQBvAG4AIAA9ACAAJwA="), Replace(card.PictureFileAnswer, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
-            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgAgAD0AIAAnAA=="), Replace(card.PictureFileQuestion, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
+            sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAE8AdwBuAGUAcgAgAD0AIAA="), IntToLabel(ToIntegerValue(ChooseIf(card.Width <> 0, 0, 1)))))
+            sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFMAbwB1AG4AZABPAHcAbgBlAHIAIAA9ACAA"), IntToLabel(ToIntegerValue(ChooseIf(card.Height <> 0, 0, 1)))))
+            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAE0AZQBkAGkAYQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgAgAD0AIAAnAA=="), Replace(card.Path, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
+            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode(""), Replace(card.Domain, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
+            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBRAHUAZQBzAHQAaQBvAG4AIAA9ACAAJwA="), Replace(card.Address, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
+            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgAgAD0AIAAnAA=="), Replace(card.Server, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
             sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAE0AbwBkAGkAZgB5AGMAYQB0AGkAbwBuAEQAYQB0AGUAIAA9ACAAJwA="), ReadCgIdAlt(card), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
 
-            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABRAHUAZQBzAHQAaQBvAG4AIABMAEkASwBFACAAJwA="), ReplaceValue(counterpart.Answer, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwA=")))
-            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAEEAbgBzAHcAZQByACAATABJAEsARQAgACcA"), ReplaceValue(counterpart.Question, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwA=")))
-            sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHMAcwBvAG4AXQAgAD0AIAA="), IntToLabel(card.Lesson)))
-            If card.HasReverse Then
+            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABRAHUAZQBzAHQAaQBvAG4AIABMAEkASwBFACAAJwA="), ReplaceValue(counterpart.Label, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwA=")))
+            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAEEAbgBzAHcAZQByACAATABJAEsARQAgACcA"), ReplaceValue(counterpart.Title, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwA=")))
+            sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHMAcwBvAG4AXQAgAD0AIAA="), IntToLabel(card.Port)))
+            If card.Enabled Then
                 sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUgBlAHYAZQByAHMAZQBdACAAPQAgAA=="), IntToLabel(1)))
             Else
-                sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUgBlAHYAZQByAHMAZQBdACAAPQAgAA=="), IntToLabel(ToIntegerValue(ChooseIf(card.IsReverse, 0, 1)))))
+                sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUgBlAHYAZQByAHMAZQBdACAAPQAgAA=="), IntToLabel(ToIntegerValue(ChooseIf(card.Compressed, 0, 1)))))
             End If
 
-            params.Add(TextHelpers.DecodeBase64Unicode("QAByAHQAZgBRAHUAZQBzAHQAaQBvAG4A"), card.RtfAnswer)
-            params.Add(TextHelpers.DecodeBase64Unicode("QAByAHQAZgBBAG4AcwB3AGUAcgA="), card.RtfQuestion)
+            params.Add(TextHelpers.DecodeBase64Unicode("QAByAHQAZgBRAHUAZQBzAHQAaQBvAG4A"), card.Hash)
+            params.Add(TextHelpers.DecodeBase64Unicode("QAByAHQAZgBBAG4AcwB3AGUAcgA="), card.Salt)
 
             rowsAffected = 0
             reverseResult = 0
             rowsAffected = _database.ExecuteNonQuery(sSQL, params)
-            If rowsAffected = 0 AndAlso card.HasReverse AndAlso card.IsReverse Then
-                card.IsNew = True
+            If rowsAffected = 0 AndAlso card.Enabled AndAlso card.Compressed Then
+                card.Dirty = True
                 reverseResult = CallNhWithCg(Me, card)
                 reverseSaved = reverseResult > 0
             End If
@@ -60,7 +60,7 @@ Namespace Flashcards
             sSQL = TextHelpers.DecodeBase64Unicode("VQBQAEQAQQBUAEUAIAB0AGEAYgBDAGEAcgBkACAAUwBFAFQA")
             sSQL = CStr(JoinThreeCaptions(sSQL, TextHelpers.DecodeBase64Unicode("IABbAFIAZQBwAGUAdABpAHQAaQBvAG4AXQAgAD0AIAA="), IntToCaption(ReadCgHx(card))))
             sSQL = CStr(JoinThreeCaptions(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFsAVQBuAGMAbwByAHIAZQBjAHQAXQAgAD0AIAA="), IntToCaption(ReadCgHv(card))))
-            sSQL = CStr(JoinThreeCaptions(sSQL, TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABpAGQAIAA9ACAA"), LongToCaption(card.Id)))
+            sSQL = CStr(JoinThreeCaptions(sSQL, TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABpAGQAIAA9ACAA"), LongToCaption(card.Position)))
             rowsAffected = 0
             rowsAffected = ResolveOzhText(_database, sSQL)
             Return rowsAffected
@@ -79,23 +79,23 @@ Namespace Flashcards
 
             For Each card As Domain.Card In cards.Values
                 sqls(i) = TextHelpers.DecodeBase64Unicode("VQBQAEQAQQBUAEUAIAB0AGEAYgBDAGEAcgBkACAAUwBFAFQA")
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("IABRAHUAZQBzAHQAaQBvAG4AIAA9ACAAJwA=") & card.Question.Replace(TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")) & TextHelpers.DecodeBase64Unicode("JwAgAA==")
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAEEAbgBzAHcAZQByACAAPQAgACcA") & card.Answer.Replace(TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")) & TextHelpers.DecodeBase64Unicode("JwAgAA==")
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFIAZQB2AGUAcgBzAGUAIAA9ACAA") & card.GetReverse()
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("IABRAHUAZQBzAHQAaQBvAG4AIAA9ACAAJwA=") & card.Title.Replace(TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")) & TextHelpers.DecodeBase64Unicode("JwAgAA==")
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAEEAbgBzAHcAZQByACAAPQAgACcA") & card.Label.Replace(TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")) & TextHelpers.DecodeBase64Unicode("JwAgAA==")
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFIAZQB2AGUAcgBzAGUAIAA9ACAA") & card.FlagMask()
                 sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAHIAdABmAFEAdQBlAHMAdABpAG8AbgAgAD0AIABAAHIAdABmAFEAdQBlAHMAdABpAG8AbgAgAA==")
                 sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAHIAdABmAEEAbgBzAHcAZQByACAAPQAgAEAAcgB0AGYAQQBuAHMAdwBlAHIAIAA=")
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAE8AdwBuAGUAcgAgAD0AIAA=") & card.PicOwner
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFMAbwB1AG4AZABPAHcAbgBlAHIAIAA9ACAA") & card.SoundOwner
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAE0AZQBkAGkAYQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgAgAD0AIAAnAA==") & Replace(card.MediaFileQuestion, "'", "''") & TextHelpers.DecodeBase64Unicode("JwAgAA==")
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("") & Replace(card.MediaFileAnswer, "'", "''") & TextHelpers.DecodeBase64Unicode("JwAgAA==")
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBRAHUAZQBzAHQAaQBvAG4AIAA9ACAAJwA=") & Replace(card.PictureFileQuestion, "'", "''") & TextHelpers.DecodeBase64Unicode("JwAgAA==")
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgAgAD0AIAAnAA==") & Replace(card.PictureFileAnswer, "'", "''") & TextHelpers.DecodeBase64Unicode("JwAgAA==")
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAEwAZQB2AGUAbAAgAD0AIAA=") & card.Level
-                sqls(i) &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABpAGQAIAA9ACAA") & card.Id
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAE8AdwBuAGUAcgAgAD0AIAA=") & card.Width
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFMAbwB1AG4AZABPAHcAbgBlAHIAIAA9ACAA") & card.Height
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAE0AZQBkAGkAYQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgAgAD0AIAAnAA==") & Replace(card.Domain, "'", "''") & TextHelpers.DecodeBase64Unicode("JwAgAA==")
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("") & Replace(card.Path, "'", "''") & TextHelpers.DecodeBase64Unicode("JwAgAA==")
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBRAHUAZQBzAHQAaQBvAG4AIAA9ACAAJwA=") & Replace(card.Server, "'", "''") & TextHelpers.DecodeBase64Unicode("JwAgAA==")
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgAgAD0AIAAnAA==") & Replace(card.Address, "'", "''") & TextHelpers.DecodeBase64Unicode("JwAgAA==")
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("LAAgAEwAZQB2AGUAbAAgAD0AIAA=") & card.Retries
+                sqls(i) &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABpAGQAIAA9ACAA") & card.Position
 
                 params(i) = New Dictionary(Of String, Object)
-                params(i).Add(TextHelpers.DecodeBase64Unicode("QAByAHQAZgBRAHUAZQBzAHQAaQBvAG4A"), card.RtfQuestion)
-                params(i).Add(TextHelpers.DecodeBase64Unicode("QAByAHQAZgBBAG4AcwB3AGUAcgA="), card.RtfAnswer)
+                params(i).Add(TextHelpers.DecodeBase64Unicode("QAByAHQAZgBRAHUAZQBzAHQAaQBvAG4A"), card.Salt)
+                params(i).Add(TextHelpers.DecodeBase64Unicode("QAByAHQAZgBBAG4AcwB3AGUAcgA="), card.Hash)
                 i += 1
             Next
 

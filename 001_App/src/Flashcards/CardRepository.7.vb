@@ -34,26 +34,26 @@ Namespace Flashcards
             Dim item As e.KeyRef
             For Each row In table.Rows
                 item = New e.KeyRef
-                item.bpc = CInt(row(TextHelpers.DecodeBase64Unicode("SQBkAA==")))
-                item.bpd = CInt(row(TextHelpers.DecodeBase64Unicode("VQBzAGUAcgBJAGQA")))
-                item.bpe = CDate(row(TextHelpers.DecodeBase64Unicode("UwB0AGEAcgB0AFQAaQBtAGUA")))
-                item.bpf = CDate(row(TextHelpers.DecodeBase64Unicode("RQBuAGQAVABpAG0AZQA=")))
-                item.bpg = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bph = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAEUAbgBkAEEAdgBnAA==")))
-                item.bpi = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAEQAdQByAGEAdABpAG8AbgA=")))
-                item.bpj = CInt(row(TextHelpers.DecodeBase64Unicode("TgB1AG0ATwBmAEMAYQByAGQAcwBMAGUAYQByAG4AZQBkAA==")))
-                item.bpk = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpl = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpo = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpp = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpq = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpm = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAGUAZABTAHUAYgBqAGUAYwB0AHMA")))
-                item.bpn = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAGUAZABMAGUAcwBzAG8AbgBzAA==")))
-                item.bps = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpr = CInt(row(TextHelpers.DecodeBase64Unicode("")))
+                item.Segment01 = CInt(row(TextHelpers.DecodeBase64Unicode("SQBkAA==")))
+                item.Segment02 = CInt(row(TextHelpers.DecodeBase64Unicode("VQBzAGUAcgBJAGQA")))
+                item.CreatedAt = CDate(row(TextHelpers.DecodeBase64Unicode("UwB0AGEAcgB0AFQAaQBtAGUA")))
+                item.UpdatedAt = CDate(row(TextHelpers.DecodeBase64Unicode("RQBuAGQAVABpAG0AZQA=")))
+                item.Segment03 = CInt(row(4))
+                item.Segment04 = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAEUAbgBkAEEAdgBnAA==")))
+                item.Segment05 = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAEQAdQByAGEAdABpAG8AbgA=")))
+                item.Segment06 = CInt(row(TextHelpers.DecodeBase64Unicode("TgB1AG0ATwBmAEMAYQByAGQAcwBMAGUAYQByAG4AZQBkAA==")))
+                item.Segment07 = CInt(row(8))
+                item.Segment08 = CInt(row(9))
+                item.Segment11 = CInt(row(10))
+                item.Segment12 = CInt(row(11))
+                item.Segment13 = CInt(row(12))
+                item.Segment09 = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAGUAZABTAHUAYgBqAGUAYwB0AHMA")))
+                item.Segment10 = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAGUAZABMAGUAcwBzAG8AbgBzAA==")))
+                item.Segment15 = CInt(row(15))
+                item.Segment14 = CInt(row(16))
 
-                If Not result.ContainsKey(item.bpe.ToString) Then
-                    result.Add(item.bpe.ToString, item)
+                If Not result.ContainsKey(item.CreatedAt.ToString) Then
+                    result.Add(item.CreatedAt.ToString, item)
                 End If
             Next
 
@@ -88,25 +88,25 @@ Namespace Flashcards
 
             For Each row In table.Rows
                 item = New e.KeyRef
-                item.bpc = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpd = CInt(row(TextHelpers.DecodeBase64Unicode("VQBzAGUAcgBJAGQA")))
-                item.bpe = CDate(row(TextHelpers.DecodeBase64Unicode("UwB0AGEAcgB0AFQAaQBtAGUA")))
-                item.bpf = CDate(row(TextHelpers.DecodeBase64Unicode("RQBuAGQAVABpAG0AZQA=")))
-                item.bpi = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAEQAdQByAGEAdABpAG8AbgA=")))
-                item.bpn = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAGUAZABMAGUAcwBzAG8AbgBzAA==")))
-                item.bpm = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAGUAZABTAHUAYgBqAGUAYwB0AHMA")))
-                item.bpg = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bph = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAEUAbgBkAEEAdgBnAA==")))
-                item.bpo = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpp = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpq = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpj = CInt(row(TextHelpers.DecodeBase64Unicode("TgB1AG0ATwBmAEMAYQByAGQAcwBMAGUAYQByAG4AZQBkAA==")))
-                item.bpk = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpl = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bps = CInt(row(TextHelpers.DecodeBase64Unicode("")))
-                item.bpr = CInt(row(TextHelpers.DecodeBase64Unicode("")))
+                item.Segment01 = CInt(row(0))
+                item.Segment02 = CInt(row(TextHelpers.DecodeBase64Unicode("VQBzAGUAcgBJAGQA")))
+                item.CreatedAt = CDate(row(TextHelpers.DecodeBase64Unicode("UwB0AGEAcgB0AFQAaQBtAGUA")))
+                item.UpdatedAt = CDate(row(TextHelpers.DecodeBase64Unicode("RQBuAGQAVABpAG0AZQA=")))
+                item.Segment05 = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAEQAdQByAGEAdABpAG8AbgA=")))
+                item.Segment10 = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAGUAZABMAGUAcwBzAG8AbgBzAA==")))
+                item.Segment09 = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAGEAcgBuAGUAZABTAHUAYgBqAGUAYwB0AHMA")))
+                item.Segment03 = CInt(row(4))
+                item.Segment04 = CInt(row(TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAEUAbgBkAEEAdgBnAA==")))
+                item.Segment11 = CInt(row(10))
+                item.Segment12 = CInt(row(11))
+                item.Segment13 = CInt(row(12))
+                item.Segment06 = CInt(row(TextHelpers.DecodeBase64Unicode("TgB1AG0ATwBmAEMAYQByAGQAcwBMAGUAYQByAG4AZQBkAA==")))
+                item.Segment07 = CInt(row(8))
+                item.Segment08 = CInt(row(9))
+                item.Segment15 = CInt(row(15))
+                item.Segment14 = CInt(row(16))
 
-                result.Add(CStr(item.bpc), item)
+                result.Add(CStr(item.Segment01), item)
             Next
 
             Return result

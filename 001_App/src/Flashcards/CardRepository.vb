@@ -8,6 +8,14 @@ Partial Friend Class CardRepository
     Dim _batchCount As Integer
 #End Region
 
+    Friend Sub New()
+        Me.New(New Persistence.Database())
+    End Sub
+
+    Friend Sub New(ByVal database As Persistence.Database)
+        _database = database
+    End Sub
+
 #Region "Sessions"
 
     Friend Function QueryScoped(ByVal pdaid As Integer, ByVal arr As ArrayList, ByVal SessionSetQuery As String, ByVal SessionSetEndQuery As String) As Generic.SortedList(Of String, App.Settings.AppOptions)
@@ -54,8 +62,8 @@ Partial Friend Class CardRepository
         For Each row As DataRow In dt.Rows
             Dim o As New App.Settings.AppOptions
 
-            o.Timeout = row(TextHelpers.DecodeBase64Unicode(""))
-            o.SetLabel(row(TextHelpers.DecodeBase64Unicode("")).ToString())
+            o.Timeout = row(0)
+            o.SetLabel(row(1).ToString())
             o.Port = row(TextHelpers.DecodeBase64Unicode("UwB1AGIAagBlAGMAdAA="))
             If Not row.IsNull(TextHelpers.DecodeBase64Unicode("RABpAGMAdABRAHUAZQBzAHQAaQBvAG4A")) Then
                 o.Host = row(TextHelpers.DecodeBase64Unicode("RABpAGMAdABRAHUAZQBzAHQAaQBvAG4A"))
@@ -96,8 +104,8 @@ Partial Friend Class CardRepository
         For Each row As DataRow In dt.Rows
             Dim o As New App.Settings.AppOptions
 
-            o.Timeout = row(TextHelpers.DecodeBase64Unicode(""))
-            o.SetLabel(row(TextHelpers.DecodeBase64Unicode("")).ToString())
+            o.Timeout = row(0)
+            o.SetLabel(row(1).ToString())
 
             If Not n.ContainsKey(o.GetLabel) Then
                 n.Add(o.GetLabel, o)
@@ -131,45 +139,45 @@ Partial Friend Class CardRepository
 
         amc = New Domain.Card()
 
-        amc.gc = ToInt64Value(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("")))
-        amc.gf = TextToInt3(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("")).ToString)
-        amc.gh = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA")).ToString
-        amc.gg = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA==")).ToString
-        amc.gl = ToDateValue2(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TABhAHMAdABEAGEAdABlAA==")).ToString)
-        amc.gm = TextToInt3(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAA==")).ToString)
-        amc.gk = ToDateValue2(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("")).ToString)
-        amc.gj = ToDateValue2(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("")).ToString)
-        amc.gn = ToBoolValue(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UgBlAHYAZQByAHMAZQA=")))
-        amc.gx = ToInt32Value4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UABpAGMATwB3AG4AZQByAA==")))
-        amc.gy = ToInt32Value4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UwBvAHUAbgBkAE8AdwBuAGUAcgA=")))
+        amc.Position = ToInt64Value(ReadColumn4(dr, 0))
+        amc.Port = TextToInt3(ReadColumn4(dr, 1).ToString)
+        amc.Label = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA")).ToString
+        amc.Title = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA==")).ToString
+        amc.LastUpdated = ToDateValue2(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TABhAHMAdABEAGEAdABlAA==")).ToString)
+        amc.Retries = TextToInt3(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAA==")).ToString)
+        amc.TodayDate = ToDateValue2(ReadColumn4(dr, 8).ToString)
+        amc.CreatedAt = ToDateValue2(ReadColumn4(dr, 22).ToString)
+        amc.Compressed = ToBoolValue(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UgBlAHYAZQByAHMAZQA=")))
+        amc.Width = ToInt32Value4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UABpAGMATwB3AG4AZQByAA==")))
+        amc.Height = ToInt32Value4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UwBvAHUAbgBkAE8AdwBuAGUAcgA=")))
 
         If Not TypeOf ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("cgB0AGYAUQB1AGUAcwB0AGkAbwBuAA==")) Is DBNull Then
-            amc.gt = DirectCast(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("cgB0AGYAUQB1AGUAcwB0AGkAbwBuAA==")), Byte())
+            amc.Salt = DirectCast(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("cgB0AGYAUQB1AGUAcwB0AGkAbwBuAA==")), Byte())
         End If
 
         If Not TypeOf ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("cgB0AGYAQQBuAHMAdwBlAHIA")) Is DBNull Then
-            amc.gu = DirectCast(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("cgB0AGYAQQBuAHMAdwBlAHIA")), Byte())
+            amc.Hash = DirectCast(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("cgB0AGYAQQBuAHMAdwBlAHIA")), Byte())
         End If
 
         If Not TypeOf ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("QwBvAG4AdABlAG4AdABJAGQA")) Is DBNull Then
             If Not IsColumnNull2(dr, TextHelpers.DecodeBase64Unicode("QwBvAG4AdABlAG4AdABJAGQA")) Then
-                amc.hb = DirectCast(ToText4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("QwBvAG4AdABlAG4AdABJAGQA"))), String)
+                amc.Tag = DirectCast(ToText4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("QwBvAG4AdABlAG4AdABJAGQA"))), String)
             End If
         End If
 
-        MoveToPage(amc, ToInt32Value4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode(""))))
+        MoveToPage(amc, ToInt32Value4(ReadColumn4(dr, 16)))
         SetPageSize(amc, ToInt32Value4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("VQBuAGMAbwByAHIAZQBjAHQA"))))
 
-        amc.hg = DirectCast(TrimText2(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TABpAGMAZQBuAGMAZQBJAGQA")).ToString), String)
-        amc.hh = ToInt32Value4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("QgBhAG4AZABJAGQA")))
-        amc.hm = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TQBlAGQAaQBhAEYAaQBsAGUAUQB1AGUAcwB0AGkAbwBuAA==")).ToString
-        amc.hn = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TQBlAGQAaQBhAEYAaQBsAGUAQQBuAHMAdwBlAHIA")).ToString
-        amc.hk = DirectCast(TrimText2(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UABpAGMAdAB1AHIAZQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgA=")).ToString), String)
-        amc.hl = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UABpAGMAdAB1AHIAZQBGAGkAbABlAEEAbgBzAHcAZQByAA==")).ToString
+        amc.Version = DirectCast(TrimText2(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TABpAGMAZQBuAGMAZQBJAGQA")).ToString), String)
+        amc.Priority = ToInt32Value4(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("QgBhAG4AZABJAGQA")))
+        amc.Domain = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TQBlAGQAaQBhAEYAaQBsAGUAUQB1AGUAcwB0AGkAbwBuAA==")).ToString
+        amc.Path = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("TQBlAGQAaQBhAEYAaQBsAGUAQQBuAHMAdwBlAHIA")).ToString
+        amc.Server = DirectCast(TrimText2(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UABpAGMAdAB1AHIAZQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgA=")).ToString), String)
+        amc.Address = ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("UABpAGMAdAB1AHIAZQBGAGkAbABlAEEAbgBzAHcAZQByAA==")).ToString
 
-        If Not TypeOf ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("")) Is DBNull Then
-            If Not IsColumnNull2(dr, TextHelpers.DecodeBase64Unicode("")) Then
-                amc.hr = ToDateValue2(ReadColumn4(dr, TextHelpers.DecodeBase64Unicode("")).ToString)
+        If Not TypeOf ReadColumn4(dr, 18) Is DBNull Then
+            If Not IsColumnNull2(dr, 18) Then
+                amc.CutoffDate = ToDateValue2(ReadColumn4(dr, 18).ToString)
             End If
         End If
 
@@ -270,9 +278,9 @@ Partial Friend Class CardRepository
         Dim sn As String
         dt = Nothing
         sn = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIABpAGQAIABGAFIATwBNACAAdABhAGIAQwBhAHIAZAAgAA==")
-        sn = DirectCast(ConcatThree15(sn, TextHelpers.DecodeBase64Unicode("VwBIAEUAUgBFACAATABlAHMAcwBvAG4AIAA9ACAA"), IntToText22(ybf.gf)), String)
-        sn = DirectCast(ConcatFour12(sn, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAQQBuAHMAdwBlAHIAXQAgAEwASQBLAEUAIAAnAA=="), ReplaceText22(ybf.gh, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwA=")), String)
-        sn = DirectCast(ConcatFour12(sn, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUQB1AGUAcwB0AGkAbwBuAF0AIABMAEkASwBFACAAJwA="), ReplaceText22(ybf.gg, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwA=")), String)
+        sn = DirectCast(ConcatThree15(sn, TextHelpers.DecodeBase64Unicode("VwBIAEUAUgBFACAATABlAHMAcwBvAG4AIAA9ACAA"), IntToText22(ybf.Port)), String)
+        sn = DirectCast(ConcatFour12(sn, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAQQBuAHMAdwBlAHIAXQAgAEwASQBLAEUAIAAnAA=="), ReplaceText22(ybf.Label, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwA=")), String)
+        sn = DirectCast(ConcatFour12(sn, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUQB1AGUAcwB0AGkAbwBuAF0AIABMAEkASwBFACAAJwA="), ReplaceText22(ybf.Title, TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwA=")), String)
         sn = DirectCast(ConcatFour12(sn, TextHelpers.DecodeBase64Unicode(""), ReplaceText22(GetCgItem1(ybf), TextHelpers.DecodeBase64Unicode("JwA="), TextHelpers.DecodeBase64Unicode("JwAnAA==")), TextHelpers.DecodeBase64Unicode("JwA=")), String)
         sn = DirectCast(ConcatTwo12(sn, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUgBlAHYAZQByAHMAZQBdACAAPQAgADAAIAA=")), String)
 
@@ -282,7 +290,7 @@ Partial Friend Class CardRepository
             Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         Else
             If RowCount1(TableRows2(dt)) > 0 Then
-                Return ToInt1(RowFieldByName1(RowAt1(TableRows2(dt), RowCount1(TableRows2(dt)) - 1), TextHelpers.DecodeBase64Unicode("")))
+                Return ToInt1(RowFieldByName1(RowAt1(TableRows2(dt), RowCount1(TableRows2(dt)) - 1), 0))
             Else
                 Return -1
             End If

@@ -20,7 +20,10 @@ Partial Public Class FlashcardForm
         If IsControlVisible22(GetInputPicture22(Me)) Then
             AssignPictureBox(Me, GetInputPicture22(Me))
         End If
-        SetControlText3(GetAnswerTextBox2(Me), LookupSessionItem(_cardDeck, _config.gh))
+        SetControlText3(GetAnswerTextBox2(Me), LookupSessionItem(_cardDeck, _config.Label))
+        If _isExpanded AndAlso Not _isActive2 Then
+            CompareTypedAnswer()
+        End If
         isReady = False
         If _isActive2 Then
             isReady = IsCcaReady(Me)
@@ -29,19 +32,19 @@ Partial Public Class FlashcardForm
         ' The button is shown if either sound path has at least 32 characters, but it is enabled
         ' only for the answer path. For example, a 40-character question path with an empty answer
         ' path gives a visible but disabled button.
-        SetControlVisible22(GetPlaySoundButton22(Me), Not (GetStringLength(_config.hn) < 32 AndAlso GetStringLength(_config.hm) < 32))
-        SetActionButtonEnabled(GetPlaySoundButton22(Me), GetStringLength(_config.hn) >= 32)
+        SetControlVisible22(GetPlaySoundButton22(Me), Not (GetStringLength(_config.Path) < 32 AndAlso GetStringLength(_config.Domain) < 32))
+        SetActionButtonEnabled(GetPlaySoundButton22(Me), GetStringLength(_config.Path) >= 32)
         ' The same rule applies to the picture button: it is visible if either picture path is
         ' long enough, and enabled only for hl.
-        SetControlVisible22(GetShowPictureButton22(Me), Not (GetStringLength(_config.hl) < 32 AndAlso GetStringLength(_config.hk) < 32))
-        SetActionButtonEnabled(GetShowPictureButton22(Me), GetStringLength(_config.hl) >= 32)
+        SetControlVisible22(GetShowPictureButton22(Me), Not (GetStringLength(_config.Address) < 32 AndAlso GetStringLength(_config.Server) < 32))
+        SetActionButtonEnabled(GetShowPictureButton22(Me), GetStringLength(_config.Address) >= 32)
         If IsControlVisible22(GetShowPictureButton22(Me)) Then
             SendControlToBack(GetShowPictureButton22(Me))
         End If
 
         ' _isDirty is cleared before the picture delay timer starts. RebuildView sets it to True
         ' on the same path.
-        If GetStringLength(_config.hl) >= 32 AndAlso IsSessionComplete(_cardDeck) Then
+        If GetStringLength(_config.Address) >= 32 AndAlso IsSessionComplete(_cardDeck) Then
             _isDirty = False
             SetTimerEnabled5(GetPicDelayTimer22(Me), True)
         End If
@@ -67,7 +70,7 @@ Partial Public Class FlashcardForm
 
         ' Both menu items stay disabled while the question box takes focus and the step runs, and
         ' are re-enabled only after it finishes.
-        If GetStringLength(_config.hn) >= 32 AndAlso IsSessionAnbReady(_cardDeck) Then
+        If GetStringLength(_config.Path) >= 32 AndAlso IsSessionAnbReady(_cardDeck) Then
             SetMenuItemEnabled(GetRightMenuItem22(Me), False)
             SetMenuItemEnabled(GetLeftMenuItem3(Me), False)
             SetSelectionStart(GetQuestionTextBox2(Me), 1)
@@ -116,7 +119,7 @@ Partial Public Class FlashcardForm
     Private Sub HandleSettingsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         SetControlVisible3(GetFinishPanel22(Me), False)
         SetMenuItemText3(GetRightMenuItem32(Me), TextHelpers.DecodeBase64Unicode("IAA="))
-        SetControlVisible3(GetShowPictureButton32(Me), Not (GetStringLength2(_config.hk) < 32 AndAlso GetStringLength2(_config.hl) < 32))
+        SetControlVisible3(GetShowPictureButton32(Me), Not (GetStringLength2(_config.Server) < 32 AndAlso GetStringLength2(_config.Address) < 32))
         If IsControlVisible4(GetShowPictureButton32(Me)) Then
             SendControlToBack2(GetShowPictureButton32(Me))
         End If
@@ -176,13 +179,13 @@ Partial Public Class FlashcardForm
                 ' otherwise whichever single sound exists. If none of these applies, the learner
                 ' is told to pick a field, and nothing plays.
                 If IsQuestionFocused(FetchQuestionTextBox(Me)) OrElse GetStringLength3(FetchControlText(FetchAnswerTextBox(Me))) = 0 Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.hm), String)
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Domain), String)
                 ElseIf IsQuestionFocused(FetchAnswerTextBox(Me)) Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.hn), String)
-                ElseIf GetStringLength3(_config.hm) >= 32 AndAlso GetStringLength3(_config.hn) = 0 Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.hm), String)
-                ElseIf GetStringLength3(_config.hm) = 0 AndAlso GetStringLength3(_config.hn) >= 32 AndAlso GetStringLength3(FetchControlText(FetchAnswerTextBox(Me))) = 0 Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.hn), String)
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Path), String)
+                ElseIf GetStringLength3(_config.Domain) >= 32 AndAlso GetStringLength3(_config.Path) = 0 Then
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Domain), String)
+                ElseIf GetStringLength3(_config.Domain) = 0 AndAlso GetStringLength3(_config.Path) >= 32 AndAlso GetStringLength3(FetchControlText(FetchAnswerTextBox(Me))) = 0 Then
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Path), String)
                 Else
                     If Not IsCardReady2(_cardDeck) Then
                         If IsControlShown(FetchMultipleChoicePanel(Me)) Then
@@ -195,9 +198,9 @@ Partial Public Class FlashcardForm
                 End If
             Else
                 If isQuestion Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.hm), String)
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Domain), String)
                 Else
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.hn), String)
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Path), String)
                 End If
                 ' Automatic playback with no path for the requested side ends here without any
                 ' message.
@@ -284,11 +287,11 @@ Partial Public Class FlashcardForm
             ' otherwise down one step, never below 1. For example, level 3 becomes 4 if correct
             ' and 2 if wrong, and level 1 stays 1 when wrong.
             If isCorrect And Not _isLevelChanged Then
-                SetQuestionIndex(Me, _config.gm + 1)
-            ElseIf _config.gm > 1 Then
-                SetQuestionIndex(Me, _config.gm - 1)
+                SetQuestionIndex(Me, _config.Retries + 1)
+            ElseIf _config.Retries > 1 Then
+                SetQuestionIndex(Me, _config.Retries - 1)
             Else
-                SetQuestionIndex(Me, _config.gm)
+                SetQuestionIndex(Me, _config.Retries)
             End If
             RefreshControl2(Me)
         End If
@@ -370,20 +373,20 @@ Partial Public Class FlashcardForm
                 SetCaqValue(Me, 0)
                 SetCarValue(Me, 0)
             Else
-                SetControlText4(ReadQuestionTextBox(Me), GetCardByKey(_cardDeck, _config.gg))
+                SetControlText4(ReadQuestionTextBox(Me), GetCardByKey(_cardDeck, _config.Title))
                 SetCurrentCard(Me, _config)
                 EnableAnswerInput(Me, False)
                 RepaintControl(Me)
 
                 ' Here only hk decides whether the picture button is visible, unlike
                 ' RefreshControls, which also checks hl.
-                ApplyVisibility(GetShowPictureButton4(Me), MeasureText(_config.hk) >= 32)
+                ApplyVisibility(GetShowPictureButton4(Me), MeasureText(_config.Server) >= 32)
                 If IsControlOnScreen(GetShowPictureButton4(Me)) Then
                     SendControlToBack3(GetShowPictureButton4(Me))
                 End If
                 SetButtonActive(GetShowPictureButton4(Me), IsControlOnScreen(GetShowPictureButton4(Me)))
 
-                If MeasureText(_config.hk) >= 32 AndAlso CanAdvanceCard(_cardDeck) Then
+                If MeasureText(_config.Server) >= 32 AndAlso CanAdvanceCard(_cardDeck) Then
                     If Not IsControlOnScreen(Me) Then
                         ShowControl(Me)
                     End If
@@ -392,15 +395,15 @@ Partial Public Class FlashcardForm
                     ApplyTimerEnabled(GetPicDelayTimer4(Me), True)
                 End If
 
-                ApplyVisibility(GetPlaySoundButton4(Me), MeasureText(_config.hm) >= 32)
+                ApplyVisibility(GetPlaySoundButton4(Me), MeasureText(_config.Domain) >= 32)
                 SetButtonActive(GetPlaySoundButton4(Me), IsControlOnScreen(GetPlaySoundButton4(Me)))
-                SetCaqValue(Me, _config.gm)
+                SetCaqValue(Me, _config.Retries)
                 SetCarValue(Me, cardIndex)
                 ApplyDisplayMode(Me, DisplayMode.Question)
 
                 ' This uses the same disable, focus, run, re-enable order as in RefreshControls,
                 ' for when the question sound is available.
-                If MeasureText(_config.hm) >= 32 AndAlso IsAnbSet(_cardDeck) Then
+                If MeasureText(_config.Domain) >= 32 AndAlso IsAnbSet(_cardDeck) Then
                     SetMenuItemEnabled2(GetMiRight(Me), False)
                     SetMenuItemEnabled2(GetMiLeft(Me), False)
                     If Not IsControlOnScreen(Me) Then

@@ -108,7 +108,7 @@ Namespace Flashcards2
 		Private Function CreateReport() As Logging.LogLevel
 			Dim reportForm As Quiz.MainForm
 			' The deck is given the config's gc value before the report window opens.
-			SetCnAmi(_cardDeck, CInt(_config.gc))
+			SetCnAmi(_cardDeck, CInt(_config.Position))
 			reportForm = New Quiz.MainForm()
 			SetAutoScroll2(reportForm, False)
 			SetHostForm(reportForm, Me)
@@ -322,6 +322,24 @@ Namespace Flashcards2
 		End Sub
 
 		Private Sub HandleResize(ByVal sender As Object, ByVal e As EventArgs)
+			Try
+				If IsControlVisible2(GetInputPicture2(Me)) AndAlso GetControlWidth22(GetInputPicture2(Me)) > 20 Then
+					SetControlSize4(GetInputPicture2(Me), New Size(CInt(RoundValue22(GetControlWidth22(GetInputPicture2(Me)) - GetControlWidth22(GetInputPicture2(Me)) * 0.2)), _
+																CInt(RoundValue22(GetControlHeight22(GetInputPicture2(Me)) - GetControlHeight22(GetInputPicture2(Me)) * 0.2))))
+
+					SetControlLocation3(GetInputPicture2(Me), New Point(CInt(RoundValue22((GetControlWidth22(Me) - GetControlWidth22(GetInputPicture2(Me))) * 0.5)), _
+																		CInt(RoundValue22((GetControlHeight22(Me) - GetControlHeight22(GetInputPicture2(Me))) * 0.5))))
+				Else
+					SetControlSize4(GetInputPicture2(Me), New Size(0, 0))
+					SetControlVisible22(GetInputPicture2(Me), False)
+					SetTimerEnabled32(GetImplodeTimer2(Me), False)
+				End If
+
+			Catch ex As Exception
+				SetControlSize4(GetInputPicture2(Me), New Size(0, 0))
+				SetControlVisible22(GetInputPicture2(Me), False)
+				SetTimerEnabled32(GetImplodeTimer2(Me), False)
+			End Try
 		End Sub
 	End Class
 End Namespace

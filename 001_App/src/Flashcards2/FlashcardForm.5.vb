@@ -1,6 +1,5 @@
 Imports System.Data.SqlServerCe
 Imports System.Drawing
-Imports System.Windows.Forms
 Imports Microsoft.WindowsCE.Forms
 Imports WMPLib
 
@@ -32,7 +31,7 @@ Partial Public Class FlashcardForm
         Dim isChecked As Boolean
         Dim screenBounds As Rectangle
 
-        command = DirectCast(TrimString(T.gh), String)
+        command = DirectCast(TrimString(T.Label), String)
         hasMarkers = False
         _isActive2 = False
         InvokeSetFlag(Me, False)

@@ -9,13 +9,14 @@ Partial Public Class FlashcardForm
     Friend WithEvents txtInput As System.Windows.Forms.TextBox
 
     ''' <summary>
-    ''' Values are explicit, so DisplayMode to Integer conversion stays Blank 0, Right 1, Wrong 2
-    ''' even if members are reordered or added.
+    ''' Values are explicit, so DisplayMode to Integer conversion stays Question 0, Answer 1,
+    ''' Result 2, SlideShow 3 even if members are reordered or added.
     ''' </summary>
     Private Enum DisplayMode As Integer
-        Blank = 0
-        Right = 1
-        Wrong = 2
+        Question = 0
+        Answer = 1
+        Result = 2
+        SlideShow = 3
     End Enum
 
 End Class

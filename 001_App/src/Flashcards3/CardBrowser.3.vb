@@ -56,15 +56,15 @@ Namespace Flashcards3
 
                     currentCard = CType(GetRecordValue(_cardSet), Card)
 
-                    If currentCard IsNot Nothing AndAlso ParseDoubleText(GetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), "UpdateChar").ToString()) = currentCard.Id Then
+                    If currentCard IsNot Nothing AndAlso ParseDoubleText(GetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), "UpdateChar").ToString()) = currentCard.Position Then
 
                         oldQuestion = GetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA==")).ToString()
                         oldAnswer = GetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA")).ToString()
                         oldLevel = ConvertToInt(GetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAA==")))
 
-                        SetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA=="), currentCard.Question)
-                        SetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA"), currentCard.Answer)
-                        SetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAA=="), currentCard.Level)
+                        SetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA=="), currentCard.Title)
+                        SetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA"), currentCard.Label)
+                        SetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAA=="), currentCard.Retries)
 
                         For Each row In GetDataTableRowsB(_cardTable)
 
@@ -72,12 +72,12 @@ Namespace Flashcards3
 
                                 If CompareStrings(GetRowField(row, TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA")).ToString(), oldQuestion, False) = 0 Then
 
-                                    SetRowField(row, TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA=="), currentCard.Answer)
-                                    SetRowField(row, TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA"), currentCard.Question)
+                                    SetRowField(row, TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA=="), currentCard.Label)
+                                    SetRowField(row, TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA"), currentCard.Title)
 
-                                    If oldLevel <> currentCard.Level Then
-                                        If currentCard.Level = 1 Then
-                                            SetRowField(row, TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAA=="), currentCard.Level)
+                                    If oldLevel <> currentCard.Retries Then
+                                        If currentCard.Retries = 1 Then
+                                            SetRowField(row, TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsAA=="), currentCard.Retries)
                                         End If
                                     End If
 

@@ -10,6 +10,8 @@ Partial Public Class CardBrowser
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        ApplyLayout()
+        WireEvents()
     End Sub
 
     ''' <summary>
@@ -43,17 +45,17 @@ Partial Public Class CardBrowser
 #End Region
 
 #Region " Declarations "
-    Private _cardSet As Interop.RecordAccessor
+    Private _cardSet As Interop.DataOperations
     Private _cardProvider As Power.PowerState
     ''' <summary>
     ''' SortedList needs unique keys: adding a key that is already present throws, and enumeration
     ''' follows key order rather than insertion order.
     ''' </summary>
-    Private _cardEntries As SortedList(Of String, Queries.RecordKey)
+    Private _cardEntries As SortedList(Of String, Queries.Subject)
     ''' <summary>
     ''' Same unique-key and ordering rule as the list above.
     ''' </summary>
-    Private _entryIndex As SortedList(Of String, App.Settings.CardEntry)
+    Private _entryIndex As SortedList(Of String, App.Settings.AppOptions)
     Private _selectedLessonIndex As Integer
 
     ''' <summary>

@@ -81,7 +81,7 @@ Partial Friend Class DataOperations
                 End Try
             ElseIf GetEntryCount(Me._pendingEdits) > 0 Then
                 For Each card As Domain.Card In Me._pendingEdits.Values
-                    Me._currentGroup.Add(LongToText(card.Id), card)
+                    Me._currentGroup.Add(LongToText(card.Position), card)
                 Next
                 ClearEntries(Me._pendingEdits)
                 Try
@@ -103,7 +103,7 @@ Partial Friend Class DataOperations
                 Me._stats.IsReady = True
                 If GetEntryCount(Me._pendingEdits) > 0 Then
                     For Each card As Domain.Card In Me._pendingEdits.Values
-                        Me._currentGroup.Add(LongToText(card.Id), card)
+                        Me._currentGroup.Add(LongToText(card.Position), card)
                     Next
                     ClearEntries(Me._pendingEdits)
                     Try
@@ -158,16 +158,16 @@ Partial Friend Class DataOperations
         changed = False
 
         If Me._isDirty Then
-            If card.Step = 0 Then
-                card.Step = 1
+            If card.Retries = 0 Then
+                card.Retries = 1
                 changed = True
             End If
         ElseIf correct Then
             If Not Me._hasPending Then
-                card.Step += 1
+                card.Retries += 1
             End If
         Else
-            card.Step = 1
+            card.Retries = 1
         End If
 
         If (Not Me._hasPending And Not Me._isDirty) Or changed Then
@@ -188,14 +188,14 @@ Partial Friend Class DataOperations
             End Try
         End If
 
-        status.Count = card.Step
+        status.Count = card.Retries
 
         If Not Me._isDirty Then
             If (index > 0 Or Me._hasPending) And correct Then
                 RemoveEntryAt(Me._currentGroup, Me._activeCount)
             Else
-                If Not Me._pendingEdits.ContainsKey(LongToString(card.Id)) Then
-                    Me._pendingEdits.Add(LongToString(card.Id), card)
+                If Not Me._pendingEdits.ContainsKey(LongToString(card.Position)) Then
+                    Me._pendingEdits.Add(LongToString(card.Position), card)
                 End If
                 RemoveEntryAt(Me._currentGroup, Me._activeCount)
             End If

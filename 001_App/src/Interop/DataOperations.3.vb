@@ -20,49 +20,49 @@ Namespace Interop
 
         Friend Function MergeRow(ByVal changedCard As Card, ByVal frontKey As String, ByVal backKey As String) As Boolean
             Try
-                If _currentGroup.Count > 0 AndAlso _currentGroup.ContainsKey(CStr(changedCard.Id)) AndAlso _currentGroup(CStr(changedCard.Id)).Id = changedCard.Id Then
-                    _currentGroup(CStr(changedCard.Id)).FrontText = changedCard.FrontText
-                    _currentGroup(CStr(changedCard.Id)).BackBox = changedCard.BackBox
-                    _currentGroup(CStr(changedCard.Id)).BackText = changedCard.BackText
-                    _currentGroup(CStr(changedCard.Id)).FrontBox = changedCard.FrontBox
-                    _currentGroup(CStr(changedCard.Id)).IsLearned = changedCard.IsLearned
-                    _currentGroup(CStr(changedCard.Id)).IsMarked = changedCard.IsMarked
-                    _currentGroup(CStr(changedCard.Id)).Source = changedCard.Source
-                    _currentGroup(CStr(changedCard.Id)).FrontMisses = changedCard.FrontMisses
-                    _currentGroup(CStr(changedCard.Id)).BackMisses = changedCard.BackMisses
+                If _currentGroup.Count > 0 AndAlso _currentGroup.ContainsKey(CStr(changedCard.Position)) AndAlso _currentGroup(CStr(changedCard.Position)).Position = changedCard.Position Then
+                    _currentGroup(CStr(changedCard.Position)).Title = changedCard.Title
+                    _currentGroup(CStr(changedCard.Position)).Hash = changedCard.Hash
+                    _currentGroup(CStr(changedCard.Position)).Label = changedCard.Label
+                    _currentGroup(CStr(changedCard.Position)).Salt = changedCard.Salt
+                    _currentGroup(CStr(changedCard.Position)).Width = changedCard.Width
+                    _currentGroup(CStr(changedCard.Position)).Height = changedCard.Height
+                    _currentGroup(CStr(changedCard.Position)).Tag = changedCard.Tag
+                    _currentGroup(CStr(changedCard.Position)).Domain = changedCard.Domain
+                    _currentGroup(CStr(changedCard.Position)).Path = changedCard.Path
 
-                    _currentGroup(CStr(changedCard.Id)).FrontHits = changedCard.FrontHits
-                    _currentGroup(CStr(changedCard.Id)).BackHits = changedCard.BackHits
+                    _currentGroup(CStr(changedCard.Position)).Server = changedCard.Server
+                    _currentGroup(CStr(changedCard.Position)).Address = changedCard.Address
                 Else
-                    If _pendingEdits.Count > 0 AndAlso _pendingEdits.ContainsKey(CStr(changedCard.Id)) AndAlso _pendingEdits(CStr(changedCard.Id)).Id = changedCard.Id Then
-                        _pendingEdits(CStr(changedCard.Id)).FrontText = changedCard.FrontText
-                        _pendingEdits(CStr(changedCard.Id)).BackBox = changedCard.BackBox
-                        _pendingEdits(CStr(changedCard.Id)).BackText = changedCard.BackText
-                        _pendingEdits(CStr(changedCard.Id)).FrontBox = changedCard.FrontBox
-                        _pendingEdits(CStr(changedCard.Id)).IsLearned = changedCard.IsLearned
-                        _pendingEdits(CStr(changedCard.Id)).IsMarked = changedCard.IsMarked
-                        _pendingEdits(CStr(changedCard.Id)).Source = changedCard.Source
-                        _pendingEdits(CStr(changedCard.Id)).FrontMisses = changedCard.FrontMisses
-                        _pendingEdits(CStr(changedCard.Id)).BackMisses = changedCard.BackMisses
+                    If _pendingEdits.Count > 0 AndAlso _pendingEdits.ContainsKey(CStr(changedCard.Position)) AndAlso _pendingEdits(CStr(changedCard.Position)).Position = changedCard.Position Then
+                        _pendingEdits(CStr(changedCard.Position)).Title = changedCard.Title
+                        _pendingEdits(CStr(changedCard.Position)).Hash = changedCard.Hash
+                        _pendingEdits(CStr(changedCard.Position)).Label = changedCard.Label
+                        _pendingEdits(CStr(changedCard.Position)).Salt = changedCard.Salt
+                        _pendingEdits(CStr(changedCard.Position)).Width = changedCard.Width
+                        _pendingEdits(CStr(changedCard.Position)).Height = changedCard.Height
+                        _pendingEdits(CStr(changedCard.Position)).Tag = changedCard.Tag
+                        _pendingEdits(CStr(changedCard.Position)).Domain = changedCard.Domain
+                        _pendingEdits(CStr(changedCard.Position)).Path = changedCard.Path
 
-                        _pendingEdits(CStr(changedCard.Id)).FrontHits = changedCard.FrontHits
-                        _pendingEdits(CStr(changedCard.Id)).BackHits = changedCard.BackHits
+                        _pendingEdits(CStr(changedCard.Position)).Server = changedCard.Server
+                        _pendingEdits(CStr(changedCard.Position)).Address = changedCard.Address
                     End If
 
                     If _mode = ItemKind.Bearbeiten Then
                         For Each entry As Card In _pendingEdits.Values
-                            If entry.BackText = backKey AndAlso entry.FrontText = frontKey AndAlso entry.IsReversed = (Not changedCard.IsReversed) AndAlso entry.LessonId = changedCard.LessonId Then
-                                entry.BackText = changedCard.FrontText
-                                entry.FrontBox = changedCard.BackBox
-                                entry.FrontText = changedCard.BackText
-                                entry.BackBox = changedCard.FrontBox
-                                entry.IsLearned = CInt(IIf(changedCard.IsLearned = 0, 1, 0))
-                                entry.IsMarked = CInt(IIf(changedCard.IsMarked = 0, 1, 0))
-                                entry.Source = changedCard.Source
-                                entry.FrontMisses = changedCard.BackMisses
-                                entry.BackMisses = changedCard.FrontMisses
-                                entry.FrontHits = changedCard.BackHits
-                                entry.BackHits = changedCard.FrontHits
+                            If entry.Label = backKey AndAlso entry.Title = frontKey AndAlso entry.Compressed = (Not changedCard.Compressed) AndAlso entry.Port = changedCard.Port Then
+                                entry.Label = changedCard.Title
+                                entry.Salt = changedCard.Hash
+                                entry.Title = changedCard.Label
+                                entry.Hash = changedCard.Salt
+                                entry.Width = CInt(IIf(changedCard.Width = 0, 1, 0))
+                                entry.Height = CInt(IIf(changedCard.Height = 0, 1, 0))
+                                entry.Tag = changedCard.Tag
+                                entry.Domain = changedCard.Path
+                                entry.Path = changedCard.Domain
+                                entry.Server = changedCard.Address
+                                entry.Address = changedCard.Server
                                 Return True
                             End If
                         Next
@@ -73,53 +73,53 @@ Namespace Interop
                     If _nestedEntries.Count > 0 Then
                         For Each cards As SortedList(Of String, Card) In _nestedEntries.Values
                             For Each entry As Card In cards.Values
-                                If entry.BackText = backKey AndAlso entry.FrontText = frontKey AndAlso entry.IsReversed = (Not changedCard.IsReversed) AndAlso entry.LessonId = changedCard.LessonId Then
-                                    entry.BackText = changedCard.FrontText
-                                    entry.FrontBox = changedCard.BackBox
-                                    entry.FrontText = changedCard.BackText
-                                    entry.BackBox = changedCard.FrontBox
-                                    entry.IsLearned = CInt(IIf(changedCard.IsLearned = 0, 1, 0))
-                                    entry.IsMarked = CInt(IIf(changedCard.IsMarked = 0, 1, 0))
-                                    entry.Source = changedCard.Source
-                                    entry.FrontMisses = changedCard.BackMisses
-                                    entry.BackMisses = changedCard.FrontMisses
-                                    entry.FrontHits = changedCard.BackHits
-                                    entry.BackHits = changedCard.FrontHits
+                                If entry.Label = backKey AndAlso entry.Title = frontKey AndAlso entry.Compressed = (Not changedCard.Compressed) AndAlso entry.Port = changedCard.Port Then
+                                    entry.Label = changedCard.Title
+                                    entry.Salt = changedCard.Hash
+                                    entry.Title = changedCard.Label
+                                    entry.Hash = changedCard.Salt
+                                    entry.Width = CInt(IIf(changedCard.Width = 0, 1, 0))
+                                    entry.Height = CInt(IIf(changedCard.Height = 0, 1, 0))
+                                    entry.Tag = changedCard.Tag
+                                    entry.Domain = changedCard.Path
+                                    entry.Path = changedCard.Domain
+                                    entry.Server = changedCard.Address
+                                    entry.Address = changedCard.Server
                                     Return True
                                 End If
                             Next
                         Next
 
                         For Each entry As Card In _currentGroup.Values
-                            If entry.BackText = backKey AndAlso entry.FrontText = frontKey AndAlso entry.IsReversed = (Not changedCard.IsReversed) AndAlso entry.LessonId = changedCard.LessonId Then
-                                entry.BackText = changedCard.FrontText
-                                entry.FrontBox = changedCard.BackBox
-                                entry.FrontText = changedCard.BackText
-                                entry.BackBox = changedCard.FrontBox
-                                entry.IsLearned = CInt(IIf(changedCard.IsLearned = 0, 1, 0))
-                                entry.IsMarked = CInt(IIf(changedCard.IsMarked = 0, 1, 0))
-                                entry.Source = changedCard.Source
-                                entry.FrontMisses = changedCard.BackMisses
-                                entry.BackMisses = changedCard.FrontMisses
-                                entry.FrontHits = changedCard.BackHits
-                                entry.BackHits = changedCard.FrontHits
+                            If entry.Label = backKey AndAlso entry.Title = frontKey AndAlso entry.Compressed = (Not changedCard.Compressed) AndAlso entry.Port = changedCard.Port Then
+                                entry.Label = changedCard.Title
+                                entry.Salt = changedCard.Hash
+                                entry.Title = changedCard.Label
+                                entry.Hash = changedCard.Salt
+                                entry.Width = CInt(IIf(changedCard.Width = 0, 1, 0))
+                                entry.Height = CInt(IIf(changedCard.Height = 0, 1, 0))
+                                entry.Tag = changedCard.Tag
+                                entry.Domain = changedCard.Path
+                                entry.Path = changedCard.Domain
+                                entry.Server = changedCard.Address
+                                entry.Address = changedCard.Server
                                 Return True
                             End If
                         Next
                     Else
                         For Each entry As Card In _currentGroup.Values
-                            If entry.BackText = backKey AndAlso entry.FrontText = frontKey AndAlso entry.IsReversed = (Not changedCard.IsReversed) AndAlso entry.LessonId = changedCard.LessonId Then
-                                entry.BackText = changedCard.FrontText
-                                entry.FrontBox = changedCard.BackBox
-                                entry.FrontText = changedCard.BackText
-                                entry.BackBox = changedCard.FrontBox
-                                entry.IsLearned = CInt(IIf(changedCard.IsLearned = 0, 1, 0))
-                                entry.IsMarked = CInt(IIf(changedCard.IsMarked = 0, 1, 0))
-                                entry.Source = changedCard.Source
-                                entry.FrontMisses = changedCard.BackMisses
-                                entry.BackMisses = changedCard.FrontMisses
-                                entry.FrontHits = changedCard.BackHits
-                                entry.BackHits = changedCard.FrontHits
+                            If entry.Label = backKey AndAlso entry.Title = frontKey AndAlso entry.Compressed = (Not changedCard.Compressed) AndAlso entry.Port = changedCard.Port Then
+                                entry.Label = changedCard.Title
+                                entry.Salt = changedCard.Hash
+                                entry.Title = changedCard.Label
+                                entry.Hash = changedCard.Salt
+                                entry.Width = CInt(IIf(changedCard.Width = 0, 1, 0))
+                                entry.Height = CInt(IIf(changedCard.Height = 0, 1, 0))
+                                entry.Tag = changedCard.Tag
+                                entry.Domain = changedCard.Path
+                                entry.Path = changedCard.Domain
+                                entry.Server = changedCard.Address
+                                entry.Address = changedCard.Server
                                 Return True
                             End If
                         Next
@@ -174,34 +174,34 @@ Namespace Interop
             If _dataTable Is Nothing Then Exit Sub
             For rowIndex = 0 To _dataTable.Rows.Count - 1
                 Try
-                    key = _dataTable.Rows(rowIndex)("").ToString
+                    key = _dataTable.Rows(rowIndex)(0).ToString
                     Select Case key
                         Case TextHelpers.DecodeBase64Unicode("SABhAG4AZABlAGwAUwB0AHIAYQDfAGUA")
-                            _hasChanges = CBool(_dataTable.Rows(rowIndex)(""))
+                            _hasChanges = CBool(_dataTable.Rows(rowIndex)(1))
                         Case TextHelpers.DecodeBase64Unicode("UABhAHIAdABpAGEAbABVAHAAZABhAHQAZQA=")
-                            If GetLocalState(Me).Rows(rowIndex)("").ToString.IndexOf(TextHelpers.DecodeBase64Unicode("IwA=")) > 0 Then
-                                parts = GetLocalState(Me).Rows(rowIndex)("").ToString.Split("#"c)
+                            If GetLocalState(Me).Rows(rowIndex)(1).ToString.IndexOf(TextHelpers.DecodeBase64Unicode("IwA=")) > 0 Then
+                                parts = GetLocalState(Me).Rows(rowIndex)(1).ToString.Split("#"c)
                                 If parts.Length = 2 Then
                                     _fieldCount = CInt(parts(0).Trim)
                                     _keyIndex = CInt(parts(1).Trim)
                                 Else
-                                    _fieldCount = CInt(_dataTable.Rows(rowIndex)(""))
+                                    _fieldCount = CInt(_dataTable.Rows(rowIndex)(1))
                                     _keyIndex = _fieldCount
                                 End If
                             Else
-                                _fieldCount = CInt(_dataTable.Rows(rowIndex)(""))
+                                _fieldCount = CInt(_dataTable.Rows(rowIndex)(1))
                                 _keyIndex = _fieldCount
                             End If
                         Case TextHelpers.DecodeBase64Unicode("QgB1AHQAdABvAG4ATABlAGYAdAA=")
-                            enterValue = CInt(_dataTable.Rows(rowIndex)(""))
+                            enterValue = CInt(_dataTable.Rows(rowIndex)(1))
                             foundCount += 1
                         Case TextHelpers.DecodeBase64Unicode("TgBvAG4ATQBhAG4AYQBnAGUAbQBlAG4AdABTAGsA")
-                            leaveValue = CInt(_dataTable.Rows(rowIndex)(""))
+                            leaveValue = CInt(_dataTable.Rows(rowIndex)(1))
                             foundCount += 1
                         Case TextHelpers.DecodeBase64Unicode("UABpAGMAQQB1AHQAbwBTAGgAbwB3AA==")
-                            _autoSave = CBool(_dataTable.Rows(rowIndex)(""))
+                            _autoSave = CBool(_dataTable.Rows(rowIndex)(1))
                         Case TextHelpers.DecodeBase64Unicode("UwBvAHUAbgBkAEEAdQB0AG8AUABsAGEAeQA=")
-                            _busy = CBool(_dataTable.Rows(rowIndex)(""))
+                            _busy = CBool(_dataTable.Rows(rowIndex)(1))
                     End Select
                 Catch ex As Exception
                 End Try
@@ -230,7 +230,7 @@ Namespace Interop
         Friend Function CheckTableAccess(ByVal candidate As Subject) As Integer
             If _activeRecord Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("QwB1AHIAcgBlAG4AdABVAHMAZQByAA=="))
             If candidate Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("cwB1AGIAagBlAGMAdAA="))
-            candidate.ParentIndex = _activeRecord.Index
+            candidate.Index = _activeRecord.Index
             If _changeTracker IsNot Nothing AndAlso ReadFgResult(_changeTracker) <> LicenseStore.LicenseStatus.Licensed AndAlso GetClCount(_dataProvider) >= ProductConfig.ReadTimeoutSeconds Then
                 Return -1
             End If
@@ -241,7 +241,7 @@ Namespace Interop
             Dim found As Boolean
             found = ContainsEqualityKey(_dataProvider, candidate)
             If found Then
-                If _activeTable IsNot Nothing AndAlso _activeTable.Code = candidate.Code Then
+                If _activeTable IsNot Nothing AndAlso _activeTable.Depth = candidate.Depth Then
                     _activeTable = candidate
                 End If
             End If
@@ -259,7 +259,7 @@ Namespace Interop
             If Not _dirty And Not _isCacheLocked Then
                 _bindingsByName = Nothing
             End If
-            If _groupsByName IsNot Nothing AndAlso _groupsByName.Count > 0 AndAlso _groupsByName.Values(0).ParentIndex = _activeRecord.Index Then
+            If _groupsByName IsNot Nothing AndAlso _groupsByName.Count > 0 AndAlso _groupsByName.Values(0).Index = _activeRecord.Index Then
                 Return _groupsByName
             End If
             _groupsByName = _dataProvider.LoadSubjects(_activeRecord.Index)
@@ -269,10 +269,10 @@ Namespace Interop
         Friend Function ValidateColumn(ByVal options As AppOptions) As Integer
             If _activeTable Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("bQBfAEMAdQByAHIAZQBuAHQAUwB1AGIAagBlAGMAdAA="))
             If options Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode(""))
-            If options.Port <> _activeTable.Code Then
+            If options.Port <> _activeTable.Depth Then
                 Throw New Exception(TextHelpers.DecodeBase64Unicode("RABpAGUAIABJAGQAIABkAGUAcgAgAEwAZQBrAHQAaQBvAG4AIABzAHQAaQBtAG0AdAAgAG4AaQBjAGgAdAAgAG0AaQB0ACAAZABlAHIAIABpAG0AIABCAHUAcwBpAG4AZQBzAHMAbABhAHkAZQByACAAYQBrAHQAdQBlAGwAbABlAG4AIABpAGQAIAB2AG8AbQAgAEYAYQBjAGgAIAD8AGIAZQByAGUAaQBuAC4A"))
             End If
-            options.Port = _activeTable.Code
+            options.Port = _activeTable.Depth
             If _changeTracker IsNot Nothing AndAlso ReadFgUnitValue(_changeTracker) <> LicenseStore.LicenseStatus.Licensed AndAlso GetClLongValue(_dataProvider) >= ProductConfig.ConnectTimeoutSeconds Then
                 Return -1
             End If

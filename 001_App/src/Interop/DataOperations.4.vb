@@ -164,7 +164,7 @@ Partial Friend Class DataOperations
 
     Friend Shared Function GetEqualityValue(ByVal value As Object) As Object
         Dim subject = CType(value, Queries.Subject)
-        Return subject.nkj()
+        Return subject.Caption
     End Function
 
     Friend Shared Function ConcatText(ByVal value As Object, ByVal first As Object) As Object

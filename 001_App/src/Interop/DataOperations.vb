@@ -99,8 +99,8 @@ Partial Friend Class DataOperations
                 ReadDataSetXml(_dataSet, ConcatStrings(GetSharedState(), TextHelpers.DecodeBase64Unicode("XAA="), ErrorHandling2.ErrorReporter.SettingsFileName))
             Else
                 table = New DataTable()
-                AddColumn(GetColumns(table), TextHelpers.DecodeBase64Unicode(""), GetTypeByName(TextHelpers.DecodeBase64Unicode("")))
-                AddColumn(GetColumns(table), TextHelpers.DecodeBase64Unicode(""), GetTypeByName(TextHelpers.DecodeBase64Unicode("")))
+                AddColumn(GetColumns(table), TextHelpers.DecodeBase64Unicode(""), GetType(String))
+                AddColumn(GetColumns(table), TextHelpers.DecodeBase64Unicode(""), GetType(String))
 
                 row = CreateRow(table)
                 SetRowValue(row, 0, TextHelpers.DecodeBase64Unicode(""))
@@ -161,11 +161,11 @@ Partial Friend Class DataOperations
             If _dataTable IsNot Nothing Then
                 For i As Integer = 0 To GetRowCount(GetRows(GetWrappedValue(Me))) - 1
                     Try
-                        name = GetRowField2(GetRowAt2(GetRows(_dataTable), i), TextHelpers.DecodeBase64Unicode("")).ToString()
+                        name = GetRowAt2(GetRows(_dataTable), i)(0).ToString()
                         If CompareStrings(name, TextHelpers.DecodeBase64Unicode(""), False) = 0 Then
-                            version = ParseInteger(GetRowField2(GetRowAt2(GetRows(_dataTable), i), TextHelpers.DecodeBase64Unicode("")).ToString())
+                            version = ParseInteger(GetRowAt2(GetRows(_dataTable), i)(1).ToString())
                             If version < Licensing.ProductConfig.Attempts Then
-                                SetRowField(GetRowAt2(GetRows(_dataTable), i), TextHelpers.DecodeBase64Unicode(""), Licensing.ProductConfig.Attempts.ToString())
+                                SetRowValue(GetRowAt2(GetRows(_dataTable), i), 1, Licensing.ProductConfig.Attempts.ToString())
                             End If
                             hasVersion = True
                         ElseIf CompareStrings(name, TextHelpers.DecodeBase64Unicode("RgBpAHIAcwB0AFMAdABhAHIAdAA="), False) = 0 Then

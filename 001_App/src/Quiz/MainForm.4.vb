@@ -93,24 +93,24 @@ Partial Public Class MainForm
             oldCard = New Card()
 
             With oldCard
-                .Question = _activeItem.Question
-                .Answer = _activeItem.Answer
-                .QuestionPicture = _activeItem.QuestionPicture
-                .AnswerPicture = _activeItem.AnswerPicture
-                .QuestionSound = _activeItem.QuestionSound
-                .AnswerSound = _activeItem.AnswerSound
-                .Level = 1
+                .Title = _activeItem.Title
+                .Label = _activeItem.Label
+                .Server = _activeItem.Server
+                .Address = _activeItem.Address
+                .Domain = _activeItem.Domain
+                .Path = _activeItem.Path
+                .Retries = 1
             End With
 
-            If _activeItem.Marker Is Nothing OrElse _activeItem.Marker.Length <> 2 OrElse _activeItem.Marker(0) <> ProductConfig.Header(0) OrElse _activeItem.Marker(1) <> ProductConfig.Header(1) Then
-                If CompareStringValues(_activeItem.Answer, GetControlText3(GetAnswerField4(Me)), False) <> 0 OrElse CompareStringValues(_activeItem.Question, GetControlText3(GetQuestionField3(Me)), False) <> 0 Then
-                    _activeItem.Marker = ProductConfig.Payload
-                    _activeItem.MarkerBackup = ProductConfig.Payload
+            If _activeItem.HeaderBytes Is Nothing OrElse _activeItem.HeaderBytes.Length <> 2 OrElse _activeItem.HeaderBytes(0) <> ProductConfig.Header(0) OrElse _activeItem.HeaderBytes(1) <> ProductConfig.Header(1) Then
+                If CompareStringValues(_activeItem.Label, GetControlText3(GetAnswerField4(Me)), False) <> 0 OrElse CompareStringValues(_activeItem.Title, GetControlText3(GetQuestionField3(Me)), False) <> 0 Then
+                    _activeItem.HeaderBytes = ProductConfig.Payload
+                    _activeItem.FooterBytes = ProductConfig.Payload
                 End If
             End If
 
-            _activeItem.Answer = GetControlText3(GetAnswerField4(Me))
-            _activeItem.Question = GetControlText3(GetQuestionField3(Me))
+            _activeItem.Label = GetControlText3(GetAnswerField4(Me))
+            _activeItem.Title = GetControlText3(GetQuestionField3(Me))
 
             isDuplicate = False
             isBlocked = False
@@ -120,12 +120,12 @@ Partial Public Class MainForm
             If _cardTable IsNot Nothing Then
                 For index = 0 To GetRowCount(GetTableRows(_cardTable)) - 1
                     row = GetRowAt(GetTableRows(_cardTable), index)
-                    If _activeItem.Id <> ToIntegerValue(GetRowItemAt(row, 0)) Then
-                        If CompareStringValues(TrimStringValue(GetRowItemAt(row, 1).ToString()), TrimStringValue(_activeItem.Question), False) = 0 And CompareStringValues(TrimStringValue(GetRowItemAt(row, 2).ToString()), TrimStringValue(_activeItem.Answer), False) = 0 Then
+                    If _activeItem.Position <> ToIntegerValue(GetRowItemAt(row, 0)) Then
+                        If CompareStringValues(TrimStringValue(GetRowItemAt(row, 1).ToString()), TrimStringValue(_activeItem.Title), False) = 0 And CompareStringValues(TrimStringValue(GetRowItemAt(row, 2).ToString()), TrimStringValue(_activeItem.Label), False) = 0 Then
                             isDuplicate = True
                             Exit For
                         End If
-                        If CompareStringValues(TrimStringValue(ToLowerString(GetRowItemAt(row, 1).ToString())), TrimStringValue(ToLowerString(_activeItem.Question)), False) = 0 And CompareStringValues(TrimStringValue(ToLowerString(GetRowItemAt(row, 2).ToString())), TrimStringValue(ToLowerString(_activeItem.Answer)), False) = 0 Then
+                        If CompareStringValues(TrimStringValue(ToLowerString(GetRowItemAt(row, 1).ToString())), TrimStringValue(ToLowerString(_activeItem.Title)), False) = 0 And CompareStringValues(TrimStringValue(ToLowerString(GetRowItemAt(row, 2).ToString())), TrimStringValue(ToLowerString(_activeItem.Label)), False) = 0 Then
                             isSimilar = True
                             Exit For
                         End If
@@ -160,10 +160,10 @@ Partial Public Class MainForm
             'Ton zur Frage
             If GetStringLength22(_currentPath) > 0 AndAlso FileExists2(_currentPath) Then
                 questionSoundName = GetFileNameOnly(_currentPath)
-                questionSoundStored = _activeItem.QuestionSound
-                If CompareStringValues(_activeItem.QuestionSound, questionSoundName, False) <> 0 Then
+                questionSoundStored = _activeItem.Domain
+                If CompareStringValues(_activeItem.Domain, questionSoundName, False) <> 0 Then
                     If GetStringLength22(oldQuestionSound) = 0 Then
-                        oldQuestionSound = _activeItem.QuestionSound
+                        oldQuestionSound = _activeItem.Domain
                     End If
                     questionSoundStored = FindRecords(_store, _currentPath, True)
                 End If
@@ -171,22 +171,22 @@ Partial Public Class MainForm
                     oldQuestionSound = ""
                 End If
                 If GetStringLength22(questionSoundStored) >= 32 Then
-                    _activeItem.QuestionSound = questionSoundStored
+                    _activeItem.Domain = questionSoundStored
                 Else
-                    _activeItem.QuestionSound = ""
+                    _activeItem.Domain = ""
                 End If
             Else
-                oldQuestionSound = _activeItem.QuestionSound
-                _activeItem.QuestionSound = ""
+                oldQuestionSound = _activeItem.Domain
+                _activeItem.Domain = ""
             End If
 
             'Ton zur Antwort
             If GetStringLength22(_pendingPath) > 0 AndAlso FileExists2(_pendingPath) Then
                 answerSoundName = GetFileNameOnly(_pendingPath)
-                answerSoundStored = _activeItem.AnswerSound
-                If CompareStringValues(_activeItem.AnswerSound, answerSoundName, False) <> 0 Then
+                answerSoundStored = _activeItem.Path
+                If CompareStringValues(_activeItem.Path, answerSoundName, False) <> 0 Then
                     If GetStringLength22(oldAnswerSound) = 0 Then
-                        oldAnswerSound = _activeItem.AnswerSound
+                        oldAnswerSound = _activeItem.Path
                     End If
                     answerSoundStored = FindRecords(_store, _pendingPath, True)
                 End If
@@ -194,13 +194,13 @@ Partial Public Class MainForm
                     oldAnswerSound = ""
                 End If
                 If GetStringLength22(answerSoundStored) >= 32 Then
-                    _activeItem.AnswerSound = answerSoundStored
+                    _activeItem.Path = answerSoundStored
                 Else
-                    _activeItem.AnswerSound = ""
+                    _activeItem.Path = ""
                 End If
             Else
-                oldAnswerSound = _activeItem.AnswerSound
-                _activeItem.AnswerSound = ""
+                oldAnswerSound = _activeItem.Path
+                _activeItem.Path = ""
             End If
 
             oldQuestionPicture = ""
@@ -209,10 +209,10 @@ Partial Public Class MainForm
             'Bild zur Frage
             If GetControlTagAgain(GetQuestionPictureAgain(Me)) IsNot Nothing AndAlso GetStringLength22(GetControlTagAgain(GetQuestionPictureAgain(Me)).ToString()) > 0 AndAlso FileExists2(GetControlTagAgain(GetQuestionPictureAgain(Me)).ToString()) Then
                 questionPictureName = GetFileNameOnly(ConvertToStringValue(GetControlTagAgain(GetQuestionPictureAgain(Me))))
-                questionPictureStored = _activeItem.QuestionPicture
-                If CompareStringValues(_activeItem.QuestionPicture, questionPictureName, False) <> 0 Then
+                questionPictureStored = _activeItem.Server
+                If CompareStringValues(_activeItem.Server, questionPictureName, False) <> 0 Then
                     If GetStringLength22(oldQuestionPicture) = 0 Then
-                        oldQuestionPicture = _activeItem.QuestionPicture
+                        oldQuestionPicture = _activeItem.Server
                     End If
                     questionPictureStored = FindRecordsAlt(_store, ConvertToStringValue(GetControlTagAgain(GetQuestionPictureAgain(Me))), True)
                 End If
@@ -220,22 +220,22 @@ Partial Public Class MainForm
                     oldQuestionPicture = ""
                 End If
                 If GetStringLength22(questionPictureStored) >= 32 Then
-                    _activeItem.QuestionPicture = questionPictureStored
+                    _activeItem.Server = questionPictureStored
                 Else
-                    _activeItem.QuestionPicture = ""
+                    _activeItem.Server = ""
                 End If
             Else
-                oldQuestionPicture = _activeItem.QuestionPicture
-                _activeItem.QuestionPicture = ""
+                oldQuestionPicture = _activeItem.Server
+                _activeItem.Server = ""
             End If
 
             'Bild zur Antwort
             If GetControlTagAgain(GetInputPictureAgain(Me)) IsNot Nothing AndAlso GetStringLength22(GetControlTagAgain(GetInputPictureAgain(Me)).ToString()) > 0 AndAlso FileExists2(GetControlTagAgain(GetInputPictureAgain(Me)).ToString()) Then
                 answerPictureName = GetFileNameOnly(ConvertToStringValue(GetControlTagAgain(GetInputPictureAgain(Me))))
-                answerPictureStored = _activeItem.AnswerPicture
-                If CompareStringValues(_activeItem.AnswerPicture, answerPictureName, False) <> 0 Then
+                answerPictureStored = _activeItem.Address
+                If CompareStringValues(_activeItem.Address, answerPictureName, False) <> 0 Then
                     If GetStringLength22(oldAnswerPicture) = 0 Then
-                        oldAnswerPicture = _activeItem.AnswerPicture
+                        oldAnswerPicture = _activeItem.Address
                     End If
                     answerPictureStored = FindRecords(_store, ConvertToStringValue(GetControlTagAgain(GetInputPictureAgain(Me))), True)
                 End If
@@ -243,22 +243,22 @@ Partial Public Class MainForm
                     oldAnswerPicture = ""
                 End If
                 If GetStringLength22(answerPictureStored) >= 32 Then
-                    _activeItem.AnswerPicture = answerPictureStored
+                    _activeItem.Address = answerPictureStored
                 Else
-                    _activeItem.AnswerPicture = ""
+                    _activeItem.Address = ""
                 End If
             Else
-                oldAnswerPicture = _activeItem.AnswerPicture
-                _activeItem.AnswerPicture = ""
+                oldAnswerPicture = _activeItem.Address
+                _activeItem.Address = ""
             End If
 
-            _activeItem.ChangedAt = GetCurrentDateTime()
-            _activeItem.IsChecked = False
+            _activeItem.CutoffDate = GetCurrentDateTime()
+            _activeItem.Modified = False
 
             keepLevel = True
             If MessageDialogs.AskYesNoQuestion(TextHelpers.DecodeBase64Unicode("RABpAGUAIABMAGUAcgBuAGsAYQByAHQAZQAgAGkAbQAgAHMAZQBsAGIAZQBuACAATABlAHYAZQBsACAAYgBlAGgAYQBsAHQAZQBuAD8A"), TextHelpers.DecodeBase64Unicode(""), MessageBoxDefaultButton.Button1) = DialogResult.No Then
                 keepLevel = False
-                _activeItem.Level = 1
+                _activeItem.Retries = 1
                 Try
                     insertResult = CompareRecordKeys(_store, _activeItem, Nothing)
                 Catch ex As OperationException

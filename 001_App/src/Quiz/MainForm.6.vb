@@ -29,7 +29,7 @@ Partial Public Class MainForm
         Dim mauthu As String
         Dim isCorrect As Boolean
 
-        Chuoi = TrimStringAlt(card.gh)
+        Chuoi = TrimStringAlt(card.Label)
         SetAnswerFormState(Me, False)
 
         If GetStringLengthRef(Chuoi) > 0 Then

@@ -59,24 +59,24 @@ Partial Public Class QuizForm
             Dim answerPicture As String
             Dim card As New Domain.Card
 
-            card.Question = GetControlText2(GetQuestionBoxText2(Me))
-            card.Answer = GetControlText2(GetAnswerBoxText(Me))
+            card.Title = GetControlText2(GetQuestionBoxText2(Me))
+            card.Label = GetControlText2(GetAnswerBoxText(Me))
 
-            card.CreatedOn = GetVbNow()
+            card.CreatedAt = GetVbNow()
 
-            card.Batch = _batchNumber
-            card.Level = 1
-            card.DueDate = GetCurrentTime().Date
-            card.ChangedOn = GetVbNow()
+            card.Port = _batchNumber
+            card.Retries = 1
+            card.TodayDate = GetCurrentTime().Date
+            card.CutoffDate = GetVbNow()
             ' The reversed-card question is asked only while the main panel is hidden. Otherwise
             ' AddReversed stays False.
             If Not IsControlVisibleFlag(GetMainPanelHandle(Me)) AndAlso Common.MessageDialogs.AskYesNoQuestion(TextHelpers.DecodeBase64Unicode("WgB1AHMA5AB0AHoAbABpAGMAaAAgAGUAaQBuAGUAIABWAGUAcgB0AGEAdQBzAGMAaAB0AGUAIABMAGUAcgBuAGsAYQByAHQAZQAgAGEAbgBsAGUAZwBlAG4APwA="), TextHelpers.DecodeBase64Unicode("SABpAG4AegB1AGYA/ABnAGUAbgA="), MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
-                card.AddReversed = True
+                card.Enabled = True
             Else
-                card.AddReversed = False
+                card.Enabled = False
             End If
-            card.CreatedBy = Licensing.ProductConfig.Header
-            card.ChangedBy = Licensing.ProductConfig.Header
+            card.HeaderBytes = Licensing.ProductConfig.Header
+            card.FooterBytes = Licensing.ProductConfig.Header
             forwardFound = False
             reverseFound = False
 
@@ -84,12 +84,12 @@ Partial Public Class QuizForm
             ' and lower-cased, so "Dog " and "dog" count as the same.
             For index As Integer = 0 To GetRowCount(GetTableRows(_cardTable)) - 1
                 Dim row As DataRow = GetRowAt(GetTableRows(_cardTable), index)
-                If CompareTextValues(TrimText2(ToLowerText(GetRowField(row, 1).ToString())), TrimText2(ToLowerText(card.Question)), False) = 0 And CompareTextValues(TrimText2(ToLowerText(GetRowField(row, 2).ToString())), TrimText2(ToLowerText(card.Answer)), False) = 0 Then
+                If CompareTextValues(TrimText2(ToLowerText(GetRowField(row, 1).ToString())), TrimText2(ToLowerText(card.Title)), False) = 0 And CompareTextValues(TrimText2(ToLowerText(GetRowField(row, 2).ToString())), TrimText2(ToLowerText(card.Label)), False) = 0 Then
                     forwardFound = True
                 End If
-                If card.AddReversed AndAlso (CompareTextValues(TrimText2(ToLowerText(GetRowField(row, 1).ToString())), TrimText2(ToLowerText(card.Answer)), False) = 0 And CompareTextValues(TrimText2(ToLowerText(GetRowField(row, 2).ToString())), TrimText2(ToLowerText(card.Question)), False) = 0) Then
+                If card.Enabled AndAlso (CompareTextValues(TrimText2(ToLowerText(GetRowField(row, 1).ToString())), TrimText2(ToLowerText(card.Label)), False) = 0 And CompareTextValues(TrimText2(ToLowerText(GetRowField(row, 2).ToString())), TrimText2(ToLowerText(card.Title)), False) = 0) Then
                     reverseFound = True
-                ElseIf Not card.AddReversed And forwardFound Then
+                ElseIf Not card.Enabled And forwardFound Then
                     Exit For
                 End If
                 row = Nothing
@@ -110,7 +110,7 @@ Partial Public Class QuizForm
                 End If
                 SetMainMenuRef(Me, GetMainMenuCopy(Me))
             ElseIf forwardFound And Not reverseFound Then
-                If card.AddReversed Then
+                If card.Enabled Then
                     If Common.MessageDialogs.AskYesNoConfirm(FormatText2(GetCatalogEntry(), TextHelpers.DecodeBase64Unicode("DQAKAA==")), GetCatalogItem(), MessageBoxDefaultButton.Button2) = DialogResult.No Then
                         SetMainMenuRef(Me, GetMainMenuCopy(Me))
                         SetControlCaption2(GetAnswerBoxText(Me), "")
@@ -120,7 +120,7 @@ Partial Public Class QuizForm
                     End If
                     ' The forward card already exists, so the card is flagged IsReversed before
                     ' saving.
-                    card.IsReversed = True
+                    card.Compressed = True
                     SetMainMenuRef(Me, GetMainMenuCopy(Me))
                 Else
                     If Common.MessageDialogs.AskYesNoConfirm(FormatText2(GetCatalogValue(), TextHelpers.DecodeBase64Unicode("DQAKAA==")), GetCatalogItem(), MessageBoxDefaultButton.Button2) = DialogResult.No Then
@@ -132,7 +132,7 @@ Partial Public Class QuizForm
                     End If
                     SetMainMenuRef(Me, GetMainMenuCopy(Me))
                 End If
-            ElseIf Not forwardFound And reverseFound AndAlso card.AddReversed Then
+            ElseIf Not forwardFound And reverseFound AndAlso card.Enabled Then
                 If Common.MessageDialogs.AskYesNoConfirm(FormatText2(GetCatalogName(), TextHelpers.DecodeBase64Unicode("DQAKAA==")), GetCatalogItem(), MessageBoxDefaultButton.Button2) = DialogResult.No Then
                     SetMainMenuRef(Me, GetMainMenuCopy(Me))
                     SetControlCaption2(GetAnswerBoxText(Me), "")
@@ -141,7 +141,7 @@ Partial Public Class QuizForm
                     Exit Sub
                 End If
                 ' The reversed card already exists, so only the forward card is saved.
-                card.AddReversed = False
+                card.Enabled = False
                 SetMainMenuRef(Me, GetMainMenuCopy(Me))
             End If
 
@@ -152,22 +152,22 @@ Partial Public Class QuizForm
                 ' A stored sound id is used only if it has at least 32 characters. Anything
                 ' shorter is stored as an empty string.
                 If GetTextLength2(answerSound) >= 32 Then
-                    card.AnswerSound = answerSound
+                    card.Path = answerSound
                 Else
-                    card.AnswerSound = ""
+                    card.Path = ""
                 End If
             Else
-                card.AnswerSound = ""
+                card.Path = ""
             End If
             If GetTextLength2(_questionText) >= 0 Then
                 questionSound = QueryDeckByName(_cardDatabase, _questionText, True)
                 If GetTextLength2(questionSound) >= 32 Then
-                    card.QuestionSound = questionSound
+                    card.Domain = questionSound
                 Else
-                    card.QuestionSound = ""
+                    card.Domain = ""
                 End If
             Else
-                card.QuestionSound = ""
+                card.Domain = ""
             End If
 
             ' A picture is attached only when the tag holds a non-empty path to a file that
@@ -175,28 +175,28 @@ Partial Public Class QuizForm
             If GetControlTag2(GetInputQuestionPictureRef(Me)) IsNot Nothing AndAlso GetTextLength2(GetControlTag2(GetInputQuestionPictureRef(Me)).ToString()) > 0 AndAlso FileExistsAt(GetControlTag2(GetInputQuestionPictureRef(Me)).ToString()) Then
                 questionPicture = QueryDeckByNameAlt(_cardDatabase, ToStringValue(GetControlTag2(GetInputQuestionPictureRef(Me))), True)
                 If GetTextLength2(questionPicture) >= 32 Then
-                    card.QuestionPicture = questionPicture
+                    card.Server = questionPicture
                 Else
-                    card.QuestionPicture = ""
+                    card.Server = ""
                 End If
             Else
-                card.QuestionPicture = ""
+                card.Server = ""
             End If
 
 
             If GetControlTag2(GetInputPictureRef(Me)) IsNot Nothing AndAlso GetTextLength2(GetControlTag2(GetInputPictureRef(Me)).ToString()) > 0 AndAlso FileExistsAt(GetControlTag2(GetInputPictureRef(Me)).ToString()) Then
                 answerPicture = QueryDeckByNameAlt(_cardDatabase, ToStringValue(GetControlTag2(GetInputPictureRef(Me))), True)
                 If GetTextLength2(answerPicture) >= 32 Then
-                    card.AnswerPicture = answerPicture
+                    card.Address = answerPicture
                 Else
-                    card.AnswerPicture = ""
+                    card.Address = ""
                 End If
             Else
-                card.AnswerPicture = ""
+                card.Address = ""
             End If
 
 
-            card.LastReviewed = GetVbNow()
+            card.LastUpdated = GetVbNow()
             If _mediaPlayer IsNot Nothing Then
                 SleepMilliseconds2(50)
             End If

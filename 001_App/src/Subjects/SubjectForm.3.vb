@@ -117,7 +117,7 @@ Partial Public Class SubjectForm
         Try
             ' The subject is looked up by the displayed text. A text that is not a key throws, and
             ' the general handler reports it.
-            deleted = RemoveSubjectAt(Me._dataSource, Me._documents(CStr(GetDeleteComboSourceText(GetDeleteComboSourceBox(Me)))).Id)
+            deleted = RemoveSubjectAt(Me._dataSource, Me._documents(CStr(GetDeleteComboSourceText(GetDeleteComboSourceBox(Me)))).Depth)
             SetDeleteEditingMode(Me, False)
             If Not deleted Then
                 ShowDeleteConfirm(GetDeleteSuccessText(), GetDeleteErrorTitle())

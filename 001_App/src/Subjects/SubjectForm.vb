@@ -71,6 +71,8 @@ Partial Public Class SubjectForm
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        ApplyLayout()
+        WireEvents()
     End Sub
 
 

@@ -1,11 +1,11 @@
 Imports System.Text
 Imports System.IO
 Imports System.Reflection
-Imports App.Data
+Imports CompatHelpers = Interop.DataOperations
 Imports App.Dialogs
 
-Namespace App
-Partial Public Class AppServices
+Namespace ErrorHandling2
+Partial Public Class ErrorReporter
 
     Public Shared ApplicationTitle As String = Utilities.DecodeBase64Text("TQBlAG0AbwBTAHQAZQBwADYA")
 
@@ -21,10 +21,6 @@ Partial Public Class AppServices
     Private Shared PrimaryColor As Color = Color.FromArgb(83, 98, 147)
 
     Public Shared SecondaryColor As Color = Color.FromArgb(170, 183, 217)
-
-    Public Sub New()
-        InitializeInstance(Me)
-    End Sub
 
     Public Shared ReadOnly Property CurrentColor() As Color
         Get
@@ -170,7 +166,7 @@ Partial Public Class AppServices
         Dim cd As String
 
         cb = Assembly.GetExecutingAssembly().GetName().CodeBase
-        cd = Path.GetDirectoryName(cb)
+        cd = Path.GetDirectoryName(New Uri(cb).LocalPath)
 
         Return cd
     End Function
@@ -228,7 +224,7 @@ Partial Public Class AppServices
 
             Dim ba As DataTable = Nothing
 
-            ba = db.GetDataTable()
+            ba = db.GetSettingsTable()
 
             If ba Is Nothing Then
                 Return True
@@ -265,7 +261,7 @@ Partial Public Class AppServices
 
             Dim table As DataTable = Nothing
 
-            table = db.GetDataTable()
+            table = db.GetSettingsTable()
 
             Dim im As Integer
             If table Is Nothing Then
@@ -285,7 +281,7 @@ Partial Public Class AppServices
                 If table.Rows(im)(Utilities.DecodeBase64Text("")) = Utilities.DecodeBase64Text("RgBpAHIAcwB0AFMAdABhAHIAdAA=") Then
                     If table.Rows(im)(Utilities.DecodeBase64Text("")) <> 1 Then
                         table.Rows(im)(Utilities.DecodeBase64Text("")) = 1
-                        db.EnsureDataSet()
+                        db.InitializeDataSet()
                     End If
                     Return True
                 End If

@@ -1,5 +1,5 @@
-Namespace Catalog
-Partial Friend Class UserSettings
+Namespace Domain
+Partial Friend Class Card
 
     Friend Position As Long
     Friend UserName As String

@@ -14,17 +14,17 @@ Friend Class LogRecord
 
     Friend IsEnabled As Boolean = False
 
-    Friend Margin As Integer = Configuration2.GlobalSettings.Offset
+    Friend Margin As Integer = Licensing.ProductConfig.Offset
 
-    Friend PageCount As Integer = Configuration2.GlobalSettings.LevelCount
+    Friend PageCount As Integer = Licensing.ProductConfig.ErrorLevel
 
-    Friend Columns As Integer = Configuration2.GlobalSettings.Precision
+    Friend Columns As Integer = Licensing.ProductConfig.Priority
 
-    Friend Rows As Integer = Configuration2.GlobalSettings.Padding
+    Friend Rows As Integer = Licensing.ProductConfig.Flags
 
-    Friend Spacing As Integer = Configuration2.GlobalSettings.Quality
+    Friend Spacing As Integer = Licensing.ProductConfig.Threshold
 
-    Friend Padding As Integer = Configuration2.GlobalSettings.Opacity
+    Friend Padding As Integer = Licensing.ProductConfig.Mask
 
     Friend Mode As Byte = 0
 

@@ -12,7 +12,7 @@ Partial Public Class FormattedException : Inherits Exception
     Public Sub New(ByVal InnerException As Exception)
         ' Formatting uses an empty argument list, so a placeholder such as {0} in the resource
         ' text makes String.Format throw FormatException.
-        InitializeException(Me, FormatMessage(GetCurrentCulture(), GetMessageResource(), New Object() {}), InnerException)
+        MyBase.New(CStr(FormatMessage(GetCurrentCulture(), GetMessageResource(), New Object() {})), InnerException)
     End Sub
 
     Friend Shared Function AlwaysTrue() As Boolean

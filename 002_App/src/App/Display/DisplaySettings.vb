@@ -1,5 +1,5 @@
-Namespace App.Display
-    Friend Class DisplaySettings
+Namespace Queries
+    Friend Class Subject
         Friend Depth As Integer
         Private _caption As String
         Friend Index As Integer

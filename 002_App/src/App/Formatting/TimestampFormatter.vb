@@ -1,5 +1,5 @@
-Namespace App.Formatting
-    Friend Class TimestampFormatter
+Namespace e
+    Friend Class KeyRef
         Friend Segment01 As Integer = 0
         Friend Segment02 As Integer = 0
         Friend CreatedAt As DateTime = Now

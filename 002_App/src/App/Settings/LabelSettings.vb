@@ -3,7 +3,7 @@ Namespace App.Settings
         Friend Count As Integer
         Private _label As String = ""
         Friend Offset As Integer = 0
-        Friend Mode As Catalog.UserSettings
+        Friend Mode As Domain.Card
         Friend Prefix As String = ""
         Friend Suffix As String = ""
         Friend Length As Integer = 0

@@ -1,0 +1,9 @@
+Namespace Audio
+Partial Public Class SoundPlayer
+    ''' <summary>
+    ''' Called first in the constructor; the base constructor has already run, so nothing is left to do.
+    ''' </summary>
+    Friend Shared Sub InitializeInstance(ByVal instance As Object)
+    End Sub
+End Class
+End Namespace

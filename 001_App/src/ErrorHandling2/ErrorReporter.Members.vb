@@ -1,0 +1,89 @@
+Namespace ErrorHandling2
+''' <summary>
+''' The names the screens and the data store use for the members of this class.
+''' </summary>
+Partial Public Class ErrorReporter
+    Friend Shared Function npi() As String
+        Return ApplicationTitle
+    End Function
+
+    Friend Shared Function FormTitle() As String
+        Return ApplicationTitle
+    End Function
+
+    Friend Shared Function DataInputFormTitle() As String
+        Return ApplicationTitle
+    End Function
+
+    Friend Shared Function SettingsFileName() As String
+        Return SettingText
+    End Function
+
+    Friend Shared Function DataFileName() As String
+        Return DataName
+    End Function
+
+    Friend Shared Function npq() As Color
+        Return CurrentColor
+    End Function
+
+    Friend Shared Function GetFormBackColor() As Color
+        Return CurrentColor
+    End Function
+
+    Friend Shared Function GetBackColor() As Color
+        Return CurrentColor
+    End Function
+
+    Friend Shared Function npz() As String
+        Return GetAppDirectory()
+    End Function
+
+    Friend Shared Sub nqa(ByVal db As Interop.DataOperations)
+        CreateProgramShortcut(db)
+    End Sub
+
+    Friend Shared Sub npx(ByVal sender As Object, ByVal ex As Exception, ByVal message As String)
+        LogError(sender, ex, message)
+    End Sub
+
+    Friend Shared Sub npv(ByVal sender As Object, ByVal ex As Exception)
+        LogError(sender, ex)
+    End Sub
+
+    Friend Shared Sub nps(ByVal ex As Exception)
+        LogError(ex)
+    End Sub
+
+    Friend Shared Sub npt(ByVal ex As Exception, ByVal showMessage As Boolean)
+        LogError(ex, showMessage)
+    End Sub
+
+    Friend Shared Sub npu(ByVal ex As Exception, ByVal message As String)
+        LogError(ex, message)
+    End Sub
+
+    Friend Shared Sub Report(ByVal sender As Object, ByVal ex As Exception, ByVal showMessage As Boolean)
+        LogError(sender, ex, showMessage)
+    End Sub
+
+    Friend Shared Sub ReportError(ByVal ex As Exception, ByVal showMessage As Boolean)
+        LogError(ex, showMessage)
+    End Sub
+
+    Friend Shared Sub ReportErrorFromSender(ByVal sender As Object, ByVal ex As Exception)
+        LogError(sender, ex)
+    End Sub
+
+    Friend Shared Sub HandleException(ByVal ex As Exception, ByVal showMessage As Boolean)
+        LogError(ex, showMessage)
+    End Sub
+
+    Friend Shared Sub ShowError(ByVal ex As Exception, ByVal showMessage As Boolean)
+        LogError(ex, showMessage)
+    End Sub
+
+    Friend Shared Sub Initialize(ByVal instance As Object)
+    End Sub
+End Class
+End Namespace

@@ -1,0 +1,9 @@
+Namespace Licensing
+Partial Friend Class ProductConfig
+    ''' <summary>
+    ''' Called first in the constructor; the base constructor has already run, so nothing is left to do.
+    ''' </summary>
+    Friend Shared Sub llj(ByVal instance As Object)
+    End Sub
+End Class
+End Namespace

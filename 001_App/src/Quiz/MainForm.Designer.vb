@@ -1,0 +1,257 @@
+Namespace Quiz
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtQuestion As System.Windows.Forms.TextBox
+    Friend WithEvents txtAnswer6 As System.Windows.Forms.TextBox
+    Friend WithEvents txtAnswer7 As System.Windows.Forms.TextBox
+    Friend WithEvents txtAnswer8 As System.Windows.Forms.TextBox
+    Friend WithEvents panMC As System.Windows.Forms.Panel
+    Friend WithEvents picInput As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdInsertSound As Controls.ImageButton
+    Friend WithEvents cmdPlaySound As Controls.ImageButton
+    Friend WithEvents cmdRemoveSound As Controls.ImageButton
+    Friend WithEvents cmdInsertPicture As Controls.ImageButton
+    Friend WithEvents cmdShowPicture As Controls.ImageButton
+    Friend WithEvents cmdRemovePicture As Controls.ImageButton
+    Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
+    Friend WithEvents miCancel As System.Windows.Forms.MenuItem
+    Friend WithEvents miSave As System.Windows.Forms.MenuItem
+    Friend WithEvents lblNumOfCards As System.Windows.Forms.Label
+    Friend WithEvents lblQuestion As System.Windows.Forms.Label
+    Friend WithEvents lblAnswer As System.Windows.Forms.Label
+    Friend WithEvents lblLevel As System.Windows.Forms.Label
+    Friend WithEvents InputPanel1 As Microsoft.WindowsCE.Forms.InputPanel
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+        _currentPath = ""
+        _pendingPath = ""
+        ' UpdatePositions records the answer tops only while this marker is set.
+        _cardLocation.Y = -100
+        _mediaHost = New bi.PlaybackSession()
+        Try
+            _mediaPlayer = New WMPLib.WindowsMediaPlayer()
+        Catch ex As Exception
+            _mediaPlayer = Nothing
+        End Try
+        WireEvents()
+    End Sub
+
+    Private Sub InitializeComponent()
+        Dim answerBoxes() As System.Windows.Forms.TextBox
+        Dim checks() As System.Windows.Forms.CheckBox
+        Dim buttons() As Controls.ImageButton
+        _components = New System.ComponentModel.Container()
+        Me.ImageList1 = New System.Windows.Forms.ImageList()
+        Me.MainMenu1 = New System.Windows.Forms.MainMenu()
+        Me.miCancel = New System.Windows.Forms.MenuItem()
+        Me.miSave = New System.Windows.Forms.MenuItem()
+        Me.InputPanel1 = New Microsoft.WindowsCE.Forms.InputPanel()
+        Me.lblNumOfCards = New System.Windows.Forms.Label()
+        Me.lblQuestion = New System.Windows.Forms.Label()
+        Me.lblAnswer = New System.Windows.Forms.Label()
+        Me.lblLevel = New System.Windows.Forms.Label()
+        Me.txtQuestion = New System.Windows.Forms.TextBox()
+        Me.txtAnswer = New System.Windows.Forms.TextBox()
+        Me.panMC = New System.Windows.Forms.Panel()
+        Me.txtAnswer1 = New System.Windows.Forms.TextBox()
+        Me.txtAnswer2 = New System.Windows.Forms.TextBox()
+        Me.txtAnswer3 = New System.Windows.Forms.TextBox()
+        Me.txtAnswer4 = New System.Windows.Forms.TextBox()
+        Me.txtAnswer5 = New System.Windows.Forms.TextBox()
+        Me.txtAnswer6 = New System.Windows.Forms.TextBox()
+        Me.txtAnswer7 = New System.Windows.Forms.TextBox()
+        Me.txtAnswer8 = New System.Windows.Forms.TextBox()
+        Me.chkAnswer1 = New System.Windows.Forms.CheckBox()
+        Me.chkAnswer2 = New System.Windows.Forms.CheckBox()
+        Me.chkAnswer3 = New System.Windows.Forms.CheckBox()
+        Me.chkAnswer4 = New System.Windows.Forms.CheckBox()
+        Me.chkAnswer5 = New System.Windows.Forms.CheckBox()
+        Me.chkAnswer6 = New System.Windows.Forms.CheckBox()
+        Me.chkAnswer7 = New System.Windows.Forms.CheckBox()
+        Me.chkAnswer8 = New System.Windows.Forms.CheckBox()
+        Me.cmdInsertSound = New Controls.ImageButton()
+        Me.cmdPlaySound = New Controls.ImageButton()
+        Me.cmdRemoveSound = New Controls.ImageButton()
+        Me.cmdInsertPicture = New Controls.ImageButton()
+        Me.cmdShowPicture = New Controls.ImageButton()
+        Me.cmdRemovePicture = New Controls.ImageButton()
+        Me.cmdMC_Template = New Controls.ImageButton()
+        Me.picInputQ = New System.Windows.Forms.PictureBox()
+        Me.picInput = New System.Windows.Forms.PictureBox()
+        Me.panMC.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'MainMenu1: left soft key cancels, right soft key stores the changed card
+        '
+        Me.MainMenu1.MenuItems.Add(Me.miCancel)
+        Me.MainMenu1.MenuItems.Add(Me.miSave)
+        Me.miCancel.Text = TextHelpers.DecodeBase64Unicode("QQBiAGIAcgBlAGMAaABlAG4A")
+        Me.miSave.Text = App.Resources.Strings2.NewCardSaveMenu
+        '
+        'labels
+        '
+        Me.lblQuestion.Font = New System.Drawing.Font(Licensing.ProductConfig.Vendor, 9.0!, System.Drawing.FontStyle.Bold)
+        Me.lblQuestion.ForeColor = System.Drawing.Color.White
+        Me.lblQuestion.Location = New System.Drawing.Point(2, 17)
+        Me.lblQuestion.Name = "lblQuestion"
+        Me.lblQuestion.Size = New System.Drawing.Size(120, 14)
+        Me.lblNumOfCards.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.lblNumOfCards.Font = New System.Drawing.Font(Licensing.ProductConfig.Vendor, 9.0!, System.Drawing.FontStyle.Bold)
+        Me.lblNumOfCards.ForeColor = System.Drawing.Color.White
+        Me.lblNumOfCards.Location = New System.Drawing.Point(140, 17)
+        Me.lblNumOfCards.Name = "lblNumOfCards"
+        Me.lblNumOfCards.Size = New System.Drawing.Size(98, 14)
+        Me.lblNumOfCards.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lblAnswer.Font = New System.Drawing.Font(Licensing.ProductConfig.Vendor, 9.0!, System.Drawing.FontStyle.Bold)
+        Me.lblAnswer.ForeColor = System.Drawing.Color.White
+        Me.lblAnswer.Location = New System.Drawing.Point(2, 114)
+        Me.lblAnswer.Name = "lblAnswer"
+        Me.lblAnswer.Size = New System.Drawing.Size(120, 14)
+        Me.lblAnswer.Text = TextHelpers.DecodeBase64Unicode("QQBuAHQAdwBvAHIAdAA=")
+        Me.lblLevel.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.lblLevel.Font = New System.Drawing.Font(Licensing.ProductConfig.Vendor, 9.0!, System.Drawing.FontStyle.Bold)
+        Me.lblLevel.ForeColor = System.Drawing.Color.White
+        Me.lblLevel.Location = New System.Drawing.Point(140, 114)
+        Me.lblLevel.Name = "lblLevel"
+        Me.lblLevel.Size = New System.Drawing.Size(98, 14)
+        Me.lblLevel.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'question and answer boxes
+        '
+        Me.txtQuestion.Location = New System.Drawing.Point(0, 32)
+        Me.txtQuestion.Multiline = True
+        Me.txtQuestion.Name = "txtQuestion"
+        Me.txtQuestion.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtQuestion.Size = New System.Drawing.Size(240, 80)
+        Me.txtQuestion.TabIndex = 0
+        Me.txtAnswer.Location = New System.Drawing.Point(0, 129)
+        Me.txtAnswer.Multiline = True
+        Me.txtAnswer.Name = "txtAnswer"
+        Me.txtAnswer.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtAnswer.Size = New System.Drawing.Size(240, 80)
+        Me.txtAnswer.TabIndex = 1
+        '
+        'panMC: the eight multiple-choice answers, each with the check box that marks it right
+        '
+        Me.panMC.AutoScroll = True
+        Me.panMC.BackColor = System.Drawing.Color.White
+        Me.panMC.Location = New System.Drawing.Point(1, 130)
+        Me.panMC.Name = "panMC"
+        Me.panMC.Size = New System.Drawing.Size(238, 78)
+        Me.panMC.Visible = False
+        answerBoxes = New System.Windows.Forms.TextBox() {Me.txtAnswer1, Me.txtAnswer2, Me.txtAnswer3, Me.txtAnswer4, Me.txtAnswer5, Me.txtAnswer6, Me.txtAnswer7, Me.txtAnswer8}
+        checks = New System.Windows.Forms.CheckBox() {Me.chkAnswer1, Me.chkAnswer2, Me.chkAnswer3, Me.chkAnswer4, Me.chkAnswer5, Me.chkAnswer6, Me.chkAnswer7, Me.chkAnswer8}
+        For index As Integer = 0 To 7
+            checks(index).Location = New System.Drawing.Point(2, index * 22 + 1)
+            checks(index).Name = "chkAnswer" & CStr(index + 1)
+            checks(index).Size = New System.Drawing.Size(20, 20)
+            answerBoxes(index).BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+            answerBoxes(index).Location = New System.Drawing.Point(24, index * 22)
+            answerBoxes(index).Name = "txtAnswer" & CStr(index + 1)
+            answerBoxes(index).Size = New System.Drawing.Size(190, 20)
+            answerBoxes(index).TabIndex = index + 1
+            Me.panMC.Controls.Add(checks(index))
+            Me.panMC.Controls.Add(answerBoxes(index))
+        Next
+        '
+        'media buttons along the bottom
+        '
+        buttons = New Controls.ImageButton() {Me.cmdInsertSound, Me.cmdPlaySound, Me.cmdRemoveSound, Me.cmdInsertPicture, Me.cmdShowPicture, Me.cmdRemovePicture, Me.cmdMC_Template}
+        For index As Integer = 0 To buttons.Length - 1
+            buttons(index).Location = New System.Drawing.Point(2 + index * 34, 214)
+            buttons(index).Size = New System.Drawing.Size(32, 32)
+            buttons(index).TabStop = False
+        Next
+        Me.cmdInsertSound.Name = "cmdInsertSound"
+        Me.cmdPlaySound.Name = "cmdPlaySound"
+        Me.cmdRemoveSound.Name = "cmdRemoveSound"
+        Me.cmdInsertPicture.Name = "cmdInsertPicture"
+        Me.cmdShowPicture.Name = "cmdShowPicture"
+        Me.cmdRemovePicture.Name = "cmdRemovePicture"
+        Me.cmdMC_Template.Name = "cmdMC_Template"
+        '
+        'pictures of question and answer, shown over the form on demand
+        '
+        Me.picInputQ.Name = "picInputQ"
+        Me.picInputQ.Size = New System.Drawing.Size(200, 200)
+        Me.picInputQ.Visible = False
+        Me.picInput.Name = "picInput"
+        Me.picInput.Size = New System.Drawing.Size(200, 200)
+        Me.picInput.Visible = False
+        '
+        'MainForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.ClientSize = New System.Drawing.Size(240, 268)
+        Me.Controls.Add(Me.picInputQ)
+        Me.Controls.Add(Me.picInput)
+        Me.Controls.Add(Me.panMC)
+        Me.Controls.Add(Me.txtAnswer)
+        Me.Controls.Add(Me.txtQuestion)
+        Me.Controls.Add(Me.lblLevel)
+        Me.Controls.Add(Me.lblAnswer)
+        Me.Controls.Add(Me.lblNumOfCards)
+        Me.Controls.Add(Me.lblQuestion)
+        For index As Integer = 0 To buttons.Length - 1
+            Me.Controls.Add(buttons(index))
+        Next
+        Me.Menu = Me.MainMenu1
+        Me.Name = "MainForm"
+        Me.panMC.ResumeLayout(False)
+        Me.ResumeLayout(False)
+    End Sub
+
+    ''' <summary>
+    ''' Joins each handler to the control and event its name and body stand for.
+    ''' </summary>
+    Private Sub WireEvents()
+        AddHandler Me.Load, AddressOf ArrangeLayout
+        AddHandler Me.Resize, AddressOf RefreshView
+        AddHandler Me.KeyDown, AddressOf HandleHardwareKey
+        AddHandler Me.miCancel.Click, AddressOf HandleFormClosed
+        AddHandler Me.miSave.Click, AddressOf HandleFormShown
+        AddHandler Me.InputPanel1.EnabledChanged, AddressOf UpdateDisplay
+        AddHandler Me.picInputQ.Click, AddressOf ShowPageOptions
+        AddHandler Me.picInput.Click, AddressOf ToggleOption
+        AddHandler Me.cmdInsertSound.Click, AddressOf OpenFiles
+        AddHandler Me.cmdPlaySound.Click, AddressOf ReleaseResources
+        AddHandler Me.cmdRemoveSound.Click, AddressOf ConfirmAndSave
+        AddHandler Me.cmdInsertPicture.Click, AddressOf ReloadFiles
+        AddHandler Me.cmdShowPicture.Click, AddressOf UpdateLayout
+        AddHandler Me.cmdRemovePicture.Click, AddressOf SaveFiles
+        AddHandler Me.cmdMC_Template.Click, AddressOf HandleShown
+        AddHandler Me.txtQuestion.TextChanged, AddressOf ResetView
+        AddHandler Me.txtQuestion.GotFocus, AddressOf HandleFieldChanged
+        AddHandler Me.txtQuestion.Click, AddressOf ResetState
+        AddHandler Me.txtQuestion.KeyDown, AddressOf HandleKeyDown
+        AddHandler Me.txtAnswer.TextChanged, AddressOf PrepareSession
+        AddHandler Me.txtAnswer.GotFocus, AddressOf HandleInputChanged
+        AddHandler Me.txtAnswer.Click, AddressOf MarkDirty
+        AddHandler Me.txtAnswer.KeyUp, AddressOf HandleKeyUp
+        AddHandler Me.txtAnswer1.GotFocus, AddressOf SetStageTwo
+        AddHandler Me.txtAnswer2.GotFocus, AddressOf SetStageThree
+        AddHandler Me.txtAnswer3.GotFocus, AddressOf SetStageFour
+        AddHandler Me.txtAnswer4.GotFocus, AddressOf SetStageFive
+        AddHandler Me.txtAnswer5.GotFocus, AddressOf SetStageSix
+        AddHandler Me.txtAnswer6.GotFocus, AddressOf SetStageSeven
+        AddHandler Me.txtAnswer7.GotFocus, AddressOf SetStageEight
+        AddHandler Me.txtAnswer8.GotFocus, AddressOf SetStageNine
+        AddHandler Me.txtAnswer1.KeyDown, AddressOf SetStageTwoByKey
+        AddHandler Me.txtAnswer2.KeyDown, AddressOf SetStageThreeByKey
+        AddHandler Me.txtAnswer3.KeyDown, AddressOf SetStageFourByKey
+        AddHandler Me.txtAnswer4.KeyDown, AddressOf SetStageFiveByKey
+        AddHandler Me.txtAnswer5.KeyDown, AddressOf SetStageSixByKey
+        AddHandler Me.txtAnswer6.KeyDown, AddressOf SetStageSevenByKey
+        AddHandler Me.txtAnswer7.KeyDown, AddressOf SetStageEightByKey
+        AddHandler Me.txtAnswer8.KeyDown, AddressOf SetStageNineByKey
+        If _mediaPlayer IsNot Nothing Then
+            AddHandler _mediaPlayer.PlayStateChange, AddressOf SetPlaybackMode
+        End If
+    End Sub
+
+End Class
+End Namespace

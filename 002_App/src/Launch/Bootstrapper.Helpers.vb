@@ -1,0 +1,9 @@
+Namespace Launch
+Partial Public Class Bootstrapper
+    ''' <summary>
+    ''' Called first in the constructor; the base constructor has already run, so nothing is left to do.
+    ''' </summary>
+    Friend Shared Sub aln(ByVal instance As Object)
+    End Sub
+End Class
+End Namespace

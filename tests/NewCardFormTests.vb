@@ -1,0 +1,141 @@
+Imports System.Reflection
+
+''' <summary>
+''' The new-card screen (Quiz2.QuizForm) against a fresh lesson: storing cards, multiple choice,
+''' pictures and sounds, and the checks made before a card is stored.
+''' </summary>
+<TestFixture, Apartment(System.Threading.ApartmentState.STA)>
+Public Class NewCardFormTests
+
+    Private _data As Interop.DataOperations
+    Private _form As Quiz2.QuizForm
+    Private _answers As New Queue(Of DialogResult)
+    Private WithEvents _timer As Timer
+
+    <SetUp>
+    Public Sub SetUp()
+        _data = TestData.NewLesson()
+        _form = New Quiz2.QuizForm()
+        _form.SetItem(_data)
+        _form.Show()
+        Application.DoEvents()
+        _timer = New Timer() With {.Interval = 50, .Enabled = True}
+    End Sub
+
+    <TearDown>
+    Public Sub TearDown()
+        _timer.Dispose()
+        _form.Dispose()
+    End Sub
+
+    ' Answers the message boxes the screen shows, in order; any further box gets No.
+    Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
+        For Each f As Form In Application.OpenForms
+            If f IsNot _form AndAlso f.Modal Then
+                f.DialogResult = If(_answers.Count > 0, _answers.Dequeue(), DialogResult.No)
+                Return
+            End If
+        Next
+    End Sub
+
+    Private Sub Type(ByVal box As TextBox, ByVal text As String)
+        box.Text = text
+        box.Focus()
+        Application.DoEvents()
+    End Sub
+
+    ' Presses the right soft key (store the card), answering the boxes it raises.
+    Private Sub Save(ByVal ParamArray answers() As DialogResult)
+        For Each a As DialogResult In answers
+            _answers.Enqueue(a)
+        Next
+        _form.miSave.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Private Function Cards() As DataTable
+        Return _data.GetLessonCards(_data.GetCurrentBinding().Timeout)
+    End Function
+
+    Private Function FindCard(ByVal question As String) As DataRow
+        For Each row As DataRow In Cards().Rows
+            If CStr(row(1)) = question Then Return row
+        Next
+        Return Nothing
+    End Function
+
+    <Test>
+    Public Sub AddsCardAndItsReverse()
+        Type(_form.txtQuestion, "dog")
+        Type(_form.txtAnswer, "Hund")
+        Save(DialogResult.No)
+        Assert.AreEqual("Hund", CStr(FindCard("dog")(2)))
+        Type(_form.txtQuestion, "cat")
+        Type(_form.txtAnswer, "Katze")
+        Save(DialogResult.Yes)
+        Assert.AreEqual(3, Cards().Rows.Count)
+        Assert.AreEqual("cat", CStr(FindCard("Katze")(2)))
+        Assert.AreEqual("", _form.txtQuestion.Text, "the form is cleared for the next card")
+    End Sub
+
+    <Test>
+    Public Sub AddsMultipleChoiceCardFromTheTickedBoxes()
+        Type(_form.txtQuestion, "2+2")
+        _form.cmdMC_Template.Focus()
+        InvokeClick(_form.cmdMC_Template)
+        Assert.IsTrue(_form.panMC.Visible)
+        Type(_form.txtAnswer1, "3")
+        Type(_form.txtAnswer2, "4")
+        _form.chkAnswer2.Checked = True
+        Save()
+        Dim answer As String = CStr(FindCard("2+2")(2))
+        Dim lines() As String = answer.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.AreEqual(2, lines.Length)
+        StringAssert.Contains("3", lines(0))
+        StringAssert.Contains("4", lines(1))
+        Assert.AreNotEqual(lines(0).Replace("3", "4"), lines(1), "the ticked answer is marked otherwise")
+    End Sub
+
+    <Test>
+    Public Sub AttachesAndRemovesPicture()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "newcard.png")
+        Using bmp As New Bitmap(8, 8)
+            bmp.Save(path, Imaging.ImageFormat.Png)
+        End Using
+        Type(_form.txtAnswer, "Haus")
+        Type(_form.txtQuestion, "house")
+        _form.InsertPicture(path)
+        Assert.IsNotNull(_form.picInputQ.Image)
+        _answers.Enqueue(DialogResult.Yes)
+        InvokeClick(_form.cmdRemovePicture)
+        Assert.IsNull(_form.picInputQ.Image)
+        _form.InsertPicture(path)
+        Save(DialogResult.No)
+        Assert.IsNotNull(FindCard("house"))
+        Assert.IsNull(_form.picInputQ.Image, "the form is cleared for the next card")
+    End Sub
+
+    <Test>
+    Public Sub RefusesEmptyQuestionOrAnswerAndAsksForDuplicates()
+        Type(_form.txtAnswer, "Hund")
+        Save(DialogResult.OK)
+        Assert.AreEqual(0, Cards().Rows.Count, "no question")
+        Type(_form.txtQuestion, "dog")
+        _form.txtAnswer.Text = ""
+        Save(DialogResult.OK)
+        Assert.AreEqual(0, Cards().Rows.Count, "no answer")
+        Type(_form.txtAnswer, "Hund")
+        Save(DialogResult.No)
+        Type(_form.txtQuestion, "Dog ")
+        Type(_form.txtAnswer, "hund")
+        Save(DialogResult.No, DialogResult.No)
+        Assert.AreEqual(1, Cards().Rows.Count, "a card already in the lesson is stored only on Yes")
+        Assert.AreEqual("", _form.txtAnswer.Text)
+    End Sub
+
+    Private Shared Sub InvokeClick(ByVal control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, New Object() {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+End Class

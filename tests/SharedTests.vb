@@ -1,0 +1,28 @@
+''' <summary>
+''' The licence store and the shared error reporter. The device id comes from a Windows CE library
+''' that is not here, so the licence check refuses and the program stays a trial.
+''' </summary>
+<TestFixture>
+Public Class SharedTests
+
+    <Test>
+    Public Sub LicenceCheckRefusesAndTrialLimitsApply()
+        Dim store As New Licensing2.LicenseStore()
+
+        Assert.That(store.IsLicenseValid(), Is.False)
+        Assert.That(store.TryActivate(New String("A"c, 25), New String("a"c, 15)), Is.False)
+        ' The data store lifts its subject and lesson limits only for Licensed.
+        Assert.That(store.GetStatus(), Is.EqualTo(Licensing2.LicenseStore.LicenseStatus.Trial))
+    End Sub
+
+    <Test>
+    Public Sub MissingDeviceIdIsLoggedThroughTheJoinedReporter()
+        ' LicenseStore reports through ErrorHandling2.ErrorReporter.npu, which is the 002 error log.
+        Dim log As String = Path.Combine(ErrorHandling2.ErrorReporter.npz(), GetType(Licensing2.LicenseStore).Assembly.GetName().Name)
+        If File.Exists(log) Then File.Delete(log)
+
+        Assert.That(New Licensing2.LicenseStore().BuildSerialCode(), Is.Empty)
+        Assert.That(File.ReadAllText(log), Does.Contain(GetType(DllNotFoundException).FullName))
+    End Sub
+
+End Class
