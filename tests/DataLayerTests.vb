@@ -193,3 +193,33 @@ Public Class DataLayerTests
     End Sub
 
 End Class
+
+''' <summary>A fresh database in a temp folder with one user, subject and empty lesson, handed to a DataOperations.</summary>
+Friend Module TestData
+
+    Friend Function NewLesson() As Interop.DataOperations
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "testdata-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim database As New Persistence.Database(Path.Combine(folder, "data.sdf"))
+        Dim repository As New Flashcards.CardRepository(database)
+        database.ozh("INSERT INTO tabUser ([User]) VALUES ('Ann')")
+        Dim user As New App.Reporting.ReportDocument()
+        user.Index = database.ozl("SELECT MAX(id) FROM tabUser")
+        user.Title = "Ann"
+        Dim subject As New Queries.Subject()
+        subject.Caption = "Spanish"
+        subject.Index = user.Index
+        repository.BuildFilterSql(subject)
+        Dim lesson As New App.Settings.AppOptions()
+        lesson.SetLabel("Animals")
+        lesson.Port = subject.Depth
+        repository.InsertLesson(lesson)
+
+        Dim operations As New Interop.DataOperations(repository)
+        operations.SetCurrentItem(user)
+        operations.SetCurrentGroup(subject)
+        operations.SetCurrentBinding(lesson)
+        Return operations
+    End Function
+
+End Module

@@ -11,6 +11,7 @@ Public Class NewCardFormTests
     Private _form As Quiz2.QuizForm
     Private _answers As New Queue(Of DialogResult)
     Private WithEvents _timer As Timer
+    Private _chooser As Func(Of String, String) = Quiz2.QuizForm.FileChooser
 
     <SetUp>
     Public Sub SetUp()
@@ -24,6 +25,7 @@ Public Class NewCardFormTests
 
     <TearDown>
     Public Sub TearDown()
+        Quiz2.QuizForm.FileChooser = _chooser
         _timer.Dispose()
         _form.Dispose()
     End Sub
@@ -70,6 +72,7 @@ Public Class NewCardFormTests
         Type(_form.txtAnswer, "Hund")
         Save(DialogResult.No)
         Assert.AreEqual("Hund", CStr(FindCard("dog")(2)))
+        Assert.AreEqual(1, CInt(FindCard("dog")(3)), "level")
         Type(_form.txtQuestion, "cat")
         Type(_form.txtAnswer, "Katze")
         Save(DialogResult.Yes)
@@ -96,23 +99,52 @@ Public Class NewCardFormTests
         Assert.AreNotEqual(lines(0).Replace("3", "4"), lines(1), "the ticked answer is marked otherwise")
     End Sub
 
-    <Test>
-    Public Sub AttachesAndRemovesPicture()
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "newcard.png")
+    Private Shared Function TempFile(ByVal name As String) As String
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), name)
         Using bmp As New Bitmap(8, 8)
             bmp.Save(path, Imaging.ImageFormat.Png)
         End Using
+        Return path
+    End Function
+
+    <Test>
+    Public Sub AttachesAndRemovesPictureAndSound()
+        Dim picture As String = TempFile("newcard.png")
+        Dim sound As String = TempFile("newcard.wav")
         Type(_form.txtAnswer, "Haus")
         Type(_form.txtQuestion, "house")
-        _form.InsertPicture(path)
+        Quiz2.QuizForm.FileChooser = Function(filter) If(filter.Contains("*.png"), picture, sound)
+        InvokeClick(_form.cmdInsertPicture)
+        InvokeClick(_form.cmdInsertSound)
         Assert.IsNotNull(_form.picInputQ.Image)
+        Assert.IsTrue(_form.cmdPlaySound.Visible)
         _answers.Enqueue(DialogResult.Yes)
         InvokeClick(_form.cmdRemovePicture)
+        _answers.Enqueue(DialogResult.Yes)
+        InvokeClick(_form.cmdRemoveSound)
         Assert.IsNull(_form.picInputQ.Image)
-        _form.InsertPicture(path)
+        Assert.IsFalse(_form.cmdPlaySound.Visible)
+        InvokeClick(_form.cmdInsertPicture)
+        InvokeClick(_form.cmdInsertSound)
         Save(DialogResult.No)
-        Assert.IsNotNull(FindCard("house"))
+        Dim card As Domain.Card = _data.LoadCard(CInt(FindCard("house")(0)))
+        Assert.IsTrue(IO.File.Exists(_data.GetMediaPath(card.Server)), "question picture")
+        Assert.IsTrue(IO.File.Exists(_data.GetMediaPath(card.Domain)), "question sound")
         Assert.IsNull(_form.picInputQ.Image, "the form is cleared for the next card")
+    End Sub
+
+    <Test>
+    Public Sub TrialLimitStaysInForce()
+        Dim limit As Integer = Licensing.ProductConfig.BufferSize
+        Try
+            Licensing.ProductConfig.BufferSize = 0
+            Type(_form.txtQuestion, "dog")
+            Type(_form.txtAnswer, "Hund")
+            Save(DialogResult.No, DialogResult.OK)
+            Assert.AreEqual(0, Cards().Rows.Count)
+        Finally
+            Licensing.ProductConfig.BufferSize = limit
+        End Try
     End Sub
 
     <Test>

@@ -2,7 +2,7 @@ Namespace Flashcards
 Partial Friend Class CardRepository
 
     ' Rows that the screens need and no given query covers: users, subjects, lessons, new cards,
-    ' learning results and level moves. Values go in as parameters.
+    ' learning results and level moves. Values go in as parameters; reads filter in memory.
 
 #Region "Users"
 
@@ -27,9 +27,7 @@ Partial Friend Class CardRepository
 
     Friend Function LoadSubjects(ByVal userId As Integer) As SortedList(Of String, Queries.Subject)
         Dim result As New SortedList(Of String, Queries.Subject)
-        Dim parameters As New Dictionary(Of String, Object)
-        parameters.Add("@user", userId)
-        For Each row As DataRow In QueryRows("SELECT * FROM tabSubject WHERE [User] = @user ORDER BY Subject", parameters).Rows
+        For Each row As DataRow In QueryRows("SELECT * FROM tabSubject ORDER BY Subject", "User", userId)
             Dim subject As Queries.Subject = ReadSubject(row)
             If Not result.ContainsKey(subject.Caption) Then result.Add(subject.Caption, subject)
         Next
@@ -37,9 +35,7 @@ Partial Friend Class CardRepository
     End Function
 
     Friend Function FindSubject(ByVal id As Integer) As Queries.Subject
-        Dim parameters As New Dictionary(Of String, Object)
-        parameters.Add("@id", id)
-        For Each row As DataRow In QueryRows("SELECT * FROM tabSubject WHERE id = @id", parameters).Rows
+        For Each row As DataRow In QueryRows("SELECT * FROM tabSubject", "id", id)
             Return ReadSubject(row)
         Next
         Return Nothing
@@ -54,7 +50,9 @@ Partial Friend Class CardRepository
         Dim parameters As New Dictionary(Of String, Object)
         parameters.Add("@user", subject.Index)
         parameters.Add("@name", subject.Caption)
-        If QueryRows("SELECT id FROM tabSubject WHERE [User] = @user AND Subject = @name", parameters).Rows.Count > 0 Then Return 0
+        For Each row As DataRow In QueryRows("SELECT * FROM tabSubject", "User", subject.Index)
+            If String.Compare(row("Subject").ToString(), subject.Caption, True) = 0 Then Return 0
+        Next
         _database.ExecuteNonQuery("INSERT INTO tabSubject ([User], Subject) VALUES (@user, @name)", parameters)
         subject.Depth = _database.ozl("SELECT MAX(id) FROM tabSubject")
         Return subject.Depth
@@ -89,9 +87,7 @@ Partial Friend Class CardRepository
 
     Friend Function LoadLessons(ByVal subjectId As Integer) As SortedList(Of String, App.Settings.AppOptions)
         Dim result As New SortedList(Of String, App.Settings.AppOptions)
-        Dim parameters As New Dictionary(Of String, Object)
-        parameters.Add("@subject", subjectId)
-        For Each row As DataRow In QueryRows("SELECT * FROM tabLesson WHERE Subject = @subject ORDER BY Lesson", parameters).Rows
+        For Each row As DataRow In QueryRows("SELECT * FROM tabLesson ORDER BY Lesson", "Subject", subjectId)
             Dim lesson As New App.Settings.AppOptions()
             lesson.Timeout = CInt(row("id"))
             lesson.SetLabel(row("Lesson").ToString())
@@ -106,7 +102,9 @@ Partial Friend Class CardRepository
         Dim parameters As New Dictionary(Of String, Object)
         parameters.Add("@subject", lesson.Port)
         parameters.Add("@name", lesson.GetLabel())
-        If QueryRows("SELECT id FROM tabLesson WHERE Subject = @subject AND Lesson = @name", parameters).Rows.Count > 0 Then Return 0
+        For Each row As DataRow In QueryRows("SELECT * FROM tabLesson", "Subject", lesson.Port)
+            If String.Compare(row("Lesson").ToString(), lesson.GetLabel(), True) = 0 Then Return 0
+        Next
         _database.ExecuteNonQuery("INSERT INTO tabLesson (Lesson, Subject) VALUES (@name, @subject)", parameters)
         lesson.Timeout = _database.ozl("SELECT MAX(id) FROM tabLesson")
         Return lesson.Timeout
@@ -134,8 +132,8 @@ Partial Friend Class CardRepository
 
     ''' <summary>Stores a new card in its lesson (Port); returns the new id.</summary>
     Friend Function BuildRecordScript(ByVal card As Domain.Card) As Integer
-        _database.ExecuteNonQuery("INSERT INTO tabCard (Lesson, Question, Answer, rtfQuestion, rtfAnswer, [Level], LastDate, NextDate, Reverse, PicOwner, SoundOwner, MediaFileQuestion, MediaFileAnswer, PictureFileQuestion, PictureFileAnswer, Repetition, Uncorrect, ModificationDate, CreationDate) " & _
-            "VALUES (@lesson, @question, @answer, @rtfQuestion, @rtfAnswer, @level, @lastDate, @nextDate, @reverse, @picOwner, @soundOwner, @mediaQuestion, @mediaAnswer, @pictureQuestion, @pictureAnswer, @repetition, @uncorrect, @modified, @created)", CardParameters(card))
+        _database.ExecuteNonQuery("INSERT INTO tabCard (Lesson, Question, Answer, rtfQuestion, rtfAnswer, [Level], LastDate, NextDate, Reverse, PicOwner, SoundOwner, MediaFileQuestion, MediaFileAnswer, PictureFileQuestion, PictureFileAnswer, Repetition, Uncorrect, ModificationDate, CreationDate, LicenceId) " & _
+            "VALUES (@lesson, @question, @answer, @rtfQuestion, @rtfAnswer, @level, @lastDate, @nextDate, @reverse, @picOwner, @soundOwner, @mediaQuestion, @mediaAnswer, @pictureQuestion, @pictureAnswer, @repetition, @uncorrect, @modified, @created, @licence)", CardParameters(card))
         card.Position = _database.ozl("SELECT MAX(id) FROM tabCard")
         Return CInt(card.Position)
     End Function
@@ -165,7 +163,7 @@ Partial Friend Class CardRepository
             sqls(i) = "UPDATE tabCard SET [Level] = @level, NextDate = @nextDate WHERE id = @id"
             parameters(i) = New Dictionary(Of String, Object)
             parameters(i).Add("@level", level)
-            parameters(i).Add("@nextDate", FormatCurrentDate())
+            parameters(i).Add("@nextDate", FormatDateTime(Today))
             parameters(i).Add("@id", ids(i))
         Next
         Return _database.ExecuteNonQueryBatch(sqls, parameters)
@@ -192,11 +190,13 @@ Partial Friend Class CardRepository
         parameters.Add("@uncorrect", card.Length)
         parameters.Add("@modified", card.FormatCutoff)
         parameters.Add("@created", card.FormatCreated)
+        parameters.Add("@licence", card.Version)
         Return parameters
     End Function
 
-    Private Function QueryRows(ByVal sql As String, ByVal parameters As Dictionary(Of String, Object)) As DataTable
-        Return _database.ozk(sql, parameters)
+    ''' <summary>The rows of a query without values whose column holds the given value.</summary>
+    Private Function QueryRows(ByVal sql As String, ByVal column As String, ByVal value As Integer) As DataRow()
+        Return _database.ozk(sql).Rows.Cast(Of DataRow)().Where(Function(row) CInt(row(column)) = value).ToArray()
     End Function
 
 #End Region

@@ -42,15 +42,15 @@ Partial Friend Class CardRepository
     End Function
 
     Friend Shared Function ReadOt(ByVal repository As Object) As Object
-        Return DirectCast(repository, CardRepository).FormatCurrentDate()
+        Return DirectCast(repository, CardRepository).FormatCurrentTimestamp()
     End Function
 
     Friend Shared Function ReadOtAlt(ByVal repository As Object) As Object
-        Return DirectCast(repository, CardRepository).FormatCurrentDate()
+        Return DirectCast(repository, CardRepository).FormatCurrentTimestamp()
     End Function
 
     Friend Shared Function ReadOtThird(ByVal repository As Object) As Object
-        Return DirectCast(repository, CardRepository).FormatCurrentDate()
+        Return DirectCast(repository, CardRepository).FormatCurrentTimestamp()
     End Function
 
     Friend Shared Sub MoveToPage(ByVal card As Object, ByVal value As Integer)

@@ -212,7 +212,7 @@ Partial Public Class QuizForm
     ''' Loads the chosen picture into the picture box of the focused side (question or answer) and
     ''' keeps its path in the Tag, where SubmitCurrentRecord takes it from.
     ''' </summary>
-    Friend Sub InsertPicture(ByVal path As String)
+    Private Sub InsertPicture(ByVal path As String)
         Dim picture As Object
         If GetControlFocused(GetQuestionTextBox2(Me)) Then
             picture = GetQuestionPictureBoxC(Me)
@@ -234,10 +234,10 @@ Partial Public Class QuizForm
         SetButtonEnabled(GetRemovePictureButtonB(Me), IsButtonEnabled(GetShowPictureButtonB(Me)))
     End Sub
 
-    Private Sub OnInsertPicture(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdInsertPicture.Click
+    Private Sub OnInsertPicture(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             RefreshLoxState(Me)
-            Dim path As String = ChoosePictureFile()
+            Dim path As String = FileChooser("*.jpg;*.jpeg;*.bmp;*.gif;*.png|*.jpg;*.jpeg;*.bmp;*.gif;*.png")
             If GetStringLength(path) = 0 OrElse Not FileExists(path) Then
                 Return
             End If
@@ -248,9 +248,14 @@ Partial Public Class QuizForm
         End Try
     End Sub
 
-    Private Shared Function ChoosePictureFile() As String
+    ''' <summary>
+    ''' Asks the user for a picture or sound file (argument: the dialog filter); "" when cancelled.
+    ''' </summary>
+    Friend Shared FileChooser As System.Func(Of String, String) = AddressOf ChooseFile
+
+    Private Shared Function ChooseFile(ByVal filter As String) As String
         Using dialog As New System.Windows.Forms.OpenFileDialog()
-            dialog.Filter = "*.jpg;*.jpeg;*.bmp;*.gif;*.png|*.jpg;*.jpeg;*.bmp;*.gif;*.png"
+            dialog.Filter = filter
             If dialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 Return dialog.FileName
             End If
@@ -274,6 +279,7 @@ Partial Public Class QuizForm
         AddHandler Me.picInputQ.Click, AddressOf OnMoveNext
         AddHandler Me.picInput.Click, AddressOf OnMovePrevious
         AddHandler Me.cmdInsertSound.Click, AddressOf OnLoadSettings
+        AddHandler Me.cmdInsertPicture.Click, AddressOf OnInsertPicture
         AddHandler Me.cmdPlaySound.Click, AddressOf OnIdle
         AddHandler Me.cmdRemoveSound.Click, AddressOf OnClosing
         AddHandler Me.cmdShowPicture.Click, AddressOf OnRefresh

@@ -544,7 +544,7 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Function GetCurrentSource() As Object
-        Return bi.PlaybackSession.GetCurrentSource()
+        Return FileChooser("*.wav;*.mp3;*.wma|*.wav;*.mp3;*.wma")
     End Function
 
     Friend Shared Function GetStringLength(ByVal text As Object) As Integer

@@ -849,7 +849,7 @@ Partial Public Class QuizForm
     End Sub
 
     Friend Shared Function HasPendingWork(ByVal form As Object) As Boolean
-        Return DirectCast(form, QuizForm).ValidateInputFields()
+        Return Not DirectCast(form, QuizForm).panMC.Visible OrElse DirectCast(form, QuizForm).ValidateInputFields()
     End Function
 
     ' Generic control helpers.
@@ -1723,7 +1723,7 @@ Partial Public Class QuizForm
     End Function
 
     Friend Shared Function QueryDeckByName(ByVal data As Object, ByVal path As Object, ByVal showErrors As Boolean) As String
-        Return DirectCast(data, Interop.DataOperations).ImportSound(CStr(path), showErrors)
+        Return If(Len(CStr(path)) = 0, "", DirectCast(data, Interop.DataOperations).ImportSound(CStr(path), showErrors))
     End Function
 
     Friend Shared Function QueryDeckByNameAlt(ByVal data As Object, ByVal path As Object, ByVal showErrors As Boolean) As String

@@ -19,7 +19,7 @@ Partial Public Class MainForm
 
     Private Sub All_Views_Mcf_Load(ByVal sender As System.Object, _
                                     ByVal e As System.EventArgs) Handles Me.Load
-        Me.BackColor = ErrorHandling2.ErrorReporter.GetBackColor()
+        Me.BackColor = aj.AppServices.GetBackColor()
         Me.txtError.Text = Me.errorMessage
     End Sub
 

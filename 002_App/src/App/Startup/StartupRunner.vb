@@ -7,7 +7,7 @@ Public Class StartupRunner
 
             job.Run()
         Catch ex As ApplicationException
-            System.Windows.Forms.MessageBox.Show(ex.Message, ErrorHandling2.ErrorReporter.ApplicationTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, System.Windows.Forms.MessageBoxDefaultButton.Button1)
+            System.Windows.Forms.MessageBox.Show(ex.Message, aj.AppServices.ApplicationTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, System.Windows.Forms.MessageBoxDefaultButton.Button1)
         End Try
         System.Windows.Forms.Application.Exit()
 
