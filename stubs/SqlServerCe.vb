@@ -128,10 +128,22 @@ Namespace System.Data.SqlServerCe
             Inner.Dispose()
         End Sub
 
-        ' SQL Server Compact forms that SQLite reads otherwise.
+        ' SQL Server Compact forms that SQLite reads otherwise. Date columns: SQL Server Compact
+        ' reads a date text in the culture's form ('12/15/2026 01:38:11') as a datetime, SQLite
+        ' compares text; such literals become sortable text ('2026-12-15 01:38:11').
         Friend Shared Function Translate(ByVal sql As String) As String
             If sql Is Nothing Then Return Nothing
-            Return sql
+            Return Regex.Replace(sql, "'((?:[^']|'')*)'", Function(m) If(IsDateText(m.Groups(1).Value), "'" & ToSortableDate(m.Groups(1).Value) & "'", m.Value))
+        End Function
+
+        Friend Shared Function IsDateText(ByVal text As String) As Boolean
+            Dim value As Date
+            Return Date.TryParseExact(text, Globalization.CultureInfo.CurrentCulture.DateTimeFormat.GetAllDateTimePatterns("G"), Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, value)
+        End Function
+
+        Friend Shared Function ToSortableDate(ByVal value As Object) As String
+            If TypeOf value Is String Then value = Date.ParseExact(CStr(value), Globalization.CultureInfo.CurrentCulture.DateTimeFormat.GetAllDateTimePatterns("G"), Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None)
+            Return CDate(value).ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
         End Function
     End Class
 
@@ -143,6 +155,7 @@ Namespace System.Data.SqlServerCe
         End Sub
 
         Public Function AddWithValue(ByVal parameterName As String, ByVal value As Object) As SqlCeParameter
+            If TypeOf value Is Date OrElse (TypeOf value Is String AndAlso SqlCeCommand.IsDateText(CStr(value))) Then value = SqlCeCommand.ToSortableDate(value)
             Dim parameter As New SqliteParameter(parameterName, If(value, DBNull.Value))
             _inner.Add(parameter)
             Return New SqlCeParameter(parameter)

@@ -9,10 +9,10 @@ Public Class SharedTests
     Public Sub LicenceCheckRefusesAndTrialLimitsApply()
         Dim store As New Licensing2.LicenseStore()
 
-        Assert.That(store.IsLicenseValid(), Is.False)
-        Assert.That(store.TryActivate(New String("A"c, 25), New String("a"c, 15)), Is.False)
+        Assert.IsFalse(store.IsLicenseValid())
+        Assert.IsFalse(store.TryActivate(New String("A"c, 25), New String("a"c, 15)))
         ' The data store lifts its subject and lesson limits only for Licensed.
-        Assert.That(store.GetStatus(), Is.EqualTo(Licensing2.LicenseStore.LicenseStatus.Trial))
+        Assert.AreEqual(Licensing2.LicenseStore.LicenseStatus.Trial, store.GetStatus())
     End Sub
 
     <Test>
@@ -21,8 +21,8 @@ Public Class SharedTests
         Dim log As String = Path.Combine(ErrorHandling2.ErrorReporter.npz(), GetType(Licensing2.LicenseStore).Assembly.GetName().Name)
         If File.Exists(log) Then File.Delete(log)
 
-        Assert.That(New Licensing2.LicenseStore().BuildSerialCode(), Is.Empty)
-        Assert.That(File.ReadAllText(log), Does.Contain(GetType(DllNotFoundException).FullName))
+        Assert.AreEqual("", New Licensing2.LicenseStore().BuildSerialCode())
+        StringAssert.Contains(GetType(DllNotFoundException).FullName, File.ReadAllText(log))
     End Sub
 
 End Class

@@ -218,7 +218,11 @@ Public Class FormMain
           ' The process is killed right after the close request. The next tick then sees it exited
           ' and runs the update.
           prozess.CloseMainWindow()
-          prozess.Kill()
+          Try
+            prozess.Kill()
+          Catch ex As InvalidOperationException
+            ' The close request has already ended it.
+          End Try
           prozess.Close()
         Else
           If _Contents = "RestartForLanguageChange" Then

@@ -125,12 +125,11 @@ Partial Friend Class ProductConfig
 	End Function
 
 	''' <summary>
-	''' CDate reads the text with the current culture's date rules, so the same string can give a
-	''' different date or fail on another device setting. It runs while the shared fields are first
-	''' set up, and a failure there stops the whole class from loading.
+	''' The text is read with the German date rules it is written in, whatever the device's culture.
+	''' It runs while the shared fields are first set up.
 	''' </summary>
 	Friend Shared Function ParseDate(ByVal value As Object) As Date
-		Return CDate(CStr(value))
+		Return Date.Parse(CStr(value), New System.Globalization.CultureInfo("de-DE"))
 	End Function
 
 	Friend Shared Function AlwaysPass() As Boolean

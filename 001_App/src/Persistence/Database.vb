@@ -20,17 +20,14 @@ Public Class Database
 
     Public Sub New(ByVal fileName As String)
         Dim connectionString As String = "Data Source=" & fileName
-        Dim isNew As Boolean = Not File.Exists(fileName)
-        If isNew Then
+        Dim schema() As String = Nothing
+        If Not File.Exists(fileName) Then
+            schema = File.ReadAllText(Path.Combine(ErrorHandling2.ErrorReporter.GetAppDirectory(), "Schema.sql")).Split(";"c).Where(Function(s) s.Trim().Length > 0).ToArray()
             Call New SqlCeEngine(connectionString).CreateDatabase()
         End If
         _connection = New SqlCeConnection(connectionString)
         _connection.Open()
-        If isNew Then
-            Dim schemaFile As String = Path.Combine(Path.GetDirectoryName(Path.GetFullPath(fileName)), "Schema.sql")
-            If Not File.Exists(schemaFile) Then schemaFile = Path.Combine(ErrorHandling2.ErrorReporter.GetAppDirectory(), "Schema.sql")
-            ozn(File.ReadAllText(schemaFile).Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries).Where(Function(s) s.Trim().Length > 0).ToArray())
-        End If
+        If schema IsNot Nothing Then ozn(schema)
     End Sub
 
 #Region "Session"

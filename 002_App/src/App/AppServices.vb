@@ -2,7 +2,7 @@ Imports System.Text
 Imports System.IO
 Imports System.Reflection
 Imports CompatHelpers = Interop.DataOperations
-Imports App.Dialogs
+Imports MessageBoxes = Common.MessageDialogs
 
 Namespace ErrorHandling2
 Partial Public Class ErrorReporter

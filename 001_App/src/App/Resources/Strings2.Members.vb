@@ -151,6 +151,126 @@ Partial Friend Class Strings2
         End Get
     End Property
     
+    Friend Shared ReadOnly Property LearnCaption() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnCaption", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnCardLoadErrorText() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnCardLoadErrorText", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnCardsToDoFormat() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnCardsToDoFormat", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnContinueMenu() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnContinueMenu", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnFinishTextBravo() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnFinishTextBravo", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnFinishTextDone() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnFinishTextDone", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnFinishTextLessonDone() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnFinishTextLessonDone", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnFinishTextStop() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnFinishTextStop", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnFinishTitleBravo() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnFinishTitleBravo", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnFinishTitleDone() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnFinishTitleDone", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnFinishTitleStop() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnFinishTitleStop", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnKnownMenu() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnKnownMenu", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnLevelErrorText() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnLevelErrorText", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnLevelFormat() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnLevelFormat", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnNextMenu() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnNextMenu", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnNoSoundText() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnNoSoundText", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnNotKnownMenu() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnNotKnownMenu", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnOpenErrorText() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnOpenErrorText", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnPauseMenu() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnPauseMenu", resourceCulture),String)
+        End Get
+    End Property
+    
+    Friend Shared ReadOnly Property LearnSlideTimeFormat() As String
+        Get
+            Return CType(ResourceManager.GetString("LearnSlideTimeFormat", resourceCulture),String)
+        End Get
+    End Property
+    
     Friend Shared ReadOnly Property LessonCaption() As String
         Get
             Return CType(ResourceManager.GetString("LessonCaption", resourceCulture),String)

@@ -10,7 +10,7 @@ Namespace Client.Views
         ''' <summary>
         ''' Picture viewer created and shown when the host is built and kept until Dispose.
         ''' </summary>
-        Private pictureForm As PictureViewer.PictureViewForm
+        Private pictureForm As Global.Views.ImageViewerForm
         ''' <summary>
         ''' Passed to each screen as its AutoScroll setting; the constructor starts it at False.
         ''' </summary>
@@ -23,7 +23,7 @@ Namespace Client.Views
             dataStore = Business
             ' The viewer is shown non-modally, so the constructor returns while it stays open
             ' beside later dialogs.
-            pictureForm = New PictureViewer.PictureViewForm
+            pictureForm = New Global.Views.ImageViewerForm
             ShowControl(pictureForm)
         End Sub
 
