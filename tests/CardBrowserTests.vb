@@ -54,7 +54,9 @@ Public Class CardBrowserTests
 
     <SetUp>
     Public Sub SetUp()
-        _data = New Interop.DataOperations()
+        Using answer As New DialogAnswerer(DialogResult.OK)
+            _data = New Interop.DataOperations()
+        End Using
         _user = New App.Reporting.ReportDocument()
         _user.Index = 1
         _data.SetCurrentItem(_user)
@@ -95,23 +97,30 @@ Public Class CardBrowserTests
         Return _data.GetLessonCards(_lesson.Timeout).Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(3))).ToArray()
     End Function
 
+    Private Shared Function Selected(ByVal count As Integer) As String
+        Return String.Format(App.Resources.Strings2.SelectedCardsText, count)
+    End Function
+
     <Test>
     Public Sub Browse_ShowsTheLessonsCards_AndSelectsOneOrMany()
         Dim grid As DataGrid = _browser.dgCards
         Assert.That(_browser.cboSelectLesson.Text, Iz.EqualTo("L1"))
         Assert.That(CType(grid.DataSource, DataTable).Rows.Count, Iz.EqualTo(3))
-        Assert.That(grid(1, 1).ToString(), Iz.EqualTo("q2"))
+        Assert.That(New String() {grid(1, 1).ToString(), grid(1, 2).ToString()}, Iz.EquivalentTo(New String() {"q2", "a2"}))
         ' a tap selects that row alone
         grid.CurrentRowIndex = 2
         DialogAnswerer.Tap(grid)
-        Assert.That(grid.IsSelected(2) AndAlso Not grid.IsSelected(0), Iz.True)
+        Assert.That(_browser.lblNumOfSelectedCards.Text, Iz.EqualTo(Selected(1)))
+        Assert.That(grid.IsSelected(2), Iz.True)
         ' with Ctrl held a tap adds the row
         DialogAnswerer.Key(_browser, True, Keys.ControlKey)
         grid.CurrentRowIndex = 0
         DialogAnswerer.Tap(grid)
         DialogAnswerer.Key(_browser, False, Keys.ControlKey)
-        Assert.That(grid.IsSelected(0) AndAlso grid.IsSelected(2) AndAlso Not grid.IsSelected(1), Iz.True)
+        Assert.That(_browser.lblNumOfSelectedCards.Text, Iz.EqualTo(Selected(2)))
+        Assert.That(grid.IsSelected(0) AndAlso grid.IsSelected(2), Iz.True)
         _browser.miSelectAll.PerformClick()
+        Assert.That(_browser.lblNumOfSelectedCards.Text, Iz.EqualTo(Selected(3)))
         Assert.That(Enumerable.Range(0, 3).All(Function(i) grid.IsSelected(i)), Iz.True)
     End Sub
 
@@ -164,7 +173,7 @@ Public Class CardBrowserTests
         End Using
         Dim rows = _data.GetLessonCards(_lesson.Timeout).Rows.Cast(Of DataRow)()
         Assert.That(rows.Count(), Iz.EqualTo(4))
-        Assert.That(rows.Any(Function(r) r(1).ToString() = "a2" AndAlso r(2).ToString() = "q2"), Iz.True)
+        Assert.That(rows.Count(Function(r) r(1).ToString() & r(2).ToString() = "a2q2" OrElse r(1).ToString() & r(2).ToString() = "q2a2"), Iz.EqualTo(2))
     End Sub
 
     <Test>

@@ -17,8 +17,7 @@ Public Class DataLayerTests
         Directory.CreateDirectory(_folder)
         _database = New Persistence.Database(Path.Combine(_folder, "data.sdf"))
         _repository = New Flashcards.CardRepository(_database)
-        _database.ozh("INSERT INTO tabUser ([User]) VALUES ('Ann')")
-        _userId = _database.ozl("SELECT MAX(id) FROM tabUser")
+        _userId = _repository.InsertUser("Ann").Index
     End Sub
 
     <TearDown>
@@ -67,12 +66,12 @@ Public Class DataLayerTests
         NewCard(lesson, "pez", "fish", 0)
 
         Assert.That(_repository.LoadStyles().Keys, Has.Member("Ann"))
-        Assert.That(_repository.LoadSubjects(_userId).Keys, Is.EquivalentTo({"Spanish"}))
-        Assert.That(_repository.LoadLessons(subject.Depth)("Animals").Timeout, Is.EqualTo(lesson.Timeout))
+        Assert.That(_repository.LoadSubjects(_userId).Keys, [Is].EquivalentTo({"Spanish"}))
+        Assert.That(_repository.LoadLessons(subject.Depth)("Animals").Timeout, [Is].EqualTo(lesson.Timeout))
         ' Level-0 cards are not due; due counts by lesson, subject and user agree.
-        Assert.That(_repository.FindCardById(lesson.Timeout, 0), Is.EqualTo(2))
-        Assert.That(_repository.InsertCard(subject.Depth, 0), Is.EqualTo(2))
-        Assert.That(_repository.LoadCard(_userId, 0), Is.EqualTo(2))
+        Assert.That(_repository.FindCardById(lesson.Timeout, 0), [Is].EqualTo(2))
+        Assert.That(_repository.InsertCard(subject.Depth, 0), [Is].EqualTo(2))
+        Assert.That(_repository.LoadCard(_userId, 0), [Is].EqualTo(2))
     End Sub
 
     <Test>
@@ -81,45 +80,45 @@ Public Class DataLayerTests
         Dim card As Domain.Card = NewCard(lesson, "perro", "dog", 1)
 
         Dim due = _repository.GetGroupedCardsByLesson(lesson.Timeout, 0)
-        Assert.That(due("1").Values(0).Title, Is.EqualTo("perro"))
+        Assert.That(due("1").Values(0).Title, [Is].EqualTo("perro"))
 
         ' A right answer moves the card up, never past level 6; the next date follows the level.
         card.Retries = 7
         _repository.SaveCardSettings(card)
         Dim stored As Domain.Card = _repository.FindCard(CInt(card.Position))
-        Assert.That(stored.Retries, Is.EqualTo(6))
-        Assert.That(stored.TodayDate.Date, Is.EqualTo(Today.AddDays(32)))
-        Assert.That(stored.Offset, Is.EqualTo(1))
-        Assert.That(_repository.GetGroupedCardsByLesson(lesson.Timeout, 0).Count, Is.EqualTo(0))
+        Assert.That(stored.Retries, [Is].EqualTo(6))
+        Assert.That(stored.TodayDate.Date, [Is].EqualTo(Today.AddDays(32)))
+        Assert.That(stored.Offset, [Is].EqualTo(1))
+        Assert.That(_repository.GetGroupedCardsByLesson(lesson.Timeout, 0).Count, [Is].EqualTo(0))
 
         ' A wrong answer sends it back to level 1, due tomorrow, with one more error.
         stored.Retries = 1
         stored.Length += 1
         _repository.SaveCardSettings(stored)
         stored = _repository.FindCard(CInt(card.Position))
-        Assert.That(stored.Retries, Is.EqualTo(1))
-        Assert.That(stored.Length, Is.EqualTo(1))
-        Assert.That(stored.TodayDate.Date, Is.EqualTo(Today.AddDays(1)))
+        Assert.That(stored.Retries, [Is].EqualTo(1))
+        Assert.That(stored.Length, [Is].EqualTo(1))
+        Assert.That(stored.TodayDate.Date, [Is].EqualTo(Today.AddDays(1)))
     End Sub
 
     <Test>
     Public Sub AddRenameDeleteSubjectsAndLessons()
         Dim subject As Queries.Subject = NewSubject("Spanish")
-        Assert.That(NewSubject("Spanish").Depth, Is.EqualTo(0), "a duplicate subject is refused")
+        Assert.That(NewSubject("Spanish").Depth, [Is].EqualTo(0), "a duplicate subject is refused")
         subject.Caption = "Italian"
-        Assert.That(_repository.ExecuteUpdate(subject), Is.True)
-        Assert.That(_repository.FindSubject(subject.Depth).Caption, Is.EqualTo("Italian"))
+        Assert.That(_repository.ExecuteUpdate(subject), [Is].True)
+        Assert.That(_repository.FindSubject(subject.Depth).Caption, [Is].EqualTo("Italian"))
 
         Dim lesson As App.Settings.AppOptions = NewLesson(subject, "Food")
         lesson.SetLabel("Drinks")
-        Assert.That(_repository.UpdateLesson(lesson), Is.True)
-        Assert.That(_repository.LoadLessons(subject.Depth).Keys, Is.EquivalentTo({"Drinks"}))
+        Assert.That(_repository.UpdateLesson(lesson), [Is].True)
+        Assert.That(_repository.LoadLessons(subject.Depth).Keys, [Is].EquivalentTo({"Drinks"}))
         NewCard(lesson, "vino", "wine", 1)
-        Assert.That(_repository.StyleExists(lesson.Timeout), Is.True)
-        Assert.That(_repository.CountCards(), Is.EqualTo(0))
+        Assert.That(_repository.StyleExists(lesson.Timeout), [Is].True)
+        Assert.That(_repository.CountCards(), [Is].EqualTo(0))
 
-        Assert.That(_repository.DeleteSubject(subject.Depth), Is.True)
-        Assert.That(_repository.CountAllSubjects(), Is.EqualTo(0))
+        Assert.That(_repository.DeleteSubject(subject.Depth), [Is].True)
+        Assert.That(_repository.CountAllSubjects(), [Is].EqualTo(0))
     End Sub
 
     <Test>
@@ -129,17 +128,17 @@ Public Class DataLayerTests
 
         Dim reversed As Domain.Card = Interop.DataOperations.ReverseOf(card)
         _repository.BuildRecordScript(reversed)
-        Assert.That(_repository.FindCard(CInt(reversed.Position)).Title, Is.EqualTo("dog"))
-        Assert.That(_repository.FindCard(CInt(reversed.Position)).Compressed, Is.True)
+        Assert.That(_repository.FindCard(CInt(reversed.Position)).Title, [Is].EqualTo("dog"))
+        Assert.That(_repository.FindCard(CInt(reversed.Position)).Compressed, [Is].True)
 
         ' Activating a level-0 card moves it to level 1; moving goes to any level.
-        Assert.That(_repository.BuildParameterizedRows({card.Position}, {0}, 1), Is.EqualTo(1))
-        Assert.That(_repository.FindCard(CInt(card.Position)).Retries, Is.EqualTo(1))
+        Assert.That(_repository.BuildParameterizedRows({card.Position}, {0}, 1), [Is].EqualTo(1))
+        Assert.That(_repository.FindCard(CInt(card.Position)).Retries, [Is].EqualTo(1))
         _repository.BuildParameterizedRows({card.Position}, {1}, 4)
-        Assert.That(_repository.FindCard(CInt(card.Position)).Retries, Is.EqualTo(4))
+        Assert.That(_repository.FindCard(CInt(card.Position)).Retries, [Is].EqualTo(4))
 
-        Assert.That(_repository.RemoveCards({card.Position, reversed.Position}), Is.EqualTo(2))
-        Assert.That(_repository.CountCards(), Is.EqualTo(0))
+        Assert.That(_repository.RemoveCards({card.Position, reversed.Position}), [Is].EqualTo(2))
+        Assert.That(_repository.CountCards(), [Is].EqualTo(0))
     End Sub
 
     <Test>
@@ -149,12 +148,12 @@ Public Class DataLayerTests
         record.CreatedAt = New Date(Today.Year, 1, 2, 10, 0, 0)
         record.UpdatedAt = record.CreatedAt.AddMinutes(5)
         record.Segment06 = 12
-        Assert.That(_repository.SaveRecord(record), Is.True)
+        Assert.That(_repository.SaveRecord(record), [Is].True)
 
         Dim read = _repository.ReadStatistics(CStr(_userId))
-        Assert.That(read.Count, Is.EqualTo(1))
-        Assert.That(read.Values(0).Segment06, Is.EqualTo(12))
-        Assert.That(read.Values(0).Segment02, Is.EqualTo(_userId))
+        Assert.That(read.Count, [Is].EqualTo(1))
+        Assert.That(read.Values(0).Segment06, [Is].EqualTo(12))
+        Assert.That(read.Values(0).Segment02, [Is].EqualTo(_userId))
     End Sub
 
     <Test>
@@ -163,10 +162,10 @@ Public Class DataLayerTests
         If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
 
         Dim operations As New Interop.DataOperations(_repository)
-        Assert.That(System.IO.File.Exists(file), Is.True, "first start writes the settings file")
+        Assert.That(System.IO.File.Exists(file), [Is].True, "first start writes the settings file")
         ' Picture auto show is off and sound auto play on by default.
-        Assert.That(operations.GetAutoSave(), Is.False)
-        Assert.That(operations.GetBusy(), Is.True)
+        Assert.That(operations.GetAutoSave(), [Is].False)
+        Assert.That(operations.GetBusy(), [Is].True)
 
         ' Switched on in the file, picture auto show is on at the next start.
         Dim table As DataTable = operations.GetSettingsTable()
@@ -174,7 +173,7 @@ Public Class DataLayerTests
             If row(1).ToString() = "0" Then row(1) = "1"
         Next
         table.DataSet.WriteXml(file)
-        Assert.That(New Interop.DataOperations(_repository).GetAutoSave(), Is.True)
+        Assert.That(New Interop.DataOperations(_repository).GetAutoSave(), [Is].True)
     End Sub
 
     <Test>
@@ -188,8 +187,8 @@ Public Class DataLayerTests
         Dim card As New Domain.Card()
         card.Title = "one"
         card.Label = "too many"
-        Assert.That(operations.AddCard(card), Is.EqualTo(-1))
-        Assert.That(_repository.CountCards(), Is.EqualTo(Licensing.ProductConfig.BufferSize))
+        Assert.That(operations.AddCard(card), [Is].EqualTo(-1))
+        Assert.That(_repository.CountCards(), [Is].EqualTo(Licensing.ProductConfig.BufferSize))
     End Sub
 
 End Class
@@ -202,10 +201,7 @@ Friend Module TestData
         Directory.CreateDirectory(folder)
         Dim database As New Persistence.Database(Path.Combine(folder, "data.sdf"))
         Dim repository As New Flashcards.CardRepository(database)
-        database.ozh("INSERT INTO tabUser ([User]) VALUES ('Ann')")
-        Dim user As New App.Reporting.ReportDocument()
-        user.Index = database.ozl("SELECT MAX(id) FROM tabUser")
-        user.Title = "Ann"
+        Dim user As App.Reporting.ReportDocument = repository.InsertUser("Ann")
         Dim subject As New Queries.Subject()
         subject.Caption = "Spanish"
         subject.Index = user.Index

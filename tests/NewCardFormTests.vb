@@ -15,19 +15,19 @@ Public Class NewCardFormTests
 
     <SetUp>
     Public Sub SetUp()
+        _timer = New Timer() With {.Interval = 50, .Enabled = True}
         _data = TestData.NewLesson()
         _form = New Quiz2.QuizForm()
         _form.SetItem(_data)
         _form.Show()
         Application.DoEvents()
-        _timer = New Timer() With {.Interval = 50, .Enabled = True}
     End Sub
 
     <TearDown>
     Public Sub TearDown()
         Quiz2.QuizForm.FileChooser = _chooser
         _timer.Dispose()
-        _form.Dispose()
+        If _form IsNot Nothing Then _form.Dispose()
     End Sub
 
     ' Answers the message boxes the screen shows, in order; any further box gets No.
@@ -84,7 +84,6 @@ Public Class NewCardFormTests
     <Test>
     Public Sub AddsMultipleChoiceCardFromTheTickedBoxes()
         Type(_form.txtQuestion, "2+2")
-        _form.cmdMC_Template.Focus()
         InvokeClick(_form.cmdMC_Template)
         Assert.IsTrue(_form.panMC.Visible)
         Type(_form.txtAnswer1, "3")
@@ -121,9 +120,11 @@ Public Class NewCardFormTests
         _answers.Enqueue(DialogResult.Yes)
         InvokeClick(_form.cmdRemovePicture)
         _answers.Enqueue(DialogResult.Yes)
+        _form.txtQuestion.Focus()
         InvokeClick(_form.cmdRemoveSound)
         Assert.IsNull(_form.picInputQ.Image)
         Assert.IsFalse(_form.cmdPlaySound.Visible)
+        _form.txtQuestion.Focus()
         InvokeClick(_form.cmdInsertPicture)
         InvokeClick(_form.cmdInsertSound)
         Save(DialogResult.No)

@@ -11,7 +11,9 @@ Public Class SubjectFormTests
 
     <SetUp>
     Public Sub SetUp()
-        _data = New Interop.DataOperations()
+        Using answer As New DialogAnswerer(DialogResult.OK)
+            _data = New Interop.DataOperations()
+        End Using
         Dim user As New App.Reporting.ReportDocument()
         user.Index = 1
         _data.SetCurrentItem(user)

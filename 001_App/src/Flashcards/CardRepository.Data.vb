@@ -21,6 +21,15 @@ Partial Friend Class CardRepository
         Return user
     End Function
 
+    ''' <summary>Adds a user; returns the new user, Nothing when a user of that name exists.</summary>
+    Friend Function InsertUser(ByVal name As String) As App.Reporting.ReportDocument
+        If LoadStyles().ContainsKey(name) Then Return Nothing
+        Dim parameters As New Dictionary(Of String, Object)
+        parameters.Add("@name", name)
+        _database.ExecuteNonQuery("INSERT INTO tabUser ([User]) VALUES (@name)", parameters)
+        Return LoadStyles()(name)
+    End Function
+
 #End Region
 
 #Region "Subjects"
@@ -132,8 +141,8 @@ Partial Friend Class CardRepository
 
     ''' <summary>Stores a new card in its lesson (Port); returns the new id.</summary>
     Friend Function BuildRecordScript(ByVal card As Domain.Card) As Integer
-        _database.ExecuteNonQuery("INSERT INTO tabCard (Lesson, Question, Answer, rtfQuestion, rtfAnswer, [Level], LastDate, NextDate, Reverse, PicOwner, SoundOwner, MediaFileQuestion, MediaFileAnswer, PictureFileQuestion, PictureFileAnswer, Repetition, Uncorrect, ModificationDate, CreationDate, LicenceId) " & _
-            "VALUES (@lesson, @question, @answer, @rtfQuestion, @rtfAnswer, @level, @lastDate, @nextDate, @reverse, @picOwner, @soundOwner, @mediaQuestion, @mediaAnswer, @pictureQuestion, @pictureAnswer, @repetition, @uncorrect, @modified, @created, @licence)", CardParameters(card))
+        _database.ExecuteNonQuery("INSERT INTO tabCard (Lesson, Question, Answer, rtfQuestion, rtfAnswer, [Level], LastDate, NextDate, Reverse, PicOwner, SoundOwner, MediaFileQuestion, MediaFileAnswer, PictureFileQuestion, PictureFileAnswer, Repetition, Uncorrect, ModifycationDate, OriginDate, LicenceId, BandId) " & _
+            "VALUES (@lesson, @question, @answer, @rtfQuestion, @rtfAnswer, @level, @lastDate, @nextDate, @reverse, @picOwner, @soundOwner, @mediaQuestion, @mediaAnswer, @pictureQuestion, @pictureAnswer, @repetition, @uncorrect, @modified, @created, @licence, @band)", CardParameters(card))
         card.Position = _database.ozl("SELECT MAX(id) FROM tabCard")
         Return CInt(card.Position)
     End Function
@@ -191,6 +200,7 @@ Partial Friend Class CardRepository
         parameters.Add("@modified", card.FormatCutoff)
         parameters.Add("@created", card.FormatCreated)
         parameters.Add("@licence", card.Version)
+        parameters.Add("@band", card.Priority)
         Return parameters
     End Function
 

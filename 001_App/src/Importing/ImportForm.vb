@@ -106,7 +106,7 @@ Public Class ImportForm
 							Try
 								Dim syncResult As Synchronization.SyncState = navigator.ShowPickerDialog()
 							Catch ex As Exception
-								ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("Fehler beim Laden der Belohnungen."))
+								ErrorHandling2.ErrorReporter.npx(Me, ex, "Fehler beim Laden der Belohnungen.")
 							End Try
 						Else
 							Try

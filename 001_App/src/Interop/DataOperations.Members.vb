@@ -99,6 +99,12 @@ Partial Friend Class DataOperations
         Return copy
     End Function
 
+    ''' <summary>Adds a user (the start screen offers it on an empty database); Nothing when the name exists.</summary>
+    Friend Function AddUser(ByVal name As String) As App.Reporting.ReportDocument
+        _itemsByName = Nothing
+        Return _dataProvider.InsertUser(name)
+    End Function
+
     Friend Function GetLessonCards(ByVal lessonId As Integer) As DataTable
         Return _dataProvider.GetLessonCards(lessonId)
     End Function

@@ -1,0 +1,100 @@
+Imports System.Linq
+
+''' <summary>
+''' The navigation loop of the start (ImportForm.RunImport) with its screens, driven by a timer
+''' that acts on the topmost modal screen as a user would. Any other modal window (a message) is noted
+''' and closed.
+''' </summary>
+<TestFixture, Apartment(Threading.ApartmentState.STA)>
+Public Class StartTests
+
+    Private WithEvents _timer As Timer
+    Private _steps As Queue(Of KeyValuePair(Of Type, Action(Of Form)))
+    Private _seen As List(Of String)
+    Private _others As List(Of String)
+    Private _database As Persistence.Database
+    Private _user As String
+
+    <SetUp>
+    Public Sub SetUp()
+        _database = New Persistence.Database()
+        _user = "Start" & DateTime.Now.Ticks.ToString().Substring(8)
+        Dim parameters As New Dictionary(Of String, Object)
+        parameters.Add("@name", _user)
+        _database.ExecuteNonQuery("INSERT INTO tabUser ([User]) VALUES (@name)", parameters)
+        _steps = New Queue(Of KeyValuePair(Of Type, Action(Of Form)))
+        _seen = New List(Of String)
+        _others = New List(Of String)
+        _timer = New Timer() With {.Interval = 50}
+    End Sub
+
+    <TearDown>
+    Public Sub TearDown()
+        _timer.Dispose()
+        Dim parameters As New Dictionary(Of String, Object)
+        parameters.Add("@name", _user)
+        _database.ExecuteNonQuery("DELETE FROM tabUser WHERE [User] = @name", parameters)
+    End Sub
+
+    Private Sub Expect(Of T As Form)(ByVal act As Action(Of T))
+        _steps.Enqueue(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) act(DirectCast(f, T))))
+    End Sub
+
+    Private Sub _timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToArray()
+            If Not f.Modal OrElse Not f.Visible Then Continue For
+            If _steps.Count > 0 AndAlso _steps.Peek().Key Is f.GetType() Then
+                _seen.Add(f.GetType().Name)
+                _steps.Dequeue().Value.Invoke(f)
+            Else
+                ' A message or a screen the script did not expect: noted and closed.
+                _others.Add(f.GetType().Name)
+                f.Close()
+            End If
+            Exit For
+        Next
+    End Sub
+
+    Private Sub RunLoop()
+        _timer.Start()
+        Dim import As New Importing.ImportForm()
+        import.RunImport()
+        _timer.Stop()
+    End Sub
+
+    Private Sub ChooseUser(ByVal start As LessonApp.MainForm)
+        start.lstUser.SelectedItem = _user
+    End Sub
+
+    <Test>
+    Public Sub LoopRunsFromStartThroughExtrasToClose()
+        Expect(Of LessonApp.MainForm)(Sub(f)
+                                          ChooseUser(f)
+                                          f.cmdExtras.PerformClick()
+                                      End Sub)
+        Expect(Of Flashcards4.HomeForm)(Sub(f) f.miBack.PerformClick())
+        Expect(Of LessonApp.MainForm)(Sub(f) f.miClose.PerformClick())
+
+        RunLoop()
+
+        Assert.That(_seen, Iz.EqualTo(New String() {"MainForm", "HomeForm", "MainForm"}))
+        Assert.That(_others, Has.No.Member("MainForm").And.No.Member("HomeForm"))
+    End Sub
+
+    <Test>
+    Public Sub StartScreenGoesOnOnlyWithAUser()
+        ' The click is posted, so that the timer is free to close the message it shows.
+        Expect(Of LessonApp.MainForm)(Sub(f)
+                                          f.lstUser.SelectedIndex = -1
+                                          f.BeginInvoke(New MethodInvoker(AddressOf f.cmdLearn.PerformClick))
+                                      End Sub)
+        Expect(Of LessonApp.MainForm)(Sub(f) f.miClose.PerformClick())
+
+        RunLoop()
+
+        ' The learn button only showed its message: the loop never reached the selection screen.
+        Assert.That(_seen, Iz.EqualTo(New String() {"MainForm", "MainForm"}))
+        Assert.That(_others, Has.Member("MessageBoxForm").And.No.Member("SelectionDialog"))
+    End Sub
+
+End Class
