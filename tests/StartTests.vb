@@ -30,10 +30,15 @@ Public Class StartTests
 
     <TearDown>
     Public Sub TearDown()
-        _timer.Dispose()
+        _timer.Start()
+        Dim data As New Interop.DataOperations()
+        data.SetCurrentItem(data.GetRecords()(_user))
+        If data.GetTables().ContainsKey(_user) Then data.DeleteSubject(data.GetTables()(_user).Depth)
         Dim parameters As New Dictionary(Of String, Object)
         parameters.Add("@name", _user)
-        _database.ExecuteNonQuery("DELETE FROM tabUser WHERE [User] = @name", parameters)
+        parameters.Add("@prefix", _user & "%")
+        _database.ExecuteNonQuery("DELETE FROM tabUser WHERE [User] = @name OR [User] LIKE @prefix", parameters)
+        _timer.Dispose()
     End Sub
 
     Private Sub Expect(Of T As Form)(ByVal act As Action(Of T))
@@ -54,6 +59,31 @@ Public Class StartTests
             Exit For
         Next
     End Sub
+
+    ''' <summary>
+    ''' A subject with one lesson of two new cards for the test user, made through the data store.
+    ''' </summary>
+    Private Function AddLesson() As Interop.DataOperations
+        Dim data As New Interop.DataOperations()
+        data.SetCurrentItem(data.GetRecords()(_user))
+        Dim subject As New Queries.Subject()
+        subject.Caption = _user
+        data.CheckTableAccess(subject)
+        data.SetCurrentGroup(data.GetTables()(_user))
+        Dim lesson As New App.Settings.AppOptions()
+        lesson.SetLabel("L1")
+        lesson.Port = data.GetCurrentGroup().Depth
+        data.ValidateColumn(lesson)
+        data.SetCurrentBinding(data.GetEntryIndex()("L1"))
+        For Each question As String In {"q1", "q2"}
+            Dim card As New Domain.Card()
+            card.Title = question
+            card.Label = "a"
+            card.Retries = 1
+            data.AddCard(card)
+        Next
+        Return data
+    End Function
 
     Private Sub RunLoop()
         _timer.Start()
@@ -95,6 +125,68 @@ Public Class StartTests
         ' The learn button only showed its message: the loop never reached the selection screen.
         Assert.That(_seen, Iz.EqualTo(New String() {"MainForm", "MainForm"}))
         Assert.That(_others, Has.Member("MessageBoxForm").And.No.Member("SelectionDialog"))
+    End Sub
+
+    <Test>
+    Public Sub StartScreenAddsANewUserOnceAndSelectsIt()
+        _timer.Start()
+        Dim data As New Interop.DataOperations()
+        _others.Clear()
+        Using start As New LessonApp.MainForm()
+            start.SetPlayer(data)
+            start.Show()
+            start.txtNewUser.Text = _user & "b"
+            start.cmdNewUser.PerformClick()
+            Assert.That(start.lstUser.SelectedItem, Iz.EqualTo(_user & "b"))
+            Assert.That(_others, Iz.Empty)
+
+            start.txtNewUser.Text = _user & "b"
+            start.cmdNewUser.PerformClick()
+
+            Assert.That(_others, Iz.EqualTo(New String() {"MessageBoxForm"}))
+            Assert.That(start.lstUser.Items.Cast(Of String)().Count(Function(name) name = _user & "b"), Iz.EqualTo(1))
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SelectionShowsDueCardsAndAcceptLeadsToLearning()
+        _timer.Start()
+        AddLesson()
+        Dim lessons As String() = Nothing
+        Expect(Of LessonApp.MainForm)(Sub(f)
+                                          ChooseUser(f)
+                                          f.cmdLearn.PerformClick()
+                                      End Sub)
+        Expect(Of an.SelectionDialog)(Sub(f)
+                                          lessons = f.lstLesson.Items.Cast(Of String)().ToArray()
+                                          f.miLearn.PerformClick()
+                                      End Sub)
+        Expect(Of Flashcards2.FlashcardForm)(Sub(f) f.Close())
+        Expect(Of an.SelectionDialog)(Sub(f) f.miBack.PerformClick())
+        Expect(Of LessonApp.MainForm)(Sub(f) f.miClose.PerformClick())
+
+        RunLoop()
+
+        Assert.That(lessons, Iz.EqualTo(New String() {"L1 (2)"}))
+        Assert.That(_seen, Iz.EqualTo(New String() {"MainForm", "SelectionDialog", "FlashcardForm", "SelectionDialog", "MainForm"}))
+    End Sub
+
+    <Test>
+    Public Sub LessonScreenAddsALessonAndRefusesATakenName()
+        _timer.Start()
+        Dim data As Interop.DataOperations = AddLesson()
+        _others.Clear()
+        Using dialog As New bu.ExportDialog()
+            dialog.SetDataStore(data)
+            dialog.Show()
+            dialog.txtName.Text = "L2"
+            dialog.cmdAdd.PerformClick()
+            dialog.txtName.Text = "l2"
+            dialog.cmdAdd.PerformClick()
+
+            Assert.That(dialog.lstLesson.Items.Cast(Of String)().ToArray(), Iz.EqualTo(New String() {"L1", "L2"}))
+            Assert.That(_others, Iz.EqualTo(New String() {"MessageBoxForm"}))
+        End Using
     End Sub
 
 End Class

@@ -33,7 +33,7 @@ Public Class UpdaterTests
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(_dir, "MS6_Updater.exe") & """ " & ended.Id & " """ & contents & """ True")
         info.UseShellExecute = False
         Using updater As Process = Process.Start(info)
-            Assert.That(updater.WaitForExit(60000), [Is].True, "updater did not exit")
+            Assert.That(updater.WaitForExit(60000), Iz.True, "updater did not exit")
         End Using
     End Sub
 
@@ -48,11 +48,11 @@ Public Class UpdaterTests
 
         RunUpdater("data.txt;;;data_new.txt")
 
-        Assert.That(Text("data.txt"), [Is].EqualTo("new"))
-        Assert.That(Text("data_data_new.txt.ToDelete"), [Is].EqualTo("old"))
-        Assert.That(File.Exists(Path.Combine(_dir, "data_new.txt")), [Is].False)
+        Assert.That(Text("data.txt"), Iz.EqualTo("new"))
+        Assert.That(Text("data_data_new.txt.ToDelete"), Iz.EqualTo("old"))
+        Assert.That(File.Exists(Path.Combine(_dir, "data_new.txt")), Iz.False)
         Assert.That(Text(Path.Combine("Arbeitsordner", "MS6_Updater_13", "UpdateList.txt")), Does.Contain("data.txt ; data_data_new.txt.ToDelete"))
-        Assert.That(File.Exists(Path.Combine(_dir, "started")), [Is].True)
+        Assert.That(File.Exists(Path.Combine(_dir, "started")), Iz.True)
     End Sub
 
     <Test>
@@ -62,8 +62,8 @@ Public Class UpdaterTests
 
         RunUpdater("page.txt;;;page_dl.txt")
 
-        Assert.That(Text("page.txt"), [Is].EqualTo("old"))
-        Assert.That(File.Exists(Path.Combine(_dir, "page_dl.txt")), [Is].False)
+        Assert.That(Text("page.txt"), Iz.EqualTo("old"))
+        Assert.That(File.Exists(Path.Combine(_dir, "page_dl.txt")), Iz.False)
     End Sub
 
     <Test>
@@ -73,8 +73,8 @@ Public Class UpdaterTests
 
         RunUpdater("old.txt;delete;;old_dl.txt")
 
-        Assert.That(File.Exists(Path.Combine(_dir, "old.txt")), [Is].False)
-        Assert.That(Text("old_old_dl.txt.ToDelete"), [Is].EqualTo("old"))
+        Assert.That(File.Exists(Path.Combine(_dir, "old.txt")), Iz.False)
+        Assert.That(Text("old_old_dl.txt.ToDelete"), Iz.EqualTo("old"))
         Assert.That(Text(Path.Combine("Arbeitsordner", "MS6_Updater_13", "UpdateList.txt")), Does.Not.Contain("old.txt"))
     End Sub
 

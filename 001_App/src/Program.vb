@@ -4,7 +4,6 @@
 Friend Module Program
 
     Friend Sub Main()
-        Application.EnableVisualStyles()
         ErrorHandling2.ErrorReporter.RunWithErrorHandling()
     End Sub
 

@@ -15,8 +15,9 @@ Partial Public Class ErrorReporter
         Return ApplicationTitle
     End Function
 
+    ' 002's SettingText carries no name, so the settings file beside the data gets its own.
     Friend Shared Function SettingsFileName() As String
-        Return SettingText
+        Return "Settings.xml"
     End Function
 
     Friend Shared Function DataFileName() As String

@@ -8,6 +8,8 @@ Public Class MainForm
 
     Friend WithEvents lblUser As System.Windows.Forms.Label
     Friend WithEvents lstUser As System.Windows.Forms.ListBox
+    Friend WithEvents txtNewUser As System.Windows.Forms.TextBox
+    Friend WithEvents cmdNewUser As System.Windows.Forms.Button
     Friend WithEvents cmdLearn As System.Windows.Forms.Button
     Friend WithEvents cmdManage As System.Windows.Forms.Button
     Friend WithEvents cmdExtras As System.Windows.Forms.Button
@@ -29,6 +31,8 @@ Public Class MainForm
     Private Sub InitializeComponent()
         Me.lblUser = New System.Windows.Forms.Label()
         Me.lstUser = New System.Windows.Forms.ListBox()
+        Me.txtNewUser = New System.Windows.Forms.TextBox()
+        Me.cmdNewUser = New System.Windows.Forms.Button()
         Me.cmdLearn = New System.Windows.Forms.Button()
         Me.cmdManage = New System.Windows.Forms.Button()
         Me.cmdExtras = New System.Windows.Forms.Button()
@@ -47,27 +51,39 @@ Public Class MainForm
         '
         'lstUser
         '
-        Me.lstUser.Location = New System.Drawing.Point(8, 30)
-        Me.lstUser.Size = New System.Drawing.Size(224, 114)
+        Me.lstUser.Location = New System.Drawing.Point(8, 28)
+        Me.lstUser.Size = New System.Drawing.Size(224, 96)
+        '
+        'txtNewUser
+        '
+        Me.txtNewUser.Location = New System.Drawing.Point(8, 128)
+        Me.txtNewUser.Size = New System.Drawing.Size(150, 22)
+        '
+        'cmdNewUser
+        '
+        Me.cmdNewUser.BackColor = System.Drawing.Color.Gainsboro
+        Me.cmdNewUser.Location = New System.Drawing.Point(162, 126)
+        Me.cmdNewUser.Size = New System.Drawing.Size(70, 26)
+        Me.cmdNewUser.Text = "Neu"
         '
         'cmdLearn
         '
         Me.cmdLearn.BackColor = System.Drawing.Color.Gainsboro
-        Me.cmdLearn.Location = New System.Drawing.Point(8, 152)
+        Me.cmdLearn.Location = New System.Drawing.Point(8, 158)
         Me.cmdLearn.Size = New System.Drawing.Size(224, 28)
         Me.cmdLearn.Text = "Lernen"
         '
         'cmdManage
         '
         Me.cmdManage.BackColor = System.Drawing.Color.Gainsboro
-        Me.cmdManage.Location = New System.Drawing.Point(8, 186)
+        Me.cmdManage.Location = New System.Drawing.Point(8, 192)
         Me.cmdManage.Size = New System.Drawing.Size(224, 28)
         Me.cmdManage.Text = "Verwalten"
         '
         'cmdExtras
         '
         Me.cmdExtras.BackColor = System.Drawing.Color.Gainsboro
-        Me.cmdExtras.Location = New System.Drawing.Point(8, 220)
+        Me.cmdExtras.Location = New System.Drawing.Point(8, 226)
         Me.cmdExtras.Size = New System.Drawing.Size(224, 28)
         Me.cmdExtras.Text = "Extras"
         '
@@ -89,6 +105,8 @@ Public Class MainForm
         Me.ControlBox = False
         Me.Controls.Add(Me.lblUser)
         Me.Controls.Add(Me.lstUser)
+        Me.Controls.Add(Me.txtNewUser)
+        Me.Controls.Add(Me.cmdNewUser)
         Me.Controls.Add(Me.cmdLearn)
         Me.Controls.Add(Me.cmdManage)
         Me.Controls.Add(Me.cmdExtras)
@@ -103,13 +121,17 @@ Public Class MainForm
     ''' </summary>
     Friend Sub SetPlayer(ByVal dataStore As Interop.DataOperations)
         _dataStore = dataStore
+        FillUsers(_dataStore.GetCurrentItem())
+    End Sub
+
+    Private Sub FillUsers(ByVal selected As App.Reporting.ReportDocument)
         _users = _dataStore.GetRecords()
         lstUser.Items.Clear()
         For Each name As String In _users.Keys
             lstUser.Items.Add(name)
         Next
-        If _dataStore.GetCurrentItem() IsNot Nothing AndAlso _users.ContainsKey(_dataStore.GetCurrentItem().Title) Then
-            lstUser.SelectedItem = _dataStore.GetCurrentItem().Title
+        If selected IsNot Nothing AndAlso _users.ContainsKey(selected.Title) Then
+            lstUser.SelectedItem = selected.Title
         ElseIf lstUser.Items.Count > 0 Then
             lstUser.SelectedIndex = 0
         End If
@@ -131,6 +153,23 @@ Public Class MainForm
         End If
         _session.bou = direction
         Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Adds a user of the typed name (an empty database has none) and selects it.
+    ''' </summary>
+    Private Sub cmdNewUser_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdNewUser.Click
+        If txtNewUser.Text.Trim().Length = 0 Then
+            MessageBox.Show("Bitte geben Sie einen Namen ein.", ErrorHandling2.ErrorReporter.npi)
+            Exit Sub
+        End If
+        Dim user As App.Reporting.ReportDocument = _dataStore.AddUser(txtNewUser.Text.Trim())
+        If user Is Nothing Then
+            MessageBox.Show("Diesen Benutzer gibt es schon.", ErrorHandling2.ErrorReporter.npi)
+            Exit Sub
+        End If
+        txtNewUser.Text = ""
+        FillUsers(user)
     End Sub
 
     Private Sub cmdLearn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdLearn.Click
