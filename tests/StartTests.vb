@@ -149,6 +149,34 @@ Public Class StartTests
     End Sub
 
     <Test>
+    Public Sub OptionsAreSavedToTheSettingsFileAndReadAgain()
+        _timer.Start()
+        Dim data As New Interop.DataOperations()
+        Dim questionFont As Integer = data.GetMaxRetries()
+        Dim picture As Boolean = data.GetAutoSave()
+        Try
+            Using options As New Options.OptionsForm()
+                options.SetSettingsStore(data)
+                options.Show()
+                options.nudQuestionFont.Value = If(questionFont = 12, 11, 12)
+                options.chkPicture.Checked = Not picture
+                options.miSave.PerformClick()
+            End Using
+
+            Dim again As New Interop.DataOperations()
+            Assert.That(again.GetMaxRetries(), Iz.EqualTo(If(questionFont = 12, 11, 12)))
+            Assert.That(again.GetAutoSave(), Iz.EqualTo(Not picture))
+        Finally
+            Using options As New Options.OptionsForm()
+                options.SetSettingsStore(data)
+                options.nudQuestionFont.Value = questionFont
+                options.chkPicture.Checked = picture
+                options.miSave.PerformClick()
+            End Using
+        End Try
+    End Sub
+
+    <Test>
     Public Sub SelectionShowsDueCardsAndAcceptLeadsToLearning()
         _timer.Start()
         AddLesson()
