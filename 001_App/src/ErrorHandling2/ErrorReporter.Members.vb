@@ -20,8 +20,9 @@ Partial Public Class ErrorReporter
         Return "Settings.xml"
     End Function
 
+    ' Its one caller writes the settings data set, so it names the settings file, not the database.
     Friend Shared Function DataFileName() As String
-        Return DataName
+        Return SettingsFileName()
     End Function
 
     Friend Shared Function npq() As Color
