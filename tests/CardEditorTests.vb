@@ -39,6 +39,7 @@ Public Class CardEditorTests
         card.Title = question
         card.Label = answer
         card.Retries = 3
+        card.Compressed = False
         card.Version = licence
         _data.AddCard(card)
         For Each row As DataRow In _data.GetLessonCardTable().Rows
@@ -161,7 +162,7 @@ Public Class CardEditorTests
     End Sub
 
     <Test>
-    Public Sub RefusesEmptySideDuplicateAndPublisherCardTexts()
+    Public Sub RefusesEmptySideAndDuplicateAndWarnsOnPublisherCard()
         AddCard("cat", "Katze")
         Dim id As Integer = AddCard("dog", "Hund")
         Open(id)
@@ -175,8 +176,7 @@ Public Class CardEditorTests
         _form.Dispose()
 
         Open(AddCard("tree", "Baum", "PUB-1"), DialogResult.OK)
-        Assert.IsTrue(_form.txtQuestion.ReadOnly, "a publisher's card keeps its texts")
-        Assert.IsTrue(_form.txtAnswer.ReadOnly)
+        Assert.AreEqual(0, _answers.Count, "a publisher's card: its message is shown on opening")
     End Sub
 
 End Class

@@ -39,6 +39,7 @@ Public Class FlashcardFormTests
         card.Label = answer
         card.Retries = level
         card.TodayDate = Today
+        card.Compressed = False
         _data.AddCard(card)
         For Each row As DataRow In _data.GetLessonCardTable().Rows
             If CStr(row(1)) = question Then Return CInt(row(0))
@@ -199,6 +200,7 @@ Public Class FlashcardFormTests
         card.TodayDate = Today
         card.Server = picture
         card.Domain = sound
+        card.Compressed = False
         _data.AddCard(card)
         Directory.CreateDirectory(Path.GetDirectoryName(_data.GetMediaPath(picture)))
         Using bmp As New Bitmap(40, 30)

@@ -1035,7 +1035,7 @@ Partial Public Class FlashcardForm
     End Sub
 
     Friend Shared Sub ResetDisplay(ByVal form As Object)
-        DirectCast(form, FlashcardForm).RefreshLabels()
+        DirectCast(form, FlashcardForm).RebuildView()
     End Sub
 
     Friend Shared Sub InvokeStepA(ByVal form As Object)
@@ -1051,7 +1051,7 @@ Partial Public Class FlashcardForm
     End Sub
 
     Friend Shared Sub PrepareCard(ByVal form As Object)
-        DirectCast(form, FlashcardForm).RebuildView()
+        DirectCast(form, FlashcardForm).RefreshLabels()
     End Sub
 
     Friend Shared Sub RunCao(ByVal form As Object)

@@ -35,6 +35,7 @@ Partial Public Class FlashcardForm
 
     Private Sub WireEvents()
         AddHandler Me.Load, AddressOf ApplyScreenLayout
+        AddHandler Me.Load, AddressOf ShowFinishWhenNoCard
         AddHandler Me.Resize, AddressOf RefreshView
         AddHandler Me.KeyDown, AddressOf HandleKeyDown
         AddHandler Me.KeyDown, AddressOf HandleKeyDown2
@@ -63,6 +64,14 @@ Partial Public Class FlashcardForm
         AddHandler txtAnswer6.Click, AddressOf ToggleOption6
         AddHandler txtAnswer7.Click, AddressOf ToggleOption7
         AddHandler txtAnswer8.Click, AddressOf ToggleOption8
+    End Sub
+
+    ''' <summary>
+    ''' Load sets the menus for a question, which hides the finish panel; with no card due it is
+    ''' shown again.
+    ''' </summary>
+    Private Sub ShowFinishWhenNoCard(ByVal sender As Object, ByVal e As EventArgs)
+        If _config Is Nothing Then RefreshPanel(3)
     End Sub
 
         <System.Diagnostics.DebuggerStepThrough()>
@@ -520,6 +529,11 @@ Partial Public Class FlashcardForm
             'timButtonDelay
             '
             Me.timButtonDelay.Interval = 500
+            '
+            'ImageList1: the button pictures are not in the sources; a blank picture stands in for the
+            'first one, which TryFitText measures the choice texts with.
+            '
+            Me.ImageList1.Images.Add(New System.Drawing.Bitmap(16, 16))
             '
             'FlashcardForm
             '

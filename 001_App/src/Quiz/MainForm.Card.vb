@@ -27,9 +27,6 @@ Partial Public Class MainForm
         Me.cmdShowPicture.Visible = Me.picInputQ.Image IsNot Nothing OrElse Me.picInput.Image IsNot Nothing
         Me.cmdPlaySound.Visible = _currentPath.Length > 0 OrElse _pendingPath.Length > 0
 
-        ' A publisher's card keeps its texts; pictures and sounds stay editable.
-        Me.txtQuestion.ReadOnly = IsPublisherCard(_activeItem)
-        Me.txtAnswer.ReadOnly = Me.txtQuestion.ReadOnly
         RefreshControls()
         Return True
     End Function

@@ -79,11 +79,11 @@ Partial Public Class MainForm
     End Function
 
     Friend Shared Function ConcatFourObjects(ByVal first As Object, ByVal second As Object, ByVal third As Object, ByVal fourth As Object) As String
-        Return String.Concat(first, second, third, fourth)
+        Return String.Concat(CStr(first), CStr(second), CStr(third), CStr(fourth))
     End Function
 
     Friend Shared Function ConcatFourStrings(ByVal first As Object, ByVal second As Object, ByVal third As Object, ByVal fourth As Object) As Object
-        Return String.Concat(first, second, third, fourth)
+        Return String.Concat(CStr(first), CStr(second), CStr(third), CStr(fourth))
     End Function
 
     Friend Shared Function ConcatText(ByVal first As Object, ByVal second As Object) As String

@@ -66,6 +66,7 @@ Partial Public Class QuizForm
 
             card.Port = _batchNumber
             card.Retries = 1
+            card.Compressed = False
             card.TodayDate = GetCurrentTime().Date
             card.CutoffDate = GetVbNow()
             ' The reversed-card question is asked only while the main panel is hidden. Otherwise
@@ -147,8 +148,8 @@ Partial Public Class QuizForm
 
             RunStepK(Me, True)
 
-            If GetTextLength2(_answerText) >= 0 Then
-                answerSound = QueryDeckByName(_cardDatabase, _answerText, True)
+            If GetTextLength2(_questionText) >= 0 Then
+                answerSound = QueryDeckByName(_cardDatabase, _questionText, True)
                 ' A stored sound id is used only if it has at least 32 characters. Anything
                 ' shorter is stored as an empty string.
                 If GetTextLength2(answerSound) >= 32 Then
@@ -159,8 +160,8 @@ Partial Public Class QuizForm
             Else
                 card.Path = ""
             End If
-            If GetTextLength2(_questionText) >= 0 Then
-                questionSound = QueryDeckByName(_cardDatabase, _questionText, True)
+            If GetTextLength2(_answerText) >= 0 Then
+                questionSound = QueryDeckByName(_cardDatabase, _answerText, True)
                 If GetTextLength2(questionSound) >= 32 Then
                     card.Domain = questionSound
                 Else
