@@ -81,6 +81,9 @@ Public Class DataLayerTests
 
         Dim due = _repository.GetGroupedCardsByLesson(lesson.Timeout, 0)
         Assert.That(due("1").Values(0).Title, [Is].EqualTo("perro"))
+        ' By direction: the card is stored as a reversed card (2), so question-to-answer (1) has none.
+        Assert.That(_repository.GetGroupedCardsByLesson(lesson.Timeout, 2).Count, [Is].EqualTo(1))
+        Assert.That(_repository.GetGroupedCardsByLesson(lesson.Timeout, 1).Count, [Is].EqualTo(0))
 
         ' A right answer moves the card up, never past level 6; the next date follows the level.
         card.Retries = 7
@@ -142,6 +145,38 @@ Public Class DataLayerTests
     End Sub
 
     <Test>
+    Public Sub EditingACardAlsoChangesItsReversedCopy()
+        Dim lesson As App.Settings.AppOptions = NewLesson(NewSubject("Spanish"), "Animals")
+        Dim old As New Domain.Card()
+        old.Port = lesson.Timeout
+        old.Title = "perro"
+        old.Label = "dog"
+        old.Retries = 2
+        old.Compressed = False
+        _repository.BuildRecordScript(old)
+        Dim reversed As Domain.Card = Interop.DataOperations.ReverseOf(old)
+        _repository.BuildRecordScript(reversed)
+
+        Dim edited As Domain.Card = _repository.FindCard(CInt(old.Position))
+        edited.Label = "hound"
+        Dim isNew As Boolean
+        _repository.SaveCard(edited, old, isNew)
+        Assert.That(_repository.FindCard(CInt(old.Position)).Label, [Is].EqualTo("hound"))
+        Assert.That(_repository.FindCard(CInt(old.Position)).Retries, [Is].EqualTo(2), "the level is kept")
+        Assert.That(_repository.FindCard(CInt(reversed.Position)).Title, [Is].EqualTo("hound"))
+        Assert.That(_repository.FindCard(CInt(reversed.Position)).Label, [Is].EqualTo("perro"))
+    End Sub
+
+    <Test>
+    Public Sub UsersAreAddedOnceByName()
+        Dim operations As New Interop.DataOperations(_repository)
+        Assert.That(operations.GetRecords().Keys, [Is].EquivalentTo({"Ann"}))
+        Dim bob As App.Reporting.ReportDocument = operations.AddUser("Bob")
+        Assert.That(operations.GetRecords()("Bob").Index, [Is].EqualTo(bob.Index))
+        Assert.That(operations.AddUser("Bob"), [Is].Null, "a taken name is refused")
+    End Sub
+
+    <Test>
     Public Sub StatisticsOfALearningSession()
         Dim record As New e.KeyRef()
         record.Segment02 = _userId
@@ -174,6 +209,17 @@ Public Class DataLayerTests
         Next
         table.DataSet.WriteXml(file)
         Assert.That(New Interop.DataOperations(_repository).GetAutoSave(), [Is].True)
+
+        ' Font sizes saved by the options screen are read at the next start.
+        Using options As New Options.OptionsForm()
+            options.SetSettingsStore(operations)
+            options.nudQuestionFont.Value = 12
+            options.nudAnswerFont.Value = 14
+            options.miSave.PerformClick()
+        End Using
+        Dim again As New Interop.DataOperations(_repository)
+        Assert.That(again.GetQuestionFontSize(), [Is].EqualTo(12))
+        Assert.That(again.GetAnswerFontSize(), [Is].EqualTo(14))
     End Sub
 
     <Test>
@@ -189,6 +235,25 @@ Public Class DataLayerTests
         card.Label = "too many"
         Assert.That(operations.AddCard(card), [Is].EqualTo(-1))
         Assert.That(_repository.CountCards(), [Is].EqualTo(Licensing.ProductConfig.BufferSize))
+    End Sub
+
+    <Test>
+    Public Sub TrialLimitRefusesTheNextLesson()
+        Dim subject As Queries.Subject = NewSubject("Spanish")
+        NewLesson(subject, "Animals")
+        Dim operations As New Interop.DataOperations(_repository)
+        operations.SetCurrentGroup(subject)
+        Dim lesson As New App.Settings.AppOptions()
+        lesson.SetLabel("Food")
+        lesson.Port = subject.Depth
+        Dim limit As Integer = Licensing.ProductConfig.ConnectTimeoutSeconds
+        Try
+            Licensing.ProductConfig.ConnectTimeoutSeconds = 1
+            Assert.That(operations.ValidateColumn(lesson), [Is].EqualTo(-1))
+        Finally
+            Licensing.ProductConfig.ConnectTimeoutSeconds = limit
+        End Try
+        Assert.That(_repository.LoadLessons(subject.Depth).Keys, [Is].EquivalentTo({"Animals"}))
     End Sub
 
 End Class

@@ -23,7 +23,7 @@ Namespace Flashcards
             sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAE8AdwBuAGUAcgAgAD0AIAA="), IntToLabel(ToIntegerValue(ChooseIf(card.Width <> 0, 0, 1)))))
             sSQL = CStr(JoinThreeValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFMAbwB1AG4AZABPAHcAbgBlAHIAIAA9ACAA"), IntToLabel(ToIntegerValue(ChooseIf(card.Height <> 0, 0, 1)))))
             sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAE0AZQBkAGkAYQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgAgAD0AIAAnAA=="), Replace(card.Path, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
-            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode(""), Replace(card.Domain, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
+            sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAE0AZQBkAGkAYQBGAGkAbABlAEEAbgBzAHcAZQByACAAPQAgACcA"), Replace(card.Domain, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
             sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBRAHUAZQBzAHQAaQBvAG4AIAA9ACAAJwA="), Replace(card.Address, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
             sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgAgAD0AIAAnAA=="), Replace(card.Server, "'", "''"), TextHelpers.DecodeBase64Unicode("JwAgAA==")))
             sSQL = CStr(JoinFourValues(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAE0AbwBkAGkAZgB5AGMAYQB0AGkAbwBuAEQAYQB0AGUAIAA9ACAAJwA="), ReadCgIdAlt(card), TextHelpers.DecodeBase64Unicode("JwAgAA==")))

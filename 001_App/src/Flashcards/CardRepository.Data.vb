@@ -1,7 +1,7 @@
 Namespace Flashcards
 Partial Friend Class CardRepository
 
-    ' Rows that the screens need and no given query covers: users, subjects, lessons, new cards,
+    ' Rows that the screens need and no given query covers: users, subjects, lessons, new and edited cards,
     ' learning results and level moves. Values go in as parameters; reads filter in memory.
 
 #Region "Users"
@@ -145,6 +145,13 @@ Partial Friend Class CardRepository
             "VALUES (@lesson, @question, @answer, @rtfQuestion, @rtfAnswer, @level, @lastDate, @nextDate, @reverse, @picOwner, @soundOwner, @mediaQuestion, @mediaAnswer, @pictureQuestion, @pictureAnswer, @repetition, @uncorrect, @modified, @created, @licence, @band)", CardParameters(card))
         card.Position = _database.ozl("SELECT MAX(id) FROM tabCard")
         Return CInt(card.Position)
+    End Function
+
+    ''' <summary>Saves an edited card: texts, rich texts, pictures, sounds and change date; returns the rows changed.</summary>
+    Friend Function UpdateCardRecord(ByVal card As Domain.Card) As Integer
+        Dim parameters As Dictionary(Of String, Object) = CardParameters(card)
+        parameters.Add("@id", card.Position)
+        Return _database.ExecuteNonQuery("UPDATE tabCard SET Question = @question, Answer = @answer, rtfQuestion = @rtfQuestion, rtfAnswer = @rtfAnswer, PicOwner = @picOwner, SoundOwner = @soundOwner, MediaFileQuestion = @mediaQuestion, MediaFileAnswer = @mediaAnswer, PictureFileQuestion = @pictureQuestion, PictureFileAnswer = @pictureAnswer, ModifycationDate = @modified WHERE id = @id", parameters)
     End Function
 
     ''' <summary>Saves a learning result: the level (at most 6), the next date, the repetition and error counts.</summary>

@@ -26,7 +26,7 @@ Partial Friend Class CardRepository
     End Function
 
     Friend Shared Function CallNvWithCg(ByVal repository As Object, ByVal card As Object) As Integer
-        Return DirectCast(repository, CardRepository).GetCardId(DirectCast(card, Domain.Card))
+        Return DirectCast(repository, CardRepository).UpdateCardRecord(DirectCast(card, Domain.Card))
     End Function
 
     Friend Shared Function CallNhWithCg(ByVal repository As Object, ByVal card As Object) As Integer

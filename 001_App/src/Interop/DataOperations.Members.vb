@@ -193,12 +193,13 @@ Partial Friend Class DataOperations
         Return GetPath()
     End Function
 
+    ''' <summary>The question font size of the settings file (its "question#answer" entry).</summary>
     Friend Function GetQuestionFontSize() As Integer
-        Return 10
+        Return _fieldCount
     End Function
 
     Friend Function GetAnswerFontSize() As Integer
-        Return 10
+        Return _keyIndex
     End Function
 
 End Class

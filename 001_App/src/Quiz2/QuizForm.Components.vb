@@ -163,7 +163,7 @@ Partial Public Class QuizForm
         '
         buttons = New Controls.ImageButton() {Me.cmdInsertSound, Me.cmdPlaySound, Me.cmdRemoveSound, Me.cmdInsertPicture, Me.cmdShowPicture, Me.cmdRemovePicture, Me.cmdMC_Template}
         For index As Integer = 0 To buttons.Length - 1
-            buttons(index).Location = New System.Drawing.Point(2 + index * 34, 214)
+            buttons(index).Location = New System.Drawing.Point(2 + index * 34, 228)
             buttons(index).Size = New System.Drawing.Size(32, 32)
             buttons(index).TabStop = False
         Next
@@ -209,10 +209,10 @@ Partial Public Class QuizForm
     End Sub
 
     ''' <summary>
-    ''' Loads the chosen picture into the picture box of the focused side (question or answer) and
-    ''' keeps its path in the Tag, where SubmitCurrentRecord takes it from.
+    ''' Asks for a picture for the focused side (question or answer), loads it into that side's
+    ''' picture box and keeps its path in the Tag, where SubmitCurrentRecord takes it from.
     ''' </summary>
-    Private Sub InsertPicture(ByVal path As String)
+    Private Sub InsertPicture()
         Dim picture As Object
         If GetControlFocused(GetQuestionTextBox2(Me)) Then
             picture = GetQuestionPictureBoxC(Me)
@@ -227,6 +227,10 @@ Partial Public Class QuizForm
             SetFormMenu(Me, GetMainMenuBar(Me))
             Return
         End If
+        Dim path As String = FileChooser("*.jpg;*.jpeg;*.bmp;*.gif;*.png|*.jpg;*.jpeg;*.bmp;*.gif;*.png")
+        If GetStringLength(path) = 0 OrElse Not FileExists(path) Then
+            Return
+        End If
         SetPictureImage(picture, New System.Drawing.Bitmap(path))
         SetControlTag(picture, path)
         SetControlVisible(GetShowPictureButtonB(Me), True)
@@ -237,11 +241,7 @@ Partial Public Class QuizForm
     Private Sub OnInsertPicture(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             RefreshLoxState(Me)
-            Dim path As String = FileChooser("*.jpg;*.jpeg;*.bmp;*.gif;*.png|*.jpg;*.jpeg;*.bmp;*.gif;*.png")
-            If GetStringLength(path) = 0 OrElse Not FileExists(path) Then
-                Return
-            End If
-            InsertPicture(path)
+            InsertPicture()
         Catch ex As Exception
             ReportError(Me, ex, True)
             SetFormMenu(Me, GetMainMenuBar(Me))
