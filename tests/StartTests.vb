@@ -200,6 +200,29 @@ Public Class StartTests
     End Sub
 
     <Test>
+    Public Sub ManageMenuOpensNewCardsForTheChosenLesson()
+        _timer.Start()
+        AddLesson()
+        Dim heading As String = Nothing
+        Expect(Of LessonApp.MainForm)(Sub(f)
+                                          ChooseUser(f)
+                                          f.cmdManage.PerformClick()
+                                      End Sub)
+        Expect(Of am.ListDialog)(Sub(f) f.cmdNewCards.PerformClick())
+        Expect(Of Quiz2.QuizForm)(Sub(f)
+                                      heading = f.lblSubjectLesson.Text
+                                      f.Close()
+                                  End Sub)
+        Expect(Of am.ListDialog)(Sub(f) f.miBack.PerformClick())
+        Expect(Of LessonApp.MainForm)(Sub(f) f.miClose.PerformClick())
+
+        RunLoop()
+
+        Assert.That(_seen, Iz.EqualTo(New String() {"MainForm", "ListDialog", "QuizForm", "ListDialog", "MainForm"}))
+        Assert.That(heading, Does.Contain("L1"))
+    End Sub
+
+    <Test>
     Public Sub LessonScreenAddsALessonAndRefusesATakenName()
         _timer.Start()
         Dim data As Interop.DataOperations = AddLesson()

@@ -67,13 +67,13 @@ Public Class HomeForm
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = ErrorHandling2.ErrorReporter.GetFormBackColor()
+        Me.Menu = Me.MainMenu1
         Me.ClientSize = New System.Drawing.Size(240, 268)
         Me.ControlBox = False
         Me.Controls.Add(Me.cmdSubjects)
         Me.Controls.Add(Me.cmdLessons)
         Me.Controls.Add(Me.cmdBrowse)
         Me.Controls.Add(Me.cmdOptions)
-        Me.Menu = Me.MainMenu1
         Me.MinimizeBox = False
         Me.Text = ErrorHandling2.ErrorReporter.FormTitle()
         Me.ResumeLayout(False)

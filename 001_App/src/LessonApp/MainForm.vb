@@ -101,6 +101,7 @@ Public Class MainForm
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = ErrorHandling2.ErrorReporter.GetFormBackColor()
+        Me.Menu = Me.MainMenu1
         Me.ClientSize = New System.Drawing.Size(240, 268)
         Me.ControlBox = False
         Me.Controls.Add(Me.lblUser)
@@ -110,7 +111,6 @@ Public Class MainForm
         Me.Controls.Add(Me.cmdLearn)
         Me.Controls.Add(Me.cmdManage)
         Me.Controls.Add(Me.cmdExtras)
-        Me.Menu = Me.MainMenu1
         Me.MinimizeBox = False
         Me.Text = ErrorHandling2.ErrorReporter.FormTitle()
         Me.ResumeLayout(False)

@@ -130,6 +130,7 @@ Public Class OptionsForm
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = ErrorHandling2.ErrorReporter.GetFormBackColor()
+        Me.Menu = Me.MainMenu1
         Me.ClientSize = New System.Drawing.Size(240, 268)
         Me.ControlBox = False
         Me.Controls.Add(Me.lblQuestionFont)
@@ -142,7 +143,6 @@ Public Class OptionsForm
         Me.Controls.Add(Me.nudKeyLeft)
         Me.Controls.Add(Me.lblKeyRight)
         Me.Controls.Add(Me.nudKeyRight)
-        Me.Menu = Me.MainMenu1
         Me.MinimizeBox = False
         Me.Text = ErrorHandling2.ErrorReporter.FormTitle()
         Me.ResumeLayout(False)

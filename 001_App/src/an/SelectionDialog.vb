@@ -90,6 +90,7 @@ Public Class SelectionDialog
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = ErrorHandling2.ErrorReporter.GetFormBackColor()
+        Me.Menu = Me.MainMenu1
         Me.ClientSize = New System.Drawing.Size(240, 268)
         Me.ControlBox = False
         Me.Controls.Add(Me.lblSubject)
@@ -98,7 +99,6 @@ Public Class SelectionDialog
         Me.Controls.Add(Me.lstLesson)
         Me.Controls.Add(Me.lblDirection)
         Me.Controls.Add(Me.cboDirection)
-        Me.Menu = Me.MainMenu1
         Me.MinimizeBox = False
         Me.Text = ErrorHandling2.ErrorReporter.FormTitle()
         Me.ResumeLayout(False)

@@ -94,6 +94,7 @@ Public Class ExportDialog
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = ErrorHandling2.ErrorReporter.GetFormBackColor()
+        Me.Menu = Me.MainMenu1
         Me.ClientSize = New System.Drawing.Size(240, 268)
         Me.ControlBox = False
         Me.Controls.Add(Me.lblSubject)
@@ -103,7 +104,6 @@ Public Class ExportDialog
         Me.Controls.Add(Me.cmdAdd)
         Me.Controls.Add(Me.cmdRename)
         Me.Controls.Add(Me.cmdDelete)
-        Me.Menu = Me.MainMenu1
         Me.MinimizeBox = False
         Me.Text = ErrorHandling2.ErrorReporter.FormTitle()
         Me.ResumeLayout(False)
