@@ -56,7 +56,7 @@ Namespace Flashcards3
 
                     currentCard = CType(GetRecordValue(_cardSet), Card)
 
-                    If currentCard IsNot Nothing AndAlso ParseDoubleText(GetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), "UpdateChar").ToString()) = currentCard.Position Then
+                    If currentCard IsNot Nothing AndAlso ParseDoubleText(GetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), "id").ToString()) = currentCard.Position Then
 
                         oldQuestion = GetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("UQB1AGUAcwB0AGkAbwBuAA==")).ToString()
                         oldAnswer = GetRowField(GetRowAt(GetDataTableRowsB(_cardTable), index), TextHelpers.DecodeBase64Unicode("QQBuAHMAdwBlAHIA")).ToString()
