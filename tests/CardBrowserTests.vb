@@ -125,17 +125,31 @@ Public Class CardBrowserTests
     End Sub
 
     <Test>
-    Public Sub Delete_RemovesTheSelectedCards_AfterYes()
+    Public Sub Delete_RemovesTheSelectedCards_AfterYes_ButKeepsAPublishersCard()
+        ' a publisher's card (Version longer than 2 characters) among the selected ones
+        Dim card As New Domain.Card()
+        card.Title = "pq"
+        card.Label = "pa"
+        card.Port = _lesson.Timeout
+        card.Retries = 1
+        card.Version = "PUB-1"
+        card.Compressed = False
+        Assert.That(_data.AddCard(card), Iz.GreaterThan(0))
+        _browser.cboSelectLesson.SelectedIndex = -1
+        _browser.cboSelectLesson.SelectedIndex = 0
         _browser.miSelectAll.PerformClick()
+        Assert.That(_browser.lblNumOfSelectedCards.Text, Iz.EqualTo(Selected(4)))
         Using answer As New DialogAnswerer(DialogResult.No)
             _browser.miDeleteCards.PerformClick()
         End Using
-        Assert.That(Levels().Length, Iz.EqualTo(3))
+        Assert.That(Levels().Length, Iz.EqualTo(4))
         Using answer As New DialogAnswerer(DialogResult.Yes)
             _browser.miDeleteCards.PerformClick()
+            Assert.That(answer.Seen.Count, Iz.EqualTo(2))
         End Using
-        Assert.That(Levels().Length, Iz.EqualTo(0))
-        Assert.That(CType(_browser.dgCards.DataSource, DataTable).Rows.Count, Iz.EqualTo(0))
+        Dim rows = _data.GetLessonCards(_lesson.Timeout).Rows.Cast(Of DataRow)()
+        Assert.That(rows.Select(Function(r) r(1).ToString()), Iz.EqualTo(New String() {"pq"}))
+        Assert.That(CType(_browser.dgCards.DataSource, DataTable).Rows.Count, Iz.EqualTo(1))
     End Sub
 
     <Test>
