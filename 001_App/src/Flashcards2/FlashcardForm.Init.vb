@@ -132,9 +132,9 @@ Partial Public Class FlashcardForm
             Me.lblNumOfCardsToDo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
             Me.lblNumOfCardsToDo.Font = New System.Drawing.Font(TextHelpers.DecodeBase64Unicode("TgBpAG4AYQA="), 9.0!, System.Drawing.FontStyle.Bold)
             Me.lblNumOfCardsToDo.ForeColor = System.Drawing.Color.White
-            Me.lblNumOfCardsToDo.Location = New System.Drawing.Point(114, 13)
+            Me.lblNumOfCardsToDo.Location = New System.Drawing.Point(114, 16)
             Me.lblNumOfCardsToDo.Name = TextHelpers.DecodeBase64Unicode("")
-            Me.lblNumOfCardsToDo.Size = New System.Drawing.Size(60, 14)
+            Me.lblNumOfCardsToDo.Size = New System.Drawing.Size(60, 16)
             Me.lblNumOfCardsToDo.Text = TextHelpers.DecodeBase64Unicode("")
             Me.lblNumOfCardsToDo.TextAlign = System.Drawing.ContentAlignment.TopRight
             '
@@ -142,7 +142,7 @@ Partial Public Class FlashcardForm
             '
             Me.txtQuestion.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
             Me.txtQuestion.Font = New System.Drawing.Font(TextHelpers.DecodeBase64Unicode("TgBpAG4AYQA="), 9.0!, System.Drawing.FontStyle.Regular)
-            Me.txtQuestion.Location = New System.Drawing.Point(0, 28)
+            Me.txtQuestion.Location = New System.Drawing.Point(0, 32)
             Me.txtQuestion.Multiline = True
             Me.txtQuestion.Name = TextHelpers.DecodeBase64Unicode("dAB4AHQAUQB1AGUAcwB0AGkAbwBuAA==")
             Me.txtQuestion.Size = New System.Drawing.Size(176, 75)
@@ -180,7 +180,7 @@ Partial Public Class FlashcardForm
             Me.lblLevel.ForeColor = System.Drawing.Color.White
             Me.lblLevel.Location = New System.Drawing.Point(90, 104)
             Me.lblLevel.Name = TextHelpers.DecodeBase64Unicode("")
-            Me.lblLevel.Size = New System.Drawing.Size(83, 13)
+            Me.lblLevel.Size = New System.Drawing.Size(83, 16)
             Me.lblLevel.Text = TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsADoAIAAyAA==")
             Me.lblLevel.TextAlign = System.Drawing.ContentAlignment.TopRight
             '
@@ -190,16 +190,16 @@ Partial Public Class FlashcardForm
             Me.lblDescSolution.ForeColor = System.Drawing.Color.White
             Me.lblDescSolution.Location = New System.Drawing.Point(0, 104)
             Me.lblDescSolution.Name = TextHelpers.DecodeBase64Unicode("bABiAGwAQQBuAHMAdwBlAHIA")
-            Me.lblDescSolution.Size = New System.Drawing.Size(83, 13)
+            Me.lblDescSolution.Size = New System.Drawing.Size(83, 16)
             Me.lblDescSolution.Text = TextHelpers.DecodeBase64Unicode("QQBuAHQAdwBvAHIAdAA=")
             '
             'lblDescQuestion
             '
             Me.lblDescQuestion.Font = New System.Drawing.Font(TextHelpers.DecodeBase64Unicode("TgBpAG4AYQA="), 9.0!, System.Drawing.FontStyle.Bold)
             Me.lblDescQuestion.ForeColor = System.Drawing.Color.White
-            Me.lblDescQuestion.Location = New System.Drawing.Point(2, 13)
+            Me.lblDescQuestion.Location = New System.Drawing.Point(2, 16)
             Me.lblDescQuestion.Name = TextHelpers.DecodeBase64Unicode("bABiAGwAUQB1AGUAcwB0AGkAbwBuAA==")
-            Me.lblDescQuestion.Size = New System.Drawing.Size(51, 14)
+            Me.lblDescQuestion.Size = New System.Drawing.Size(51, 16)
             Me.lblDescQuestion.Text = TextHelpers.DecodeBase64Unicode("")
             '
             'timSlideShow
@@ -241,7 +241,7 @@ Partial Public Class FlashcardForm
             Me.lblFinishTitle.ForeColor = System.Drawing.Color.DarkOrange
             Me.lblFinishTitle.Location = New System.Drawing.Point(3, 12)
             Me.lblFinishTitle.Name = TextHelpers.DecodeBase64Unicode("")
-            Me.lblFinishTitle.Size = New System.Drawing.Size(115, 21)
+            Me.lblFinishTitle.Size = New System.Drawing.Size(115, 24)
             Me.lblFinishTitle.Text = TextHelpers.DecodeBase64Unicode("QgByAGEAdgBvACEA")
             Me.lblFinishTitle.TextAlign = System.Drawing.ContentAlignment.TopCenter
             '
@@ -484,9 +484,9 @@ Partial Public Class FlashcardForm
             Me.lblSlideTime.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
             Me.lblSlideTime.Font = New System.Drawing.Font(TextHelpers.DecodeBase64Unicode("TgBpAG4AYQA="), 9.0!, System.Drawing.FontStyle.Bold)
             Me.lblSlideTime.ForeColor = System.Drawing.Color.White
-            Me.lblSlideTime.Location = New System.Drawing.Point(64, 13)
+            Me.lblSlideTime.Location = New System.Drawing.Point(64, 16)
             Me.lblSlideTime.Name = TextHelpers.DecodeBase64Unicode("")
-            Me.lblSlideTime.Size = New System.Drawing.Size(51, 14)
+            Me.lblSlideTime.Size = New System.Drawing.Size(51, 16)
             Me.lblSlideTime.Text = TextHelpers.DecodeBase64Unicode("")
             Me.lblSlideTime.TextAlign = System.Drawing.ContentAlignment.TopCenter
             Me.lblSlideTime.Visible = False
@@ -496,14 +496,14 @@ Partial Public Class FlashcardForm
             Me.lblSubjectLesson.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
             Me.lblSubjectLesson.Font = New System.Drawing.Font(TextHelpers.DecodeBase64Unicode("TgBpAG4AYQA="), 9.0!, System.Drawing.FontStyle.Bold)
             Me.lblSubjectLesson.Location = New System.Drawing.Point(0, 0)
-            Me.lblSubjectLesson.Size = New System.Drawing.Size(176, 14)
+            Me.lblSubjectLesson.Size = New System.Drawing.Size(176, 16)
             '
             'lblDescAnswer
             '
             Me.lblDescAnswer.Font = New System.Drawing.Font(TextHelpers.DecodeBase64Unicode("TgBpAG4AYQA="), 9.0!, System.Drawing.FontStyle.Bold)
             Me.lblDescAnswer.ForeColor = System.Drawing.Color.White
             Me.lblDescAnswer.Location = New System.Drawing.Point(0, 104)
-            Me.lblDescAnswer.Size = New System.Drawing.Size(83, 13)
+            Me.lblDescAnswer.Size = New System.Drawing.Size(83, 16)
             Me.lblDescAnswer.Visible = False
             '
             'txtInput
