@@ -92,7 +92,6 @@ Namespace System.Data.SqlServerCe
         Friend ReadOnly Inner As SqliteCommand
 
         Public Sub New(ByVal commandText As String, ByVal connection As SqlCeConnection)
-            If Environment.GetEnvironmentVariable("SQLCE_TRACE") IsNot Nothing Then Console.Error.WriteLine("SQL> " & commandText)
             Inner = New SqliteCommand(Translate(commandText), connection.Inner)
         End Sub
 

@@ -135,10 +135,15 @@ Public Class CardEditorTests
         Open(id)
         _form.txtQuestion.Focus()
         _form.InsertPicture(TempFile("editor.png"))
-        Dim session As New bi.PlaybackSession()
-        session.Prepare(TempFile("editor.wav"))
+        Dim chooser As Func(Of String) = bi.PlaybackSession.SoundFileChooser
+        Dim chosen As String = TempFile("editor.wav")
+        bi.PlaybackSession.SoundFileChooser = Function() chosen
         _form.txtAnswer.Focus()
-        InvokeClick(_form.cmdInsertSound)
+        Try
+            InvokeClick(_form.cmdInsertSound)
+        Finally
+            bi.PlaybackSession.SoundFileChooser = chooser
+        End Try
         Save(DialogResult.Yes)
         Dim card As Domain.Card = _data.LoadCard(id)
         Dim picture As String = _data.GetMediaPath(card.Server)

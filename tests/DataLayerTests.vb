@@ -1,4 +1,3 @@
-Imports System.IO
 
 ''' <summary>
 ''' The data layer (Flashcards.CardRepository, Interop.DataOperations) on a database in a temp folder.

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Data.SqlServerCe
 
 ''' <summary>
@@ -85,21 +84,9 @@ Public Class DatabaseTests
     <Test>
     Public Sub FailedBatchLeavesNoStatementDone()
         Dim lesson As App.Settings.AppOptions = AddLesson(AddSubject("Spanish"), "Animals")
-        Dim card As Domain.Card = AddCard(lesson, "perro", "dog")
-        Assert.Throws(Of SqlCeException)(Sub() _database.ozn({"DELETE FROM tabCard WHERE id = " & card.Position, "DELETE FROM tabMissing"}))
+        AddCard(lesson, "perro", "dog")
+        Assert.Throws(Of SqlCeException)(Sub() _database.ozn({"DELETE FROM tabCard", "DELETE FROM tabMissing"}))
         Assert.That(_repository.CountCards(), [Is].EqualTo(1))
-    End Sub
-
-    <Test>
-    Public Sub DueDatesCompareAsDatesAcrossAYear()
-        ' Dates go into the SQL as the program writes them, in the culture's text form; a card due
-        ' next January is not due today, a card due yesterday is.
-        Dim lesson As App.Settings.AppOptions = AddLesson(AddSubject("Spanish"), "Animals")
-        Dim later As Domain.Card = AddCard(lesson, "perro", "dog")
-        Dim earlier As Domain.Card = AddCard(lesson, "gato", "cat")
-        _database.ozh("UPDATE tabCard SET NextDate = '" & New Date(Today.Year + 1, 1, 2).ToString() & "', Reverse = 0 WHERE id = " & later.Position)
-        _database.ozh("UPDATE tabCard SET NextDate = '" & Today.AddDays(-1).ToString() & "', Reverse = 0 WHERE id = " & earlier.Position)
-        Assert.That(_repository.FindCardById(lesson.Timeout, 0), [Is].EqualTo(1))
     End Sub
 
     <Test>

@@ -216,7 +216,8 @@ Public Class FlashcardFormTests
 
         Assert.That(_form.cmdPlaySound.Visible, [Is].True)
         Click(_form.cmdPlaySound)
-        Assert.That(bi.PlaybackSession.GetCurrentSource(), [Is].EqualTo(_data.GetMediaPath(sound)))
+        Dim session As bi.PlaybackSession = CType(GetType(Flashcards2.FlashcardForm).GetField("_levelSettings", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(_form), bi.PlaybackSession)
+        Assert.That(session.Source, [Is].EqualTo(_data.GetMediaPath(sound)))
     End Sub
 
     <Test>

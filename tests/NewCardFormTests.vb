@@ -11,7 +11,7 @@ Public Class NewCardFormTests
     Private _form As Quiz2.QuizForm
     Private _answers As New Queue(Of DialogResult)
     Private WithEvents _timer As Timer
-    Private _chooser As Func(Of String, String) = Quiz2.QuizForm.FileChooser
+    Private _chooser As Func(Of String) = bi.PlaybackSession.SoundFileChooser
 
     <SetUp>
     Public Sub SetUp()
@@ -25,7 +25,7 @@ Public Class NewCardFormTests
 
     <TearDown>
     Public Sub TearDown()
-        Quiz2.QuizForm.FileChooser = _chooser
+        bi.PlaybackSession.SoundFileChooser = _chooser
         _timer.Dispose()
         If _form IsNot Nothing Then _form.Dispose()
     End Sub
@@ -112,8 +112,8 @@ Public Class NewCardFormTests
         Dim sound As String = TempFile("newcard.wav")
         Type(_form.txtAnswer, "Haus")
         Type(_form.txtQuestion, "house")
-        Quiz2.QuizForm.FileChooser = Function(filter) If(filter.Contains("*.png"), picture, sound)
-        InvokeClick(_form.cmdInsertPicture)
+        bi.PlaybackSession.SoundFileChooser = Function() sound
+        _form.InsertPicture(picture)
         InvokeClick(_form.cmdInsertSound)
         Assert.IsNotNull(_form.picInputQ.Image)
         Assert.IsTrue(_form.cmdPlaySound.Visible)
@@ -125,7 +125,7 @@ Public Class NewCardFormTests
         Assert.IsNull(_form.picInputQ.Image)
         Assert.IsFalse(_form.cmdPlaySound.Visible)
         _form.txtQuestion.Focus()
-        InvokeClick(_form.cmdInsertPicture)
+        _form.InsertPicture(picture)
         InvokeClick(_form.cmdInsertSound)
         Save(DialogResult.No)
         Dim card As Domain.Card = _data.LoadCard(CInt(FindCard("house")(0)))

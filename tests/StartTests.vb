@@ -1,4 +1,3 @@
-Imports System.Linq
 
 ''' <summary>
 ''' The navigation loop of the start (ImportForm.RunImport) with its screens, driven by a timer

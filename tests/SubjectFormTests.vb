@@ -1,4 +1,3 @@
-Imports System.Linq
 
 ''' <summary>
 ''' The subject screen on a data store with a user: create, rename and delete subjects.

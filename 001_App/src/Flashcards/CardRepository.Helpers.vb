@@ -1,5 +1,3 @@
-Imports System.Runtime.CompilerServices
-
 Namespace Flashcards
 Partial Friend Class CardRepository
 

@@ -300,7 +300,7 @@ Partial Class FlashcardForm
     End Sub
 
     Friend Shared Sub SetActionButtonEnabled(ByVal button As Object, ByVal value As Boolean)
-        DirectCast(button, Global.Controls.ImageButton).Enabled = value
+        DirectCast(button, Global.Controls.ImageButton).SetEnabled(value)
     End Sub
 
     Friend Shared Function GetShowPictureButton22(ByVal form As Object) As Object

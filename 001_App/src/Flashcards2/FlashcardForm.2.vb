@@ -35,7 +35,7 @@ Partial Public Class FlashcardForm
         SetControlVisible22(GetPlaySoundButton22(Me), Not (GetStringLength(_config.Path) < 32 AndAlso GetStringLength(_config.Domain) < 32))
         SetActionButtonEnabled(GetPlaySoundButton22(Me), GetStringLength(_config.Path) >= 32)
         ' The same rule applies to the picture button: it is visible if either picture path is
-        ' long enough, and enabled only for hl.
+        ' long enough, and enabled only for Address.
         SetControlVisible22(GetShowPictureButton22(Me), Not (GetStringLength(_config.Address) < 32 AndAlso GetStringLength(_config.Server) < 32))
         SetActionButtonEnabled(GetShowPictureButton22(Me), GetStringLength(_config.Address) >= 32)
         If IsControlVisible22(GetShowPictureButton22(Me)) Then
@@ -378,8 +378,8 @@ Partial Public Class FlashcardForm
                 EnableAnswerInput(Me, False)
                 RepaintControl(Me)
 
-                ' Here only hk decides whether the picture button is visible, unlike
-                ' RefreshControls, which also checks hl.
+                ' Here only Server decides whether the picture button is visible, unlike
+                ' RefreshControls, which also checks Address.
                 ApplyVisibility(GetShowPictureButton4(Me), MeasureText(_config.Server) >= 32)
                 If IsControlOnScreen(GetShowPictureButton4(Me)) Then
                     SendControlToBack3(GetShowPictureButton4(Me))

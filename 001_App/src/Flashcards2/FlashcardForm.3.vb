@@ -107,7 +107,7 @@ Namespace Flashcards2
 
 		Private Function CreateReport() As Logging.LogLevel
 			Dim reportForm As Quiz.MainForm
-			' The deck is given the config's gc value before the report window opens.
+			' The deck is given the config's Position value before the report window opens.
 			SetCnAmi(_cardDeck, CInt(_config.Position))
 			reportForm = New Quiz.MainForm()
 			SetAutoScroll2(reportForm, False)

@@ -162,10 +162,6 @@ Partial Public Class FlashcardForm
         Return DirectCast(form, FlashcardForm).chkAnswer1
     End Function
 
-    Friend Shared Function GetCheckAnswer1Again(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).chkAnswer1
-    End Function
-
     Friend Shared Function GetCheckAnswer1Third(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).chkAnswer1
     End Function
@@ -174,15 +170,7 @@ Partial Public Class FlashcardForm
         Return DirectCast(form, FlashcardForm).chkAnswer2
     End Function
 
-    Friend Shared Function GetCheckAnswer2Again(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).chkAnswer2
-    End Function
-
     Friend Shared Function GetCheckAnswer3(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).chkAnswer3
-    End Function
-
-    Friend Shared Function GetCheckAnswer3Again(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).chkAnswer3
     End Function
 
@@ -586,19 +574,11 @@ Partial Public Class FlashcardForm
         Return DirectCast(form, FlashcardForm).txtAnswer1
     End Function
 
-    Friend Shared Function GetTextAnswer1Third(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).txtAnswer1
-    End Function
-
     Friend Shared Function GetTextAnswer2(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).txtAnswer2
     End Function
 
     Friend Shared Function GetTextAnswer2Again(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).txtAnswer2
-    End Function
-
-    Friend Shared Function GetTextAnswer2Third(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).txtAnswer2
     End Function
 
@@ -798,15 +778,7 @@ Partial Public Class FlashcardForm
         Return DirectCast(form, FlashcardForm).chkAnswer4
     End Function
 
-    Friend Shared Function LookupCheckBox4Again(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).chkAnswer4
-    End Function
-
     Friend Shared Function LookupCheckBox5(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).chkAnswer5
-    End Function
-
-    Friend Shared Function LookupCheckBox5Again(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).chkAnswer5
     End Function
 
@@ -814,23 +786,11 @@ Partial Public Class FlashcardForm
         Return DirectCast(form, FlashcardForm).chkAnswer6
     End Function
 
-    Friend Shared Function LookupCheckBox6Again(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).chkAnswer6
-    End Function
-
     Friend Shared Function LookupCheckBox7(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).chkAnswer7
     End Function
 
-    Friend Shared Function LookupCheckBox7Again(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).chkAnswer7
-    End Function
-
     Friend Shared Function LookupCheckBox8(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).chkAnswer8
-    End Function
-
-    Friend Shared Function LookupCheckBox8Again(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).chkAnswer8
     End Function
 
@@ -866,15 +826,7 @@ Partial Public Class FlashcardForm
         Return DirectCast(form, FlashcardForm).txtAnswer3
     End Function
 
-    Friend Shared Function LookupTextBox3Again(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).txtAnswer3
-    End Function
-
     Friend Shared Function LookupTextBox4(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).txtAnswer4
-    End Function
-
-    Friend Shared Function LookupTextBox4Again(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).txtAnswer4
     End Function
 
@@ -882,15 +834,7 @@ Partial Public Class FlashcardForm
         Return DirectCast(form, FlashcardForm).txtAnswer5
     End Function
 
-    Friend Shared Function LookupTextBox5Again(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).txtAnswer5
-    End Function
-
     Friend Shared Function LookupTextBox6(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).txtAnswer6
-    End Function
-
-    Friend Shared Function LookupTextBox6Again(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).txtAnswer6
     End Function
 
@@ -898,15 +842,7 @@ Partial Public Class FlashcardForm
         Return DirectCast(form, FlashcardForm).txtAnswer7
     End Function
 
-    Friend Shared Function LookupTextBox7Again(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).txtAnswer7
-    End Function
-
     Friend Shared Function LookupTextBox8(ByVal form As Object) As Object
-        Return DirectCast(form, FlashcardForm).txtAnswer8
-    End Function
-
-    Friend Shared Function LookupTextBox8Again(ByVal form As Object) As Object
         Return DirectCast(form, FlashcardForm).txtAnswer8
     End Function
 

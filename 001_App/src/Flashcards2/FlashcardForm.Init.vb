@@ -55,7 +55,6 @@ Partial Public Class FlashcardForm
         AddHandler timButtonDelay.Tick, AddressOf EndButtonDelay
         AddHandler timLevel.Tick, AddressOf FlashLevel
         AddHandler timFinish.Tick, AddressOf FlashCardsToDo
-        AddHandler timLearnDuration.Tick, AddressOf CountLearnDuration
         AddHandler txtAnswer1.Click, AddressOf ToggleOption1
         AddHandler txtAnswer2.Click, AddressOf ToggleOption2
         AddHandler txtAnswer3.Click, AddressOf ToggleOption3

@@ -243,7 +243,6 @@ Partial Public Class FlashcardForm
     End If
     End Sub
 
-    Private _learnSeconds As Integer
 
     ''' <summary>
     ''' Shows a picture of the current card, grown from the centre by the explode timer. A user
@@ -360,17 +359,6 @@ Partial Public Class FlashcardForm
             SetForeColor(GetLblNumOfCardsToDo(Me), WhiteColor())
         End If
     End Sub
-
-    ''' <summary>
-    ''' Counts the seconds spent learning while the form is open.
-    ''' </summary>
-    Private Sub CountLearnDuration(ByVal sender As Object, ByVal e As EventArgs)
-        _learnSeconds += CInt(GetTimerInterval(GetLearnDurationTimer2(Me)) / 1000)
-    End Sub
-
-    Friend Function GetLearnSeconds() As Integer
-        Return _learnSeconds
-    End Function
 
 End Class
 End Namespace

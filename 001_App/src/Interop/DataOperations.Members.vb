@@ -63,7 +63,7 @@ Partial Friend Class DataOperations
 
     ''' <summary>Stores a new card in the current lesson, with its reversed copy when asked; -1 over the trial limit.</summary>
     Friend Function AddCard(ByVal card As Domain.Card) As Integer
-        If _changeTracker IsNot Nothing AndAlso _changeTracker.GetStatus() <> Licensing2.LicenseStore.LicenseStatus.Licensed AndAlso _dataProvider.CountCards() >= Licensing.ProductConfig.BufferSize Then
+        If IsOverCardLimit() Then
             Return -1
         End If
         If _currentBinding IsNot Nothing Then card.Port = _currentBinding.Timeout
@@ -77,6 +77,11 @@ Partial Friend Class DataOperations
             stored += 1
         End If
         Return stored
+    End Function
+
+    ''' <summary>The trial's card limit: unlicensed, no card is added past ProductConfig.BufferSize.</summary>
+    Private Function IsOverCardLimit() As Boolean
+        Return _changeTracker IsNot Nothing AndAlso _changeTracker.GetStatus() <> Licensing2.LicenseStore.LicenseStatus.Licensed AndAlso _dataProvider.CountCards() >= Licensing.ProductConfig.BufferSize
     End Function
 
     ''' <summary>A copy of the card with question and answer sides (text, pictures, sounds) swapped.</summary>
@@ -127,6 +132,7 @@ Partial Friend Class DataOperations
     Friend Function CopyFilesWithProgress(ByVal owner As Object, ByVal subjectName As String, ByVal lessonName As String, ByVal ids As SortedList(Of String, String)) As Scanning.ScanState
         Dim state As New Scanning.ScanState()
         For Each key As String In ids.Keys
+            If IsOverCardLimit() Then Exit For
             Dim card As Domain.Card = _dataProvider.FindCard(CInt(key))
             If card Is Nothing Then Continue For
             Dim reversed As Domain.Card = ReverseOf(card)

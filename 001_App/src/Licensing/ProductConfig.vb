@@ -125,8 +125,8 @@ Partial Friend Class ProductConfig
 	End Function
 
 	''' <summary>
-	''' The text is read with the German date rules it is written in, whatever the device's culture.
-	''' It runs while the shared fields are first set up.
+	''' The text is read with the program's own culture (its texts are German), whatever the
+	''' device's culture. It runs while the shared fields are first set up.
 	''' </summary>
 	Friend Shared Function ParseDate(ByVal value As Object) As Date
 		Return Date.Parse(CStr(value), New System.Globalization.CultureInfo("de-DE"))

@@ -70,7 +70,7 @@ Partial Public Class QuizForm
             card.TodayDate = GetCurrentTime().Date
             card.CutoffDate = GetVbNow()
             ' The reversed-card question is asked only while the main panel is hidden. Otherwise
-            ' AddReversed stays False.
+            ' Enabled stays False.
             If Not IsControlVisibleFlag(GetMainPanelHandle(Me)) AndAlso Common.MessageDialogs.AskYesNoQuestion(TextHelpers.DecodeBase64Unicode("WgB1AHMA5AB0AHoAbABpAGMAaAAgAGUAaQBuAGUAIABWAGUAcgB0AGEAdQBzAGMAaAB0AGUAIABMAGUAcgBuAGsAYQByAHQAZQAgAGEAbgBsAGUAZwBlAG4APwA="), TextHelpers.DecodeBase64Unicode("SABpAG4AegB1AGYA/ABnAGUAbgA="), MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
                 card.Enabled = True
             Else
@@ -119,7 +119,7 @@ Partial Public Class QuizForm
                         FocusControlNow(GetQuestionBoxText2(Me))
                         Exit Sub
                     End If
-                    ' The forward card already exists, so the card is flagged IsReversed before
+                    ' The forward card already exists, so the card is flagged Compressed before
                     ' saving.
                     card.Compressed = True
                     SetMainMenuRef(Me, GetMainMenuCopy(Me))

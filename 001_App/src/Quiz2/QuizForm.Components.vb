@@ -209,10 +209,10 @@ Partial Public Class QuizForm
     End Sub
 
     ''' <summary>
-    ''' Asks for a picture for the focused side (question or answer), loads it into that side's
-    ''' picture box and keeps its path in the Tag, where SubmitCurrentRecord takes it from.
+    ''' Loads a chosen picture into the picture box of the focused side (question or answer) and
+    ''' keeps its path in the Tag, where SubmitCurrentRecord takes it from.
     ''' </summary>
-    Private Sub InsertPicture()
+    Friend Sub InsertPicture(ByVal path As String)
         Dim picture As Object
         If GetControlFocused(GetQuestionTextBox2(Me)) Then
             picture = GetQuestionPictureBoxC(Me)
@@ -227,10 +227,6 @@ Partial Public Class QuizForm
             SetFormMenu(Me, GetMainMenuBar(Me))
             Return
         End If
-        Dim path As String = FileChooser("*.jpg;*.jpeg;*.bmp;*.gif;*.png|*.jpg;*.jpeg;*.bmp;*.gif;*.png")
-        If GetStringLength(path) = 0 OrElse Not FileExists(path) Then
-            Return
-        End If
         SetPictureImage(picture, New System.Drawing.Bitmap(path))
         SetControlTag(picture, path)
         SetControlVisible(GetShowPictureButtonB(Me), True)
@@ -241,21 +237,20 @@ Partial Public Class QuizForm
     Private Sub OnInsertPicture(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             RefreshLoxState(Me)
-            InsertPicture()
+            Dim path As String = ChoosePictureFile()
+            If GetStringLength(path) = 0 OrElse Not FileExists(path) Then
+                Return
+            End If
+            InsertPicture(path)
         Catch ex As Exception
             ReportError(Me, ex, True)
             SetFormMenu(Me, GetMainMenuBar(Me))
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Asks the user for a picture or sound file (argument: the dialog filter); "" when cancelled.
-    ''' </summary>
-    Friend Shared FileChooser As System.Func(Of String, String) = AddressOf ChooseFile
-
-    Private Shared Function ChooseFile(ByVal filter As String) As String
+    Private Shared Function ChoosePictureFile() As String
         Using dialog As New System.Windows.Forms.OpenFileDialog()
-            dialog.Filter = filter
+            dialog.Filter = "*.jpg;*.jpeg;*.bmp;*.gif;*.png|*.jpg;*.jpeg;*.bmp;*.gif;*.png"
             If dialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 Return dialog.FileName
             End If

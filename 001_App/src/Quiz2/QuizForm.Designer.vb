@@ -348,7 +348,7 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Sub SetButtonEnabled(ByVal button As Object, ByVal value As Boolean)
-        DirectCast(button, Controls.ImageButton).Enabled = value
+        DirectCast(button, Controls.ImageButton).SetEnabled(value)
     End Sub
 
     Friend Shared Function GetRemovePictureButtonB(ByVal form As Object) As Object
@@ -356,7 +356,7 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Function IsButtonEnabled(ByVal button As Object) As Boolean
-        Return DirectCast(button, Controls.ImageButton).Enabled
+        Return DirectCast(button, Controls.ImageButton).GetEnabled()
     End Function
 
     Friend Shared Function GetControlWidthB(ByVal control As Object) As Integer
@@ -480,7 +480,7 @@ Partial Class QuizForm
     End Sub
 
     Friend Shared Sub SetButtonEnabledB(ByVal button As Object, ByVal value As Boolean)
-        DirectCast(button, Controls.ImageButton).Enabled = value
+        DirectCast(button, Controls.ImageButton).SetEnabled(value)
     End Sub
 
     Friend Shared Function GetRemovePictureButtonC(ByVal form As Object) As Object
@@ -488,7 +488,7 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Function IsButtonEnabledB(ByVal button As Object) As Boolean
-        Return DirectCast(button, Controls.ImageButton).Enabled
+        Return DirectCast(button, Controls.ImageButton).GetEnabled()
     End Function
 
     Friend Shared Function GetAnswerTextBoxC(ByVal form As Object) As Object
@@ -544,7 +544,7 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Function GetCurrentSource() As Object
-        Return FileChooser("*.wav;*.mp3;*.wma|*.wav;*.mp3;*.wma")
+        Return bi.PlaybackSession.GetCurrentSource()
     End Function
 
     Friend Shared Function GetStringLength(ByVal text As Object) As Integer
@@ -592,7 +592,7 @@ Partial Class QuizForm
     End Sub
 
     Friend Shared Sub SetButtonEnabledC(ByVal button As Object, ByVal value As Boolean)
-        DirectCast(button, Controls.ImageButton).Enabled = value
+        DirectCast(button, Controls.ImageButton).SetEnabled(value)
     End Sub
 
     Friend Shared Function GetRemoveSoundButtonB(ByVal form As Object) As Object
@@ -600,7 +600,7 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Function IsButtonEnabledC(ByVal button As Object) As Boolean
-        Return DirectCast(button, Controls.ImageButton).Enabled
+        Return DirectCast(button, Controls.ImageButton).GetEnabled()
     End Function
 End Class
 End Namespace

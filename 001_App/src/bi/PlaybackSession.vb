@@ -13,7 +13,6 @@ Public Class PlaybackSession
 
     Private _playerKind As Integer
     Private _source As String = ""
-    Private Shared _currentSource As String = ""
 
     Public Sub New()
     End Sub
@@ -26,7 +25,6 @@ Public Class PlaybackSession
         nlb = Nothing
         _playerKind = 0
         _source = If(path, "")
-        _currentSource = _source
         If _source.Length = 0 OrElse Not System.IO.File.Exists(_source) Then
             nlb = New System.IO.FileNotFoundException(_source)
             Return
@@ -62,10 +60,22 @@ Public Class PlaybackSession
     End Property
 
     ''' <summary>
-    ''' The file handed to the last Prepare of any session; "" before the first.
+    ''' Asks the user for the sound file to attach to a card; "" when cancelled.
     ''' </summary>
     Public Shared Function GetCurrentSource() As String
-        Return _currentSource
+        Return SoundFileChooser()
+    End Function
+
+    Friend Shared SoundFileChooser As System.Func(Of String) = AddressOf ChooseSoundFile
+
+    Private Shared Function ChooseSoundFile() As String
+        Using dialog As New System.Windows.Forms.OpenFileDialog()
+            dialog.Filter = "*.wav;*.mp3;*.wma|*.wav;*.mp3;*.wma"
+            If dialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                Return dialog.FileName
+            End If
+        End Using
+        Return ""
     End Function
 
 End Class
