@@ -224,7 +224,7 @@ Public Class DataLayerTests
     <Test>
     Public Sub TrialLimitRefusesTheNextCard()
         Dim lesson As App.Settings.AppOptions = NewLesson(NewSubject("Spanish"), "Animals")
-        For i As Integer = 1 To Licensing.ProductConfig.BufferSize
+        For i As Integer = 1 To Licensing.ProductConfig.BufferSize - 1
             NewCard(lesson, "q" & i, "a" & i, 1)
         Next
         Dim operations As New Interop.DataOperations(_repository)
@@ -232,6 +232,13 @@ Public Class DataLayerTests
         Dim card As New Domain.Card()
         card.Title = "one"
         card.Label = "too many"
+        ' One below the limit, the card is stored and its reversed copy refused.
+        card.Compressed = False
+        card.Enabled = True
+        Assert.That(operations.AddCard(card), [Is].EqualTo(-1))
+        Assert.That(_repository.CountCards(), [Is].EqualTo(Licensing.ProductConfig.BufferSize))
+        Assert.That(operations.AddCard(card), [Is].EqualTo(-1))
+        card.Enabled = False
         Assert.That(operations.AddCard(card), [Is].EqualTo(-1))
         Assert.That(_repository.CountCards(), [Is].EqualTo(Licensing.ProductConfig.BufferSize))
     End Sub

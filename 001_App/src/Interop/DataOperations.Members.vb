@@ -61,7 +61,7 @@ Partial Friend Class DataOperations
         Return ImportSound(sourcePath, showErrors)
     End Function
 
-    ''' <summary>Stores a new card in the current lesson, with its reversed copy when asked; -1 over the trial limit.</summary>
+    ''' <summary>Stores a new card in the current lesson, with its reversed copy when asked; -1 when the trial limit refuses either of them.</summary>
     Friend Function AddCard(ByVal card As Domain.Card) As Integer
         If IsOverCardLimit() Then
             Return -1
@@ -73,6 +73,7 @@ Partial Friend Class DataOperations
             stored += 1
         End If
         If card.Enabled OrElse card.Compressed Then
+            If IsOverCardLimit() Then Return -1
             _dataProvider.BuildRecordScript(ReverseOf(card))
             stored += 1
         End If
