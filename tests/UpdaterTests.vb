@@ -16,9 +16,10 @@ Public Class UpdaterTests
         For Each dll As String In Directory.GetFiles(Path.GetDirectoryName(exe), "System.*.dll")
             File.Copy(dll, Path.Combine(_dir, Path.GetFileName(dll)))
         Next
-        ' The main program it starts afterwards: a script that leaves a mark.
-        File.WriteAllText(Path.Combine(_dir, "MemoStep6.exe"), "#!/bin/sh" & vbLf & "touch ""$(dirname ""$0"")/started""" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(_dir, "MemoStep6.exe") & """").WaitForExit()
+        ' The main program it starts afterwards, under the name the build gives it: a script that leaves a mark.
+        Dim main As String = Path.Combine(_dir, Path.GetFileName(GetType(ErrorHandling2.ErrorReporter).Assembly.Location))
+        File.WriteAllText(main, "#!/bin/sh" & vbLf & "touch ""$(dirname ""$0"")/started""" & vbLf)
+        Process.Start("chmod", "+x """ & main & """").WaitForExit()
     End Sub
 
     <TearDown>
