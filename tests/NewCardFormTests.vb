@@ -84,8 +84,10 @@ Public Class NewCardFormTests
     <Test>
     Public Sub AddsMultipleChoiceCardFromTheTickedBoxes()
         Type(_form.txtQuestion, "2+2")
+        Assert.IsNotNull(_form.cmdMC_Template.Image, "the button has a picture to show")
         InvokeClick(_form.cmdMC_Template)
         Assert.IsTrue(_form.panMC.Visible)
+        Assert.IsFalse(_form.panMC.HorizontalScroll.Visible, "the answer boxes fit in their panel")
         Type(_form.txtAnswer1, "3")
         Type(_form.txtAnswer2, "4")
         _form.chkAnswer2.Checked = True
@@ -106,6 +108,15 @@ Public Class NewCardFormTests
         Return path
     End Function
 
+    ' Stands for the file dialog: a window of its own, which under mono leaves the focus off the text
+    ' box when it closes.
+    Private Shared Function ChooseInDialog(ByVal path As String) As String
+        Using dialog As New Form()
+            dialog.ShowDialog()
+        End Using
+        Return path
+    End Function
+
     <Test>
     Public Sub AttachesAndRemovesPictureAndSound()
         Dim picture As String = TempFile("newcard.png")
@@ -113,11 +124,12 @@ Public Class NewCardFormTests
         Type(_form.txtAnswer, "Haus")
         Type(_form.txtQuestion, "house")
         bi.PlaybackSession.SoundFileChooser = Function() sound
-        _form.InsertPicture(picture)
         InvokeClick(_form.cmdInsertSound)
+        _form.InsertPicture(Function() ChooseInDialog(picture))
         Assert.IsNotNull(_form.picInputQ.Image)
         Assert.IsTrue(_form.cmdPlaySound.Visible)
         _answers.Enqueue(DialogResult.Yes)
+        _form.txtQuestion.Focus()
         InvokeClick(_form.cmdRemovePicture)
         _answers.Enqueue(DialogResult.Yes)
         _form.txtQuestion.Focus()
@@ -125,8 +137,8 @@ Public Class NewCardFormTests
         Assert.IsNull(_form.picInputQ.Image)
         Assert.IsFalse(_form.cmdPlaySound.Visible)
         _form.txtQuestion.Focus()
-        _form.InsertPicture(picture)
         InvokeClick(_form.cmdInsertSound)
+        _form.InsertPicture(Function() ChooseInDialog(picture))
         Save(DialogResult.No)
         Dim card As Domain.Card = _data.LoadCard(CInt(FindCard("house")(0)))
         Assert.IsTrue(IO.File.Exists(_data.GetMediaPath(card.Server)), "question picture")

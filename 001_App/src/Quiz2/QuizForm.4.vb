@@ -378,9 +378,10 @@ Partial Public Class QuizForm
             ' Both picture boxes are centred on the form and share one location.
             SetControlLocation3(GetInputPictureValue(Me), New Point(CInt(RoundValueAlt((GetControlWidth3(Me) - GetControlWidth3(GetInputPictureValue(Me))) * 0.5)), CInt(RoundValueAlt((GetControlHeightValue(Me) - GetControlHeightValue(GetInputPictureValue(Me))) * 0.5))))
             SetControlLocation3(GetInputQuestionPictureValue(Me), GetControlLocation2(GetInputPictureValue(Me)))
-            ' The answer fields leave room for their check boxes plus 40 % and the panel scroll
-            ' margin. For a 200 px panel, 20 px check box and zero margin, that is 200-28 = 172.
-            SetControlWidth3(GetAnswerBox1Value(Me), CInt(RoundValueAlt(GetControlWidth3(GetMainPanelItem(Me)) - GetControlWidth3(GetAnswerCheckBox1(Me)) * 1.4 - GetAutoScrollMargin(GetMainPanelItem(Me)).Width)))
+            ' The answer fields leave room for their check boxes plus 40 %, the panel scroll margin
+            ' and its vertical scroll bar. For a 200 px panel, 20 px check box, zero margin and a
+            ' 17 px scroll bar, that is 200-28-17 = 155.
+            SetControlWidth3(GetAnswerBox1Value(Me), CInt(RoundValueAlt(GetControlWidth3(GetMainPanelItem(Me)) - GetControlWidth3(GetAnswerCheckBox1(Me)) * 1.4 - GetAutoScrollMargin(GetMainPanelItem(Me)).Width - GetVerticalScrollBarWidth())))
             SetControlWidth3(GetAnswerBox2Value(Me), GetControlWidth3(GetAnswerBox1Value(Me)))
             SetControlWidth3(GetAnswerBox3Value(Me), GetControlWidth3(GetAnswerBox1Value(Me)))
             SetControlWidth3(GetAnswerBox4Value(Me), GetControlWidth3(GetAnswerBox1Value(Me)))

@@ -40,6 +40,7 @@ Partial Public Class QuizForm
         Dim answerBoxes() As System.Windows.Forms.TextBox
         Dim checks() As System.Windows.Forms.CheckBox
         Dim buttons() As Controls.ImageButton
+        Dim placeholder As New System.Drawing.Bitmap(16, 16)
         _components = New System.ComponentModel.Container()
         Me.ImageList1 = New System.Windows.Forms.ImageList()
         Me.MainMenu1 = New System.Windows.Forms.MainMenu()
@@ -175,6 +176,16 @@ Partial Public Class QuizForm
         Me.cmdRemovePicture.Name = "cmdRemovePicture"
         Me.cmdMC_Template.Name = "cmdMC_Template"
         '
+        'ImageList1: the button pictures are not in the sources; a blank picture with a frame stands in
+        'for each of them, so that an enabled button still shows.
+        '
+        Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(placeholder)
+            g.DrawRectangle(System.Drawing.Pens.White, 1, 1, 13, 13)
+        End Using
+        For index As Integer = 0 To 21
+            Me.ImageList1.Images.Add(placeholder)
+        Next
+        '
         'pictures of question and answer, shown over the form on demand
         '
         Me.picInputQ.Name = "picInputQ"
@@ -210,9 +221,10 @@ Partial Public Class QuizForm
 
     ''' <summary>
     ''' Loads a chosen picture into the picture box of the focused side (question or answer) and
-    ''' keeps its path in the Tag, where SubmitCurrentRecord takes it from.
+    ''' keeps its path in the Tag, where SubmitCurrentRecord takes it from. The side is taken before
+    ''' the file dialog opens, since the focus may not have come back when it closes.
     ''' </summary>
-    Friend Sub InsertPicture(ByVal path As String)
+    Friend Sub InsertPicture(ByVal choosePath As System.Func(Of String))
         Dim picture As Object
         If GetControlFocused(GetQuestionTextBox2(Me)) Then
             picture = GetQuestionPictureBoxC(Me)
@@ -227,6 +239,10 @@ Partial Public Class QuizForm
             SetFormMenu(Me, GetMainMenuBar(Me))
             Return
         End If
+        Dim path As String = choosePath()
+        If GetStringLength(path) = 0 OrElse Not FileExists(path) Then
+            Return
+        End If
         SetPictureImage(picture, New System.Drawing.Bitmap(path))
         SetControlTag(picture, path)
         SetControlVisible(GetShowPictureButtonB(Me), True)
@@ -237,11 +253,7 @@ Partial Public Class QuizForm
     Private Sub OnInsertPicture(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             RefreshLoxState(Me)
-            Dim path As String = ChoosePictureFile()
-            If GetStringLength(path) = 0 OrElse Not FileExists(path) Then
-                Return
-            End If
-            InsertPicture(path)
+            InsertPicture(AddressOf ChoosePictureFile)
         Catch ex As Exception
             ReportError(Me, ex, True)
             SetFormMenu(Me, GetMainMenuBar(Me))

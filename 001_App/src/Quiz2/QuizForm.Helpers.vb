@@ -1043,6 +1043,10 @@ Partial Public Class QuizForm
         Return DirectCast(control, System.Windows.Forms.ScrollableControl).AutoScrollMargin
     End Function
 
+    Friend Shared Function GetVerticalScrollBarWidth() As Integer
+        Return System.Windows.Forms.SystemInformation.VerticalScrollBarWidth
+    End Function
+
     Friend Shared Function GetChecked(ByVal checkBox As Object) As Boolean
         Return DirectCast(checkBox, System.Windows.Forms.CheckBox).Checked
     End Function
