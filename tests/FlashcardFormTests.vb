@@ -156,11 +156,14 @@ Public Class FlashcardFormTests
     <Test>
     Public Sub WrongTypedAnswerIsMarked()
         AddCard("perro", "dog", 2)
+        AddCard("gato", "cat", 2)
         _data.SetShowWarnings(True)
         Open()
-        _form.txtInput.Text = "cat"
+        _form.txtInput.Text = "pez"
         Press(_form.miRight)
         Assert.That(_form.txtInput.BackColor, [Is].EqualTo(Color.FromArgb(255, 160, 160)))
+        Press(_form.miLeft)
+        Assert.That(_form.txtInput.BackColor, [Is].EqualTo(Color.White), "the next card's box is not marked yet")
     End Sub
 
     <Test>

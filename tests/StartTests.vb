@@ -199,6 +199,43 @@ Public Class StartTests
     End Sub
 
     <Test>
+    Public Sub ChosenWayToLearnReachesTheLearnScreen()
+        _timer.Start()
+        AddLesson()
+        Dim typed As Boolean, typedInSlides As Boolean, slides As Boolean
+        Expect(Of LessonApp.MainForm)(Sub(f)
+                                          ChooseUser(f)
+                                          f.cmdLearn.PerformClick()
+                                      End Sub)
+        Expect(Of an.SelectionDialog)(Sub(f)
+                                          f.cboMode.SelectedItem = "Lernen mit Eingabe"
+                                          f.miLearn.PerformClick()
+                                      End Sub)
+        Expect(Of Flashcards2.FlashcardForm)(Sub(f)
+                                                 typed = f.txtInput.Visible
+                                                 f.Close()
+                                             End Sub)
+        Expect(Of an.SelectionDialog)(Sub(f)
+                                          f.cboMode.SelectedItem = "Diashow"
+                                          f.miLearn.PerformClick()
+                                      End Sub)
+        Expect(Of Flashcards2.FlashcardForm)(Sub(f)
+                                                 typedInSlides = f.txtInput.Visible
+                                                 slides = f.timSlideShow.Enabled
+                                                 f.Close()
+                                             End Sub)
+        Expect(Of an.SelectionDialog)(Sub(f) f.miBack.PerformClick())
+        Expect(Of LessonApp.MainForm)(Sub(f) f.miClose.PerformClick())
+
+        RunLoop()
+
+        Assert.That(_seen, Iz.EqualTo(New String() {"MainForm", "SelectionDialog", "FlashcardForm", "SelectionDialog", "FlashcardForm", "SelectionDialog", "MainForm"}))
+        Assert.That(typed, Iz.True, "typed answer box")
+        Assert.That(typedInSlides, Iz.False, "no typed answer box in the slide show")
+        Assert.That(slides, Iz.True, "slide show timer")
+    End Sub
+
+    <Test>
     Public Sub ManageMenuOpensNewCardsForTheChosenLesson()
         _timer.Start()
         AddLesson()

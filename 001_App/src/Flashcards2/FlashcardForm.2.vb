@@ -348,6 +348,7 @@ Partial Public Class FlashcardForm
         SetControlText4(ReadAnswerText(Me), "")
         SetControlText4(ReadQuestionTextBox(Me), "")
         SetControlText4(ReadInputTextBox(Me), "")
+        SetControlBackColor2(ReadInputTextBox(Me), GetWhiteColor3())
         ApplyVisibility(ReadPictureInput(Me), False)
         ' The picture box is hidden, shrunk to zero, and its image and tag are cleared, so nothing
         ' from the previous card stays visible.

@@ -1,6 +1,6 @@
 Namespace an
 ''' <summary>
-''' Chooses subject, lesson and the direction to learn; each lesson shows its count of due cards.
+''' Chooses subject, lesson, the direction and how to learn; each lesson shows its count of due cards.
 ''' Accepting sets the lesson as the current one and leads to the learn screen.
 ''' </summary>
 Public Class SelectionDialog
@@ -12,6 +12,8 @@ Public Class SelectionDialog
     Friend WithEvents lstLesson As System.Windows.Forms.ListBox
     Friend WithEvents lblDirection As System.Windows.Forms.Label
     Friend WithEvents cboDirection As System.Windows.Forms.ComboBox
+    Friend WithEvents lblMode As System.Windows.Forms.Label
+    Friend WithEvents cboMode As System.Windows.Forms.ComboBox
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
     Friend WithEvents miBack As System.Windows.Forms.MenuItem
     Friend WithEvents miLearn As System.Windows.Forms.MenuItem
@@ -26,6 +28,10 @@ Public Class SelectionDialog
         InitializeComponent()
         ' Both directions, question to answer, answer to question (the data store's mode 0, 1, 2).
         cboDirection.Items.AddRange(New Object() {"Beide Richtungen", "Frage - Antwort", "Antwort - Frage"})
+        ' Due cards; due cards with a typed answer; the learned cards, due or not, without changing
+        ' their level; all cards as a slide show (see SetLearnMode).
+        cboMode.Items.AddRange(New Object() {"Lernen", "Lernen mit Eingabe", "Üben ohne Wertung", "Diashow"})
+        cboMode.SelectedIndex = 0
     End Sub
 
     Private Sub InitializeComponent()
@@ -35,6 +41,8 @@ Public Class SelectionDialog
         Me.lstLesson = New System.Windows.Forms.ListBox()
         Me.lblDirection = New System.Windows.Forms.Label()
         Me.cboDirection = New System.Windows.Forms.ComboBox()
+        Me.lblMode = New System.Windows.Forms.Label()
+        Me.cboMode = New System.Windows.Forms.ComboBox()
         Me.MainMenu1 = New System.Windows.Forms.MainMenu()
         Me.miBack = New System.Windows.Forms.MenuItem()
         Me.miLearn = New System.Windows.Forms.MenuItem()
@@ -78,6 +86,19 @@ Public Class SelectionDialog
         Me.cboDirection.Location = New System.Drawing.Point(8, 232)
         Me.cboDirection.Size = New System.Drawing.Size(224, 22)
         '
+        'lblMode
+        '
+        Me.lblMode.ForeColor = System.Drawing.Color.White
+        Me.lblMode.Location = New System.Drawing.Point(8, 260)
+        Me.lblMode.Size = New System.Drawing.Size(224, 20)
+        Me.lblMode.Text = "Lernart"
+        '
+        'cboMode
+        '
+        Me.cboMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboMode.Location = New System.Drawing.Point(8, 280)
+        Me.cboMode.Size = New System.Drawing.Size(224, 22)
+        '
         'MainMenu1
         '
         Me.MainMenu1.MenuItems.Add(Me.miBack)
@@ -91,7 +112,7 @@ Public Class SelectionDialog
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = ErrorHandling2.ErrorReporter.GetFormBackColor()
         Me.Menu = Me.MainMenu1
-        Me.ClientSize = New System.Drawing.Size(240, 268)
+        Me.ClientSize = New System.Drawing.Size(240, 316)
         Me.ControlBox = False
         Me.Controls.Add(Me.lblSubject)
         Me.Controls.Add(Me.cboSubject)
@@ -99,6 +120,8 @@ Public Class SelectionDialog
         Me.Controls.Add(Me.lstLesson)
         Me.Controls.Add(Me.lblDirection)
         Me.Controls.Add(Me.cboDirection)
+        Me.Controls.Add(Me.lblMode)
+        Me.Controls.Add(Me.cboMode)
         Me.MinimizeBox = False
         Me.Text = ErrorHandling2.ErrorReporter.FormTitle()
         Me.ResumeLayout(False)
@@ -126,14 +149,26 @@ Public Class SelectionDialog
     End Function
 
     ''' <summary>
-    ''' Lists the lessons of the chosen subject with their due cards in the chosen direction, as the
-    ''' learn screen will load them, and selects the current lesson (else the first).
+    ''' Sets the data store's switches for the chosen way to learn, all off for plain learning: the
+    ''' typed answer box (ShowWarnings), practice of the learned cards without a level change
+    ''' (IsInitialized) and the slide show (IsDirty). The last two setters clear each other.
+    ''' </summary>
+    Private Sub SetLearnMode()
+        _dataStore.SetShowWarnings(cboMode.SelectedIndex = 1)
+        _dataStore.SetIsInitialized(cboMode.SelectedIndex = 2)
+        _dataStore.SetIsDirty(cboMode.SelectedIndex = 3)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the lessons of the chosen subject with their due cards in the chosen direction and way to
+    ''' learn, as the learn screen will load them, and selects the current lesson (else the first).
     ''' </summary>
     Private Sub FillLessons()
         If _dataStore Is Nothing OrElse cboSubject.SelectedIndex < 0 Then Exit Sub
         Dim current As App.Settings.AppOptions = _dataStore.GetCurrentBinding()
         _dataStore.SetCurrentGroup(_subjects(CStr(cboSubject.SelectedItem)))
         _dataStore.SetStartupMode(CType(cboDirection.SelectedIndex, Items.ItemKind))
+        SetLearnMode()
         _lessons.Clear()
         lstLesson.Items.Clear()
         For Each lesson As App.Settings.AppOptions In _dataStore.GetEntryIndex().Values
@@ -156,7 +191,7 @@ Public Class SelectionDialog
         FillLessons()
     End Sub
 
-    Private Sub cboDirection_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboDirection.SelectedIndexChanged
+    Private Sub cboDirection_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cboDirection.SelectedIndexChanged, cboMode.SelectedIndexChanged
         FillLessons()
     End Sub
 
@@ -166,6 +201,7 @@ Public Class SelectionDialog
             Exit Sub
         End If
         _dataStore.SetStartupMode(CType(cboDirection.SelectedIndex, Items.ItemKind))
+        SetLearnMode()
         _dataStore.SetCurrentBinding(_lessons(lstLesson.SelectedIndex))
         _selection = Global.Layout.Alignment.Accept
         Me.Close()
