@@ -97,6 +97,10 @@ Public Class CardEditorTests
         Dim id As Integer = AddCard("dog", "Hund")
         Open(id)
         Assert.AreEqual("dog", _form.txtQuestion.Text)
+        For Each caption As Label In New Label() {_form.lblNumOfCards, _form.lblAnswer, _form.lblLevel}
+            Dim size As Size = TextRenderer.MeasureText(caption.Text, caption.Font)
+            Assert.IsTrue(caption.Width >= size.Width AndAlso caption.Height >= size.Height, caption.Name & " has room for its text")
+        Next
         Type(_form.txtQuestion, "the dog")
         Type(_form.txtAnswer, "der Hund")
         Save(DialogResult.Yes)
@@ -133,6 +137,10 @@ Public Class CardEditorTests
     Public Sub ReplacesAndRemovesPictureAndSound()
         Dim id As Integer = AddCard("house", "Haus")
         Open(id)
+        For Each button As Control In New Control() {_form.cmdInsertSound, _form.cmdRemoveSound, _form.cmdInsertPicture, _form.cmdShowPicture, _form.cmdRemovePicture}
+            Assert.IsTrue(_form.ClientRectangle.Contains(button.Bounds) AndAlso Not button.Bounds.IntersectsWith(_form.txtAnswer.Bounds), button.Name & " lies in the form, clear of the answer box")
+        Next
+        Assert.LessOrEqual(_form.txtAnswer.Right, _form.ClientSize.Width, "the answer box's scroll bar lies in the form")
         _form.txtQuestion.Focus()
         _form.InsertPicture(TempFile("editor.png"))
         Dim chooser As Func(Of String) = bi.PlaybackSession.SoundFileChooser
@@ -154,6 +162,10 @@ Public Class CardEditorTests
         Open(id)
         Assert.IsNotNull(_form.picInputQ.Image)
         _form.txtQuestion.Focus()
+        ' The picture button shows its file dialog first; the picture goes to the side focused before it.
+        Using dialog As New OpenFileDialog()
+            dialog.ShowDialog()
+        End Using
         _form.InsertPicture(TempFile("editor2.png"))
         _answers.Enqueue(DialogResult.Yes)
         _form.txtAnswer.Focus()

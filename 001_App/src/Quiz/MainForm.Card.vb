@@ -61,9 +61,9 @@ Partial Public Class MainForm
     ''' </summary>
     Friend Sub InsertPicture(ByVal path As String)
         Dim picture As System.Windows.Forms.PictureBox
-        If Me.txtQuestion.Focused Then
+        If Me.ActiveControl Is Me.txtQuestion Then
             picture = Me.picInputQ
-        ElseIf Me.txtAnswer.Focused Then
+        ElseIf Me.ActiveControl Is Me.txtAnswer Then
             picture = Me.picInput
         Else
             If IsControlVisible2(GetChoicePanel(Me)) Then

@@ -101,22 +101,22 @@ Partial Public Class MainForm
         Me.lblNumOfCards.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.lblNumOfCards.Font = New System.Drawing.Font(Licensing.ProductConfig.Vendor, 9.0!, System.Drawing.FontStyle.Bold)
         Me.lblNumOfCards.ForeColor = System.Drawing.Color.White
-        Me.lblNumOfCards.Location = New System.Drawing.Point(140, 17)
+        Me.lblNumOfCards.Location = New System.Drawing.Point(2, 17)
         Me.lblNumOfCards.Name = "lblNumOfCards"
-        Me.lblNumOfCards.Size = New System.Drawing.Size(98, 14)
+        Me.lblNumOfCards.Size = New System.Drawing.Size(236, 16)
         Me.lblNumOfCards.TextAlign = System.Drawing.ContentAlignment.TopRight
         Me.lblAnswer.Font = New System.Drawing.Font(Licensing.ProductConfig.Vendor, 9.0!, System.Drawing.FontStyle.Bold)
         Me.lblAnswer.ForeColor = System.Drawing.Color.White
         Me.lblAnswer.Location = New System.Drawing.Point(2, 114)
         Me.lblAnswer.Name = "lblAnswer"
-        Me.lblAnswer.Size = New System.Drawing.Size(120, 14)
+        Me.lblAnswer.Size = New System.Drawing.Size(120, 16)
         Me.lblAnswer.Text = TextHelpers.DecodeBase64Unicode("QQBuAHQAdwBvAHIAdAA=")
         Me.lblLevel.Anchor = CType(System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
         Me.lblLevel.Font = New System.Drawing.Font(Licensing.ProductConfig.Vendor, 9.0!, System.Drawing.FontStyle.Bold)
         Me.lblLevel.ForeColor = System.Drawing.Color.White
         Me.lblLevel.Location = New System.Drawing.Point(140, 114)
         Me.lblLevel.Name = "lblLevel"
-        Me.lblLevel.Size = New System.Drawing.Size(98, 14)
+        Me.lblLevel.Size = New System.Drawing.Size(98, 16)
         Me.lblLevel.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'question and answer boxes
@@ -161,7 +161,7 @@ Partial Public Class MainForm
         '
         buttons = New Controls.ImageButton() {Me.cmdInsertSound, Me.cmdPlaySound, Me.cmdRemoveSound, Me.cmdInsertPicture, Me.cmdShowPicture, Me.cmdRemovePicture, Me.cmdMC_Template}
         For index As Integer = 0 To buttons.Length - 1
-            buttons(index).Location = New System.Drawing.Point(2 + index * 34, 214)
+            buttons(index).Location = New System.Drawing.Point(2 + index * 34, 228)
             buttons(index).Size = New System.Drawing.Size(32, 32)
             buttons(index).TabStop = False
         Next

@@ -67,14 +67,14 @@ Public Class ExportDialog
         '
         Me.cmdAdd.BackColor = System.Drawing.Color.Gainsboro
         Me.cmdAdd.Location = New System.Drawing.Point(8, 208)
-        Me.cmdAdd.Size = New System.Drawing.Size(72, 28)
+        Me.cmdAdd.Size = New System.Drawing.Size(50, 28)
         Me.cmdAdd.Text = "Neu"
         '
         'cmdRename
         '
         Me.cmdRename.BackColor = System.Drawing.Color.Gainsboro
-        Me.cmdRename.Location = New System.Drawing.Point(84, 208)
-        Me.cmdRename.Size = New System.Drawing.Size(72, 28)
+        Me.cmdRename.Location = New System.Drawing.Point(62, 208)
+        Me.cmdRename.Size = New System.Drawing.Size(94, 28)
         Me.cmdRename.Text = "Umbenennen"
         '
         'cmdDelete
