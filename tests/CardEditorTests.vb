@@ -139,6 +139,7 @@ Public Class CardEditorTests
         Open(id)
         For Each button As Control In New Control() {_form.cmdInsertSound, _form.cmdRemoveSound, _form.cmdInsertPicture, _form.cmdShowPicture, _form.cmdRemovePicture}
             Assert.IsTrue(_form.ClientRectangle.Contains(button.Bounds) AndAlso Not button.Bounds.IntersectsWith(_form.txtAnswer.Bounds), button.Name & " lies in the form, clear of the answer box")
+            Assert.IsNotNull(DirectCast(button, Controls.ImageButton).Image, button.Name & " has a picture to show")
         Next
         Assert.LessOrEqual(_form.txtAnswer.Right, _form.ClientSize.Width, "the answer box's scroll bar lies in the form")
         _form.txtQuestion.Focus()

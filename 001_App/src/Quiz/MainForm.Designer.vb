@@ -172,6 +172,7 @@ Partial Public Class MainForm
         Me.cmdShowPicture.Name = "cmdShowPicture"
         Me.cmdRemovePicture.Name = "cmdRemovePicture"
         Me.cmdMC_Template.Name = "cmdMC_Template"
+        Quiz2.QuizForm.AddButtonPlaceholders(Me.ImageList1)
         '
         'pictures of question and answer, shown over the form on demand
         '

@@ -40,7 +40,6 @@ Partial Public Class QuizForm
         Dim answerBoxes() As System.Windows.Forms.TextBox
         Dim checks() As System.Windows.Forms.CheckBox
         Dim buttons() As Controls.ImageButton
-        Dim placeholder As New System.Drawing.Bitmap(16, 16)
         _components = New System.ComponentModel.Container()
         Me.ImageList1 = New System.Windows.Forms.ImageList()
         Me.MainMenu1 = New System.Windows.Forms.MainMenu()
@@ -176,15 +175,7 @@ Partial Public Class QuizForm
         Me.cmdRemovePicture.Name = "cmdRemovePicture"
         Me.cmdMC_Template.Name = "cmdMC_Template"
         '
-        'ImageList1: the button pictures are not in the sources; a blank picture with a frame stands in
-        'for each of them, so that an enabled button still shows.
-        '
-        Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(placeholder)
-            g.DrawRectangle(System.Drawing.Pens.White, 1, 1, 13, 13)
-        End Using
-        For index As Integer = 0 To 21
-            Me.ImageList1.Images.Add(placeholder)
-        Next
+        AddButtonPlaceholders(Me.ImageList1)
         '
         'pictures of question and answer, shown over the form on demand
         '
@@ -217,6 +208,20 @@ Partial Public Class QuizForm
         Me.Name = "QuizForm"
         Me.panMC.ResumeLayout(False)
         Me.ResumeLayout(False)
+    End Sub
+
+    ''' <summary>
+    ''' The button pictures are not in the sources; a blank picture with a frame stands in for each of
+    ''' them, so that an enabled button still shows.
+    ''' </summary>
+    Friend Shared Sub AddButtonPlaceholders(ByVal images As System.Windows.Forms.ImageList)
+        Dim placeholder As New System.Drawing.Bitmap(16, 16)
+        Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(placeholder)
+            g.DrawRectangle(System.Drawing.Pens.White, 1, 1, 13, 13)
+        End Using
+        For index As Integer = 0 To 21
+            images.Images.Add(placeholder)
+        Next
     End Sub
 
     ''' <summary>
