@@ -120,6 +120,7 @@ Public Class CardEditorTests
         Open(id)
         InvokeClick(_form.cmdMC_Template)
         Assert.IsTrue(_form.panMC.Visible)
+        Assert.IsFalse(_form.panMC.HorizontalScroll.Visible, "the answer boxes fit in their panel")
         Type(_form.txtAnswer1, "3")
         Type(_form.txtAnswer2, "4")
         _form.chkAnswer2.Checked = True

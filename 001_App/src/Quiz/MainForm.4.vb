@@ -435,7 +435,7 @@ Partial Public Class MainForm
             SetControlLocation3(GetPictureInputA(Me), New Point(CInt(RoundValue3((ClientSize.Width - GetControlWidth3(GetPictureInputA(Me))) * 0.5)), CInt(RoundValue3((ClientSize.Height - GetControlHeight4(GetPictureInputA(Me))) * 0.5))))
             SetControlLocation3(GetPictureInputQA(Me), GetControlLocation2(GetPictureInputA(Me)))
 
-            SetControlWidth3(GetAnswer1TextBox3(Me), CInt(RoundValue3(GetControlWidth3(GetMediaPanel(Me)) - GetControlWidth3(GetAnswer1CheckBox2(Me)) * 1.4 - GetScrollMargin(GetMediaPanel(Me)).Width)))
+            SetControlWidth3(GetAnswer1TextBox3(Me), CInt(RoundValue3(GetControlWidth3(GetMediaPanel(Me)) - GetControlWidth3(GetAnswer1CheckBox2(Me)) * 1.4 - GetScrollMargin(GetMediaPanel(Me)).Width - Quiz2.QuizForm.GetVerticalScrollBarWidth())))
             SetControlWidth3(GetAnswer2TextBox3(Me), GetControlWidth3(GetAnswer1TextBox3(Me)))
             SetControlWidth3(GetAnswer3TextBox3(Me), GetControlWidth3(GetAnswer1TextBox3(Me)))
             SetControlWidth3(GetAnswer4TextBox3(Me), GetControlWidth3(GetAnswer1TextBox3(Me)))
