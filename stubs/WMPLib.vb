@@ -1,6 +1,7 @@
 ' Stand-in for WMPLib (the Windows Media Player COM control), for which there is no COM here.
 ' It keeps the URL and the play state and raises PlayStateChange as the real player does; it
-' plays no sound, so a started play runs at once to its end and stops.
+' plays no sound, so a started play runs to its end and stops as soon as the message loop runs,
+' after play has returned, as the real player reports it.
 Namespace WMPLib
 
     Public Enum WMPPlayState
@@ -26,8 +27,13 @@ Namespace WMPLib
         Public Sub play()
             If String.IsNullOrEmpty(_player.URL) Then Return
             _player.ChangeState(WMPPlayState.wmppsPlaying)
-            _player.ChangeState(WMPPlayState.wmppsMediaEnded)
-            _player.ChangeState(WMPPlayState.wmppsStopped)
+            Dim ending As New Timer() With {.Interval = 1}
+            AddHandler ending.Tick, Sub()
+                                        ending.Dispose()
+                                        _player.ChangeState(WMPPlayState.wmppsMediaEnded)
+                                        _player.ChangeState(WMPPlayState.wmppsStopped)
+                                    End Sub
+            ending.Start()
         End Sub
 
         Public Sub [stop]()

@@ -207,17 +207,58 @@ Public Class FlashcardFormTests
             bmp.Save(_data.GetMediaPath(picture), Imaging.ImageFormat.Png)
         End Using
         File.WriteAllBytes(_data.GetMediaPath(sound), New Byte(43) {})
-        Open()
+        _data.SetDeferred(True)
 
-        Assert.That(_form.cmdShowPicture.Visible, [Is].True)
+        ' Opened as the program opens it: the card is set up before the modal window shows, and
+        ' the window is looked at once the picture delay has run.
+        _form = New Flashcards2.FlashcardForm()
+        _form.SetStore(_data)
+        Dim failure As Exception = Nothing
+        Dim look As New Timer() With {.Interval = 2000, .Enabled = True}
+        AddHandler look.Tick, Sub()
+                                  look.Dispose()
+                                  Try
+                                      LookAtPictureAndSound(_data.GetMediaPath(sound))
+                                  Catch ex As Exception
+                                      failure = ex
+                                  End Try
+                                  _form.DialogResult = DialogResult.Cancel
+                              End Sub
+        Client.Views.ViewHost.ShowPickerForm(_form)
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
+    Private Sub LookAtPictureAndSound(ByVal sound As String)
+        For Each c As Control In _form.Controls
+            If c.Visible Then Assert.That(_form.ClientRectangle.Contains(c.Bounds), [Is].True, "inside the window: " & c.Name & " " & c.Text)
+        Next
+        Assert.That(_form.lblNumOfCardsToDo.PreferredSize.Width, [Is].LessThanOrEqualTo(_form.lblNumOfCardsToDo.Width), _form.lblNumOfCardsToDo.Text)
+        Assert.That(_form.picInput.Visible, [Is].True, "picture shown at once")
+        Dim player As WMPLib.WindowsMediaPlayer = CType(GetType(Flashcards2.FlashcardForm).GetField("_mediaPlayer", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(_form), WMPLib.WindowsMediaPlayer)
+        Assert.That(player.URL, [Is].EqualTo(sound), "sound played at once")
+
+        Click(_form.picInput)
+        Dim until As Date = Now.AddSeconds(2)
+        Do While _form.picInput.Visible AndAlso Now < until
+            Application.DoEvents()
+        Loop
+        Assert.That(_form.picInput.Visible, [Is].False, "picture closed")
+        For Each button As Control In {_form.cmdShowPicture, _form.cmdPlaySound}
+            Assert.That(button.Visible AndAlso button.Enabled, [Is].True)
+            Assert.That(_form.GetChildAtPoint(Point.Add(button.Location, New Size(button.Width \ 2, button.Height \ 2))), [Is].SameAs(button))
+        Next
         Click(_form.cmdShowPicture)
         Assert.That(_form.picInput.Visible, [Is].True)
         Assert.That(_form.picInput.Image.Width, [Is].EqualTo(40))
 
-        Assert.That(_form.cmdPlaySound.Visible, [Is].True)
+        player.URL = ""
         Click(_form.cmdPlaySound)
-        Dim session As bi.PlaybackSession = CType(GetType(Flashcards2.FlashcardForm).GetField("_levelSettings", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(_form), bi.PlaybackSession)
-        Assert.That(session.Source, [Is].EqualTo(_data.GetMediaPath(sound)))
+        Assert.That(player.URL, [Is].EqualTo(sound))
+
+        ' The answer box leaves the picture button uncovered once the answer is shown.
+        Press(_form.miRight)
+        Dim picture As Control = _form.cmdShowPicture
+        Assert.That(_form.GetChildAtPoint(Point.Add(picture.Location, New Size(picture.Width \ 2, picture.Height \ 2))), [Is].SameAs(picture))
     End Sub
 
     <Test>

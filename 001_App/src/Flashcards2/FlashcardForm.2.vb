@@ -384,19 +384,16 @@ Partial Public Class FlashcardForm
                 If IsControlOnScreen(GetShowPictureButton4(Me)) Then
                     SendControlToBack3(GetShowPictureButton4(Me))
                 End If
-                SetButtonActive(GetShowPictureButton4(Me), IsControlOnScreen(GetShowPictureButton4(Me)))
+                SetButtonActive(GetShowPictureButton4(Me), MeasureText(_config.Server) >= 32)
 
                 If MeasureText(_config.Server) >= 32 AndAlso CanAdvanceCard(_cardDeck) Then
-                    If Not IsControlOnScreen(Me) Then
-                        ShowControl(Me)
-                    End If
                     RepaintControl(Me)
                     _isDirty = True
                     ApplyTimerEnabled(GetPicDelayTimer4(Me), True)
                 End If
 
                 ApplyVisibility(GetPlaySoundButton4(Me), MeasureText(_config.Domain) >= 32)
-                SetButtonActive(GetPlaySoundButton4(Me), IsControlOnScreen(GetPlaySoundButton4(Me)))
+                SetButtonActive(GetPlaySoundButton4(Me), MeasureText(_config.Domain) >= 32)
                 SetCaqValue(Me, _config.Retries)
                 SetCarValue(Me, cardIndex)
                 ApplyDisplayMode(Me, DisplayMode.Question)
@@ -406,9 +403,6 @@ Partial Public Class FlashcardForm
                 If MeasureText(_config.Domain) >= 32 AndAlso IsAnbSet(_cardDeck) Then
                     SetMenuItemEnabled2(GetMiRight(Me), False)
                     SetMenuItemEnabled2(GetMiLeft(Me), False)
-                    If Not IsControlOnScreen(Me) Then
-                        ShowControl(Me)
-                    End If
                     SetSelectionStart2(ReadQuestionTextBox(Me), 1)
                     FocusControl4(ReadQuestionTextBox(Me))
                     RepaintControl(Me)

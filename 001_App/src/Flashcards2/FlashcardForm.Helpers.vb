@@ -1678,8 +1678,9 @@ Partial Public Class FlashcardForm
         Return DirectCast(control, System.Windows.Forms.Control).Height
     End Function
 
+    ' The layout reads the form's size as on the device, where a form has no frame: its client area.
     Friend Shared Function GetControlHeight3(ByVal control As Object) As Integer
-        Return DirectCast(control, System.Windows.Forms.Control).Height
+        Return If(TypeOf control Is System.Windows.Forms.Form, DirectCast(control, System.Windows.Forms.Form).ClientSize.Height, DirectCast(control, System.Windows.Forms.Control).Height)
     End Function
 
     Friend Shared Function GetControlHeight6(ByVal control As Object) As Integer
@@ -1723,7 +1724,7 @@ Partial Public Class FlashcardForm
     End Function
 
     Friend Shared Function GetControlWidth3(ByVal control As Object) As Integer
-        Return DirectCast(control, System.Windows.Forms.Control).Width
+        Return If(TypeOf control Is System.Windows.Forms.Form, DirectCast(control, System.Windows.Forms.Form).ClientSize.Width, DirectCast(control, System.Windows.Forms.Control).Width)
     End Function
 
     Friend Shared Function GetControlWidth5(ByVal control As Object) As Integer

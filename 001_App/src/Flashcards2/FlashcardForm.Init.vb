@@ -131,9 +131,9 @@ Partial Public Class FlashcardForm
             Me.lblNumOfCardsToDo.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
             Me.lblNumOfCardsToDo.Font = New System.Drawing.Font(TextHelpers.DecodeBase64Unicode("TgBpAG4AYQA="), 9.0!, System.Drawing.FontStyle.Bold)
             Me.lblNumOfCardsToDo.ForeColor = System.Drawing.Color.White
-            Me.lblNumOfCardsToDo.Location = New System.Drawing.Point(114, 16)
+            Me.lblNumOfCardsToDo.Location = New System.Drawing.Point(56, 16)
             Me.lblNumOfCardsToDo.Name = TextHelpers.DecodeBase64Unicode("")
-            Me.lblNumOfCardsToDo.Size = New System.Drawing.Size(60, 16)
+            Me.lblNumOfCardsToDo.Size = New System.Drawing.Size(118, 16)
             Me.lblNumOfCardsToDo.Text = TextHelpers.DecodeBase64Unicode("")
             Me.lblNumOfCardsToDo.TextAlign = System.Drawing.ContentAlignment.TopRight
             '
@@ -483,7 +483,7 @@ Partial Public Class FlashcardForm
             Me.lblSlideTime.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
             Me.lblSlideTime.Font = New System.Drawing.Font(TextHelpers.DecodeBase64Unicode("TgBpAG4AYQA="), 9.0!, System.Drawing.FontStyle.Bold)
             Me.lblSlideTime.ForeColor = System.Drawing.Color.White
-            Me.lblSlideTime.Location = New System.Drawing.Point(64, 16)
+            Me.lblSlideTime.Location = New System.Drawing.Point(2, 16)
             Me.lblSlideTime.Name = TextHelpers.DecodeBase64Unicode("")
             Me.lblSlideTime.Size = New System.Drawing.Size(51, 16)
             Me.lblSlideTime.Text = TextHelpers.DecodeBase64Unicode("")
