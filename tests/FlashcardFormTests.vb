@@ -248,6 +248,7 @@ Public Class FlashcardFormTests
         Assert.That(_form.picInput.Visible, [Is].False, "picture closed")
         For Each button As Control In {_form.cmdShowPicture, _form.cmdPlaySound}
             Assert.That(button.Visible AndAlso button.Enabled, [Is].True)
+            Assert.That(DirectCast(button, Controls.ImageButton).Image, [Is].Not.Null, "a picture to show")
             Assert.That(_form.GetChildAtPoint(Point.Add(button.Location, New Size(button.Width \ 2, button.Height \ 2))), [Is].SameAs(button))
         Next
         Click(_form.cmdShowPicture)

@@ -529,10 +529,10 @@ Partial Public Class FlashcardForm
             '
             Me.timButtonDelay.Interval = 500
             '
-            'ImageList1: the button pictures are not in the sources; a blank picture stands in for the
-            'first one, which TryFitText measures the choice texts with.
+            'ImageList1: the button pictures are not in the sources; the new-card screen's placeholders
+            'stand in, the first of them also the one TryFitText measures the choice texts with.
             '
-            Me.ImageList1.Images.Add(New System.Drawing.Bitmap(16, 16))
+            Quiz2.QuizForm.AddButtonPlaceholders(Me.ImageList1)
             '
             'FlashcardForm
             '
