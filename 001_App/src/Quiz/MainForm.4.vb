@@ -384,8 +384,8 @@ Partial Public Class MainForm
 
                 SendControlToBackB(GetNumOfCardsLabel(Me))
                 SetControlTop2(GetQuestionTextBox4(Me), GetControlBottom(GetDescQuestionLabel(Me)))
-                SetControlHeight3(GetQuestionTextBox4(Me), ClientSize.Height - GetControlTop2(GetQuestionTextBox4(Me)) - GetControlHeight4(GetInsertPictureButton2(Me)) - margin * 4)
-                SetControlWidth3(GetQuestionTextBox4(Me), CInt(RoundValue3(ClientSize.Width * 0.5)))
+                SetControlHeight3(GetQuestionTextBox4(Me), GetControlHeight4(Me) - GetControlTop2(GetQuestionTextBox4(Me)) - GetControlHeight4(GetInsertPictureButton2(Me)) - margin * 4)
+                SetControlWidth3(GetQuestionTextBox4(Me), CInt(RoundValue3(GetControlWidth3(Me) * 0.5)))
                 SetControlTop2(GetAnswerTextBox4(Me), GetControlTop2(GetQuestionTextBox4(Me)))
                 SetControlWidth3(GetAnswerTextBox4(Me), GetControlWidth3(GetQuestionTextBox4(Me)) + 1)
                 SetControlLeft(GetAnswerTextBox4(Me), GetControlWidth3(GetQuestionTextBox4(Me)) - 1)
@@ -393,7 +393,7 @@ Partial Public Class MainForm
                 SetControlTop2(GetDescAnswerLabel(Me), GetControlTop2(GetDescQuestionLabel(Me)))
                 SetControlLeft(GetDescAnswerLabel(Me), GetControlLeft(GetAnswerTextBox4(Me)))
                 SetControlTop2(GetLevelLabelB(Me), GetControlTop2(GetDescAnswerLabel(Me)))
-                SetControlLeft(GetLevelLabelB(Me), ClientSize.Width - GetControlWidth3(GetLevelLabelB(Me)))
+                SetControlLeft(GetLevelLabelB(Me), GetControlWidth3(Me) - GetControlWidth3(GetLevelLabelB(Me)))
                 SetControlTop2(GetMediaPanel(Me), GetControlTop2(GetAnswerTextBox4(Me)) + 1)
                 SetControlLeft(GetMediaPanel(Me), GetControlLeft(GetAnswerTextBox4(Me)) + 1)
                 SetControlHeight3(GetMediaPanel(Me), GetControlHeight4(GetAnswerTextBox4(Me)) - 2)
@@ -419,8 +419,8 @@ Partial Public Class MainForm
                     SetControlLocation3(GetMediaPanel(Me), CType(GetControlTagB(GetMediaPanel(Me)), Point))
                 End If
 
-                SetControlHeight3(GetQuestionTextBox4(Me), CInt(RoundValue3((ClientSize.Height - GetControlTop2(GetQuestionTextBox4(Me)) - GetControlHeight4(GetDescAnswerLabel(Me)) - GetControlHeight4(GetInsertSoundButton2(Me)) - margin * 4) * 0.5)))
-                SetControlWidth3(GetQuestionTextBox4(Me), ClientSize.Width)
+                SetControlHeight3(GetQuestionTextBox4(Me), CInt(RoundValue3((GetControlHeight4(Me) - GetControlTop2(GetQuestionTextBox4(Me)) - GetControlHeight4(GetDescAnswerLabel(Me)) - GetControlHeight4(GetInsertSoundButton2(Me)) - margin * 4) * 0.5)))
+                SetControlWidth3(GetQuestionTextBox4(Me), GetControlWidth3(Me))
                 SetControlTop2(GetDescQuestionLabel(Me), CInt(RoundValue3(GetControlTop2(GetQuestionTextBox4(Me)) - GetControlHeight4(GetDescQuestionLabel(Me)) - margin / 2)))
                 SetControlTop2(GetDescAnswerLabel(Me), GetControlTop2(GetQuestionTextBox4(Me)) + GetControlHeight4(GetQuestionTextBox4(Me)))
                 SetControlTop2(GetLevelLabelB(Me), GetControlTop2(GetDescAnswerLabel(Me)))
@@ -432,7 +432,7 @@ Partial Public Class MainForm
                 SetControlWidth3(GetMediaPanel(Me), GetControlWidth3(GetAnswerTextBox4(Me)) - 2)
             End If
 
-            SetControlLocation3(GetPictureInputA(Me), New Point(CInt(RoundValue3((ClientSize.Width - GetControlWidth3(GetPictureInputA(Me))) * 0.5)), CInt(RoundValue3((ClientSize.Height - GetControlHeight4(GetPictureInputA(Me))) * 0.5))))
+            SetControlLocation3(GetPictureInputA(Me), New Point(CInt(RoundValue3((GetControlWidth3(Me) - GetControlWidth3(GetPictureInputA(Me))) * 0.5)), CInt(RoundValue3((GetControlHeight4(Me) - GetControlHeight4(GetPictureInputA(Me))) * 0.5))))
             SetControlLocation3(GetPictureInputQA(Me), GetControlLocation2(GetPictureInputA(Me)))
 
             SetControlWidth3(GetAnswer1TextBox3(Me), CInt(RoundValue3(GetControlWidth3(GetMediaPanel(Me)) - GetControlWidth3(GetAnswer1CheckBox2(Me)) * 1.4 - GetScrollMargin(GetMediaPanel(Me)).Width - Quiz2.QuizForm.GetVerticalScrollBarWidth())))

@@ -890,8 +890,9 @@ Partial Public Class MainForm
         Return DirectCast(control, System.Windows.Forms.Control).Height
     End Function
 
+    ' The layout reads the form's size as on the device, where a form has no frame: its client area.
     Friend Shared Function GetControlHeight4(ByVal control As Object) As Integer
-        Return DirectCast(control, System.Windows.Forms.Control).Height
+        Return If(TypeOf control Is System.Windows.Forms.Form, DirectCast(control, System.Windows.Forms.Form).ClientSize.Height, DirectCast(control, System.Windows.Forms.Control).Height)
     End Function
 
     Friend Shared Function GetControlHeight5(ByVal control As Object) As Integer
@@ -991,7 +992,7 @@ Partial Public Class MainForm
     End Function
 
     Friend Shared Function GetControlWidth3(ByVal control As Object) As Integer
-        Return DirectCast(control, System.Windows.Forms.Control).Width
+        Return If(TypeOf control Is System.Windows.Forms.Form, DirectCast(control, System.Windows.Forms.Form).ClientSize.Width, DirectCast(control, System.Windows.Forms.Control).Width)
     End Function
 
     Friend Shared Function GetCurrentAnswer(ByVal form As Object) As Object
