@@ -28,7 +28,7 @@ Namespace Client.Views
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            ' Only the picture viewer is disposed here; each dialog is a local in its own Show or
+            ' Only the picture viewer is disposed here; each dialog is disposed in its own Show or
             ' Open method.
             DisposeComponent(pictureForm)
         End Sub
@@ -39,38 +39,42 @@ Namespace Client.Views
         ''' screen closes.
         ''' </summary>
         Friend Function ShowSelectionDialog() As Layout.Alignment
-            Dim dialog As New an.SelectionDialog
-            SetSelectionAutoScroll(dialog, scrollEnabled)
-            LoadSelectionBusiness(dialog, dataStore)
-            ShowSelectionForm(dialog)
-            ' The result is read whatever DialogResult closed the dialog, since
-            ' ShowSelectionForm's return value is dropped.
-            Return GetSelectionResult(dialog)
+            Using dialog As New an.SelectionDialog
+                SetSelectionAutoScroll(dialog, scrollEnabled)
+                LoadSelectionBusiness(dialog, dataStore)
+                ShowSelectionForm(dialog)
+                ' The result is read whatever DialogResult closed the dialog, since
+                ' ShowSelectionForm's return value is dropped.
+                Return GetSelectionResult(dialog)
+            End Using
         End Function
 
         Friend Function ShowPickerDialog() As Synchronization.SyncState
-            Dim dialog As New Flashcards2.FlashcardForm
-            SetPickerAutoScroll(dialog, scrollEnabled)
-            LoadPickerBusiness(dialog, dataStore)
-            ShowPickerForm(dialog)
-            ' GetPickerResult is typed Layout.Alignment; CType converts it to SyncState.
-            Return CType(GetPickerResult(dialog), Synchronization.SyncState)
+            Using dialog As New Flashcards2.FlashcardForm
+                SetPickerAutoScroll(dialog, scrollEnabled)
+                LoadPickerBusiness(dialog, dataStore)
+                ShowPickerForm(dialog)
+                ' GetPickerResult is typed Layout.Alignment; CType converts it to SyncState.
+                Return CType(GetPickerResult(dialog), Synchronization.SyncState)
+            End Using
         End Function
 
         Friend Function ShowListDialog() As Errors3.ErrorCode
-            Dim dialog As New am.ListDialog
-            SetListAutoScroll(dialog, scrollEnabled)
-            LoadListBusiness(dialog, dataStore)
-            ShowListForm(dialog)
-            Return GetListData(dialog)
+            Using dialog As New am.ListDialog
+                SetListAutoScroll(dialog, scrollEnabled)
+                LoadListBusiness(dialog, dataStore)
+                ShowListForm(dialog)
+                Return GetListData(dialog)
+            End Using
         End Function
 
         Friend Function ShowLogDialog() As Results.ResultKind
-            Dim dialog As New Quiz2.QuizForm
-            SetLogAutoScroll(dialog, scrollEnabled)
-            LoadLogBusiness(dialog, dataStore)
-            ShowLogForm(dialog)
-            Return CType(GetLogData(dialog), Results.ResultKind)
+            Using dialog As New Quiz2.QuizForm
+                SetLogAutoScroll(dialog, scrollEnabled)
+                LoadLogBusiness(dialog, dataStore)
+                ShowLogForm(dialog)
+                Return CType(GetLogData(dialog), Results.ResultKind)
+            End Using
         End Function
 
         Friend Function OpenEditorDefault() As Sorting.SortOrder
@@ -80,14 +84,15 @@ Namespace Client.Views
         End Function
 
         Friend Function OpenEditor(ByVal busy As Boolean) As Sorting.SortOrder
-            Dim dialog As New Subjects.SubjectForm
-            SetEditorAutoScroll(dialog, scrollEnabled)
-            LoadEditBusiness(dialog, dataStore)
-            ' Set after the data store is loaded and before ShowDialog, so the form has both when
-            ' it opens.
-            dialog.IsBusy = busy
-            ShowEditForm(dialog)
-            Return GetEditResult(dialog)
+            Using dialog As New Subjects.SubjectForm
+                SetEditorAutoScroll(dialog, scrollEnabled)
+                LoadEditBusiness(dialog, dataStore)
+                ' Set after the data store is loaded and before ShowDialog, so the form has both when
+                ' it opens.
+                dialog.IsBusy = busy
+                ShowEditForm(dialog)
+                Return GetEditResult(dialog)
+            End Using
         End Function
 
         Friend Function OpenExportDefault() As Priorities.Priority
@@ -96,29 +101,32 @@ Namespace Client.Views
         End Function
 
         Friend Function OpenExport(ByVal withOptions As Boolean) As Priorities.Priority
-            Dim dialog As New bu.ExportDialog
-            SetExportAutoScroll(dialog, scrollEnabled)
-            LoadExportBusiness(dialog, dataStore)
-            ' Set before ShowDialog so the export screen opens with this choice already applied.
-            dialog.IncludeOptions = withOptions
-            ShowExportForm(dialog)
-            Return GetExportResult(dialog)
+            Using dialog As New bu.ExportDialog
+                SetExportAutoScroll(dialog, scrollEnabled)
+                LoadExportBusiness(dialog, dataStore)
+                ' Set before ShowDialog so the export screen opens with this choice already applied.
+                dialog.IncludeOptions = withOptions
+                ShowExportForm(dialog)
+                Return GetExportResult(dialog)
+            End Using
         End Function
 
         Friend Function ShowImportDialog() As Power.PowerState
-            Dim dialog As New Flashcards3.CardBrowser
-            SetImportAutoScroll(dialog, scrollEnabled)
-            LoadImportBusiness(dialog, dataStore)
-            ShowImportForm(dialog)
-            Return CType(GetImportData(dialog), Power.PowerState)
+            Using dialog As New Flashcards3.CardBrowser
+                SetImportAutoScroll(dialog, scrollEnabled)
+                LoadImportBusiness(dialog, dataStore)
+                ShowImportForm(dialog)
+                Return CType(GetImportData(dialog), Power.PowerState)
+            End Using
         End Function
 
         Friend Function ShowReviewDialog() As Logging.LogLevel
-            Dim dialog As New Quiz.MainForm
-            SetReviewAutoScroll(dialog, scrollEnabled)
-            LoadReviewBusiness(dialog, dataStore)
-            ShowReviewForm(dialog)
-            Return GetReviewResult(dialog)
+            Using dialog As New Quiz.MainForm
+                SetReviewAutoScroll(dialog, scrollEnabled)
+                LoadReviewBusiness(dialog, dataStore)
+                ShowReviewForm(dialog)
+                Return GetReviewResult(dialog)
+            End Using
         End Function
 
         ''' <summary>
@@ -126,28 +134,31 @@ Namespace Client.Views
         ''' shared helpers.
         ''' </summary>
         Friend Function ShowReportForm(ByVal reports As SortedList(Of String, App.Reporting.ReportDocument)) As c.ImportResult
-            Dim report As New LessonApp.MainForm
-            CType(report, ScrollableControl).AutoScroll = scrollEnabled
-            report.SetPlayer(dataStore)
-            report.ShowDialog()
-            Return report.GetSession()
+            Using report As New LessonApp.MainForm
+                CType(report, ScrollableControl).AutoScroll = scrollEnabled
+                report.SetPlayer(dataStore)
+                report.ShowDialog()
+                Return report.GetSession()
+            End Using
         End Function
 
         Friend Function ShowSummaryDialog() As Rendering.ColorScheme
             ' No AutoScroll is set here, so the summary screen keeps its own setting rather than
             ' scrollEnabled.
-            Dim dialog As New Flashcards4.HomeForm
-            LoadSummaryBusiness(dialog, dataStore)
-            ShowSummaryForm(dialog)
-            Return CType(GetSummaryResult(dialog), Rendering.ColorScheme)
+            Using dialog As New Flashcards4.HomeForm
+                LoadSummaryBusiness(dialog, dataStore)
+                ShowSummaryForm(dialog)
+                Return CType(GetSummaryResult(dialog), Rendering.ColorScheme)
+            End Using
         End Function
 
         Friend Function ShowConfirmDialog() As Options2.DisplayMode
-            Dim dialog As New Options.OptionsForm
-            SetConfirmAutoScroll(dialog, scrollEnabled)
-            LoadConfirmBusiness(dialog, dataStore)
-            ShowConfirmForm(dialog)
-            Return GetConfirmResult(dialog)
+            Using dialog As New Options.OptionsForm
+                SetConfirmAutoScroll(dialog, scrollEnabled)
+                LoadConfirmBusiness(dialog, dataStore)
+                ShowConfirmForm(dialog)
+                Return GetConfirmResult(dialog)
+            End Using
         End Function
 
         Friend Function CanProceed() As Boolean
