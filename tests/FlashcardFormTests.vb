@@ -274,6 +274,21 @@ Public Class FlashcardFormTests
     End Sub
 
     <Test>
+    Public Sub PictureButtonDrawsItsWholeAreaAfterAResize()
+        Using host As New Form With {.BackColor = Color.Blue}
+            Dim button As New Controls.ImageButton()
+            host.Controls.Add(button)
+            host.Show()
+            Using shot As New Bitmap(40, 40)
+                button.DrawToBitmap(shot, button.ClientRectangle)
+                button.Size = New Size(40, 40)
+                button.DrawToBitmap(shot, button.ClientRectangle)
+                Assert.That(shot.GetPixel(35, 35).ToArgb(), [Is].EqualTo(Color.Blue.ToArgb()))
+            End Using
+        End Using
+    End Sub
+
+    <Test>
     Public Sub MissingSoundFileIsNotPlayed()
         Dim session As New bi.PlaybackSession()
         session.Prepare(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".wav"))

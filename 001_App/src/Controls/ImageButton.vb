@@ -25,8 +25,9 @@ Public Class ImageButton
     Dim imageAttr As ImageAttributes
     Dim x, y As Integer
     Dim frameRect As Rectangle
-    ' The buffer is sized from the client area at first paint and reused on later paints.
-    If (mBmp Is Nothing) Then
+    ' The buffer is sized from the client area and reused until that size changes.
+    If (mBmp Is Nothing) OrElse (mBmp.Width <> Me.ClientSize.Width) OrElse (mBmp.Height <> Me.ClientSize.Height) Then
+      If (Not mBmp Is Nothing) Then mBmp.Dispose()
       mBmp = New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height)
     End If
     gr = Graphics.FromImage(mBmp)
@@ -39,6 +40,7 @@ Public Class ImageButton
       fillBrush = New SolidBrush(Color.LightGray)
     End If
     gr.FillRectangle(fillBrush, Me.ClientRectangle)
+    fillBrush.Dispose()
     If (Not mImage Is Nothing) Then
       ' For example, width 21 and image width 16 give 2.5, which CInt rounds to 2.
       x = CInt((Me.Width - Me.mImage.Width) / 2)
@@ -53,31 +55,38 @@ Public Class ImageButton
       ' The top-left pixel's colour is treated as transparent.
       imageAttr.SetColorKey(Me.GetColor(mImage), Me.GetColor(mImage))
       gr.DrawImage(mImage, destRect, 0, 0, mImage.Width, mImage.Height, GraphicsUnit.Pixel, imageAttr)
+      imageAttr.Dispose()
     End If
     If (Me.mIsClick) Then
       frameRect = Me.ClientRectangle
       ' Shrunk by one so the right and bottom edges of the outline stay inside the control.
       frameRect.Width -= 1
       frameRect.Height -= 1
-      gr.DrawRectangle(New Pen(Me.Parent.BackColor), frameRect)
+      Using framePen As New Pen(Me.Parent.BackColor)
+        gr.DrawRectangle(framePen, frameRect)
+      End Using
     End If
+    gr.Dispose()
     e.Graphics.DrawImage(Me.mBmp, 0, 0)
     MyBase.OnPaint(e)
   End Sub
 
   Private Function GetColor(ByVal source As Image) As Color
-    Dim sampleBitmap As New Bitmap(source)
-    Return sampleBitmap.GetPixel(0, 0)
+    Using sampleBitmap As New Bitmap(source)
+      Return sampleBitmap.GetPixel(0, 0)
+    End Using
   End Function
 
   Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
     Me.mIsClick = True
     Me.Invalidate()
+    MyBase.OnMouseDown(e)
   End Sub
 
   Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
     Me.mIsClick = False
     Me.Invalidate()
+    MyBase.OnMouseUp(e)
   End Sub
 
   ''' <summary>
