@@ -114,9 +114,13 @@ Namespace Flashcards2
 			SetHostForm(reportForm, Me)
 			SetHostCn(reportForm, _cardDeck)
 			' The report window is modal. Its screen value is read only after it closes.
-			ShowFormDialog(reportForm)
-			SetControlShown(Me, True)
-			Return GetHostScreen(reportForm)
+			Try
+				ShowFormDialog(reportForm)
+				SetControlShown(Me, True)
+				Return GetHostScreen(reportForm)
+			Finally
+				reportForm.Dispose()
+			End Try
 		End Function
 
 		Private Sub ArrangeControls()
