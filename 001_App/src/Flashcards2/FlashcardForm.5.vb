@@ -308,6 +308,7 @@ Partial Public Class FlashcardForm
 
         Dim changed As Boolean
         Dim g As Graphics
+        Dim measureImage As Image
         Dim newHeight As Integer
         Dim words As String()
         Dim lineCount As Integer
@@ -320,7 +321,8 @@ Partial Public Class FlashcardForm
         wordSize = New SizeF()
         ' The graphics object comes from the first image in the image list and is used only to
         ' measure text.
-        g = DirectCast(CreateGraphics(GetImageAt2(GetImages3(GetImageList3(Me)), 0)), Graphics)
+        measureImage = GetImageAt2(GetImages3(GetImageList3(Me)), 0)
+        g = DirectCast(CreateGraphics(measureImage), Graphics)
         spaceSize = MeasureText(g, TextHelpers.DecodeBase64Unicode("IAA="), GetControlFont3(box))
         words = DirectCast(SplitText(GetControlTextAgain(box), New Char() {" "c}), String())
         lineWidth = 0
@@ -343,6 +345,8 @@ Partial Public Class FlashcardForm
                 lineCount += 1
             End If
         Next
+        g.Dispose()
+        measureImage.Dispose()
 
         ' Uses the height of the last measured word as the line height. With no words this is 0,
         ' and the floor below applies.
