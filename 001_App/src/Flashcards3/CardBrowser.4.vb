@@ -123,12 +123,16 @@ Partial Public Class CardBrowser
         ApplySubjectFilter(Me._cardSet, Me._cardEntries(CStr(GetComboText(GetSubjectComboBox3(Me)))))
         ApplyLessonFilter(Me._cardSet, Me._entryIndex(CStr(GetComboText(GetLessonComboBox3(Me)))))
         editor = New Quiz.MainForm()
-        SetAutoScroll(editor, False)
-        AttachOwnerForm(editor, Me)
-        ' The quiz form receives the same _cardSet that was just filtered.
-        AttachDataSource(editor, Me._cardSet)
-        ShowAsDialog(editor)
-        Return GetDialogOutcome(editor)
+        Try
+            SetAutoScroll(editor, False)
+            AttachOwnerForm(editor, Me)
+            ' The quiz form receives the same _cardSet that was just filtered.
+            AttachDataSource(editor, Me._cardSet)
+            ShowAsDialog(editor)
+            Return GetDialogOutcome(editor)
+        Finally
+            editor.Dispose()
+        End Try
     End Function
 
     Private Sub ResizeColumns()
