@@ -286,6 +286,7 @@ Partial Public Class MainForm
 
         Dim kq As Boolean = False
         Dim Graphic1 As Graphics
+        Dim measureImage As Image
         Dim word() As String
         Dim lines As Integer
         Dim texth As Integer
@@ -297,7 +298,8 @@ Partial Public Class MainForm
         texth = GetControlHeightRef(GetAnswerCheck1Ref5(Me))
         csize = New SizeF()
         ' Text is measured with graphics taken from the first image in the answer image list.
-        Graphic1 = CreateGraphicsFromImage(GetImageAt2(GetImages(GetAnswerImages(Me)), 0))
+        measureImage = GetImageAt2(GetImages(GetAnswerImages(Me)), 0)
+        Graphic1 = CreateGraphicsFromImage(measureImage)
         ssize = MeasureText(Graphic1, TextHelpers.DecodeBase64Unicode("IAA="), GetFont(tb))
         word = SplitText(GetText(tb), New Char() {" "c})
 
@@ -321,6 +323,8 @@ Partial Public Class MainForm
                 lines = lines + 1
             End If
         Next
+        Graphic1.Dispose()
+        measureImage.Dispose()
 
         ' The height is lines times the height of the last measured word, plus 40% of the check
         ' box height. For example, 3 lines of height 16 with a check box of height 20 gives 48 + 8
