@@ -29,7 +29,7 @@ Partial Public Class QuizForm
         Try
             Do While FindTextIndex(result, TextHelpers.DecodeBase64Unicode("CgA="), position) > -1
                 position = FindTextIndex(result, TextHelpers.DecodeBase64Unicode("CgA="), position)
-                If FindTextIndexInRange(result, TextHelpers.DecodeBase64Unicode("DQA="), position - 1, 1) = -1 Then
+                If position = 0 OrElse FindTextIndexInRange(result, TextHelpers.DecodeBase64Unicode("DQA="), position - 1, 1) = -1 Then
                     result = RemoveTextRange(result, position, 1)
                     result = InsertTextAt(result, position, TextHelpers.DecodeBase64Unicode("DQAKAA=="))
                     ' The inserted string is one character longer than the one removed, so this
