@@ -344,8 +344,15 @@ Partial Public Class QuizForm
         Dim ht As Integer = PeekControlHeight(PeekAnswerCheck1(Me))
         ' The first image of the answer image list only supplies a Graphics for measuring. The
         ' list must hold at least one image.
-        Dim g As System.Drawing.Graphics = CreateGraphicsFromImage(ReadImageAt(ReadImageCollection(ReadAnswerImageList(Me)), 0))
-        Dim s As System.Drawing.SizeF = MeasureTextSize(g, ReadControlText(answerBox), ReadControlFont(answerBox))
+        Dim measureImage As System.Drawing.Image = ReadImageAt(ReadImageCollection(ReadAnswerImageList(Me)), 0)
+        Dim g As System.Drawing.Graphics = CreateGraphicsFromImage(measureImage)
+        Dim s As System.Drawing.SizeF
+        Try
+            s = MeasureTextSize(g, ReadControlText(answerBox), ReadControlFont(answerBox))
+        Finally
+            g.Dispose()
+            measureImage.Dispose()
+        End Try
         ' The earlier height value is replaced here by the measured one. The check box height is
         ' used again below only as the minimum.
         ht = CInt(RoundToWhole(s.Height + 5))
