@@ -73,7 +73,7 @@ Partial Public Class SubjectForm
                     SelectAllText(GetNewSubjectTextBoxAgain4(Me))
                     FocusControl2(GetNewSubjectTextBoxAgain4(Me))
                     If HasPendingChanges(Me._dataSource) Then
-                        RegisterSubject(Me._dataSource, GetControlText2(GetNewSubjectTextBoxAgain4(Me)))
+                        RegisterSubject(Me._dataSource, TrimText2(GetControlText2(GetNewSubjectTextBoxAgain4(Me))))
                         HandleSubjectEvent(Me, Nothing, Nothing)
                         Return
                     End If
@@ -166,7 +166,7 @@ Partial Public Class SubjectForm
         If GetRenameSourceLength(TrimRenameSourceText(GetRenameInputText(GetRenameInputBox(Me)))) = 0 Then
             MessageDialogs.ShowInfo(CStr(GetRenameStatusText()), CStr(GetRenameErrorTitle()), MessageBoxDefaultButton.Button1)
             SetRenameFormMenu(Me, GetRenameMenu(Me))
-            FocusRenameBox(GetRenameSourceCombo(Me))
+            FocusRenameBox(GetRenameInputBox(Me))
             Return
         End If
         If ValidateRenameName(Me, TrimRenameSourceText(GetRenameInputText(GetRenameInputBox(Me)))) Then
