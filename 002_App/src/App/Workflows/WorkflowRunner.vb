@@ -29,33 +29,37 @@ Public Class WorkflowRunner
         sf.ShowDialog()
         Dim mode As bb.Toggle = CType(sf.GetStudyMode, bb.Toggle)
         sf.BringToFront()
+        sf.Dispose()
         Return mode
 
     End Function
 
     Public Function RunReport() As u.Access
-        Dim sf As New Quiz.QuizForm
-        sf.ApplyLayout(_business)
-        sf.ShowDialog()
-        sf.BringToFront()
-        Return CType(sf.CurrentItem, u.Access)
+        Using sf As New Quiz.QuizForm
+            sf.ApplyLayout(_business)
+            sf.ShowDialog()
+            sf.BringToFront()
+            Return CType(sf.CurrentItem, u.Access)
+        End Using
 
     End Function
 
     Public Function BuildItemList(Auswahl As System.Collections.ArrayList) As Core.SettingsPair
-        Dim sf As New App.Setup.SetupForm
-        sf.SetSession(_business)
-        sf.ShowDialog()
-        sf.BringToFront()
-        Return CType(sf.GetSettings, Core.SettingsPair)
+        Using sf As New App.Setup.SetupForm
+            sf.SetSession(_business)
+            sf.ShowDialog()
+            sf.BringToFront()
+            Return CType(sf.GetSettings, Core.SettingsPair)
+        End Using
     End Function
 
     Friend Function BuildSummary() As ax.Flags
-        Dim sf As New Preferences.SettingsForm
-        sf.SetDataSource(_business)
-        sf.ShowDialog()
-        sf.BringToFront()
-        Return CType(sf.GetActiveSession, ax.Flags)
+        Using sf As New Preferences.SettingsForm
+            sf.SetDataSource(_business)
+            sf.ShowDialog()
+            sf.BringToFront()
+            Return CType(sf.GetActiveSession, ax.Flags)
+        End Using
     End Function
     ''' <summary>
     ''' Always returns True.
