@@ -43,9 +43,10 @@ Partial Public Class ImageButton
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
 
-        ' The buffer is made once, at the client size of the first paint, and is not resized
-        ' afterwards.
-        If buffer Is Nothing Then
+        ' The buffer is made at the client size and made again whenever the client size
+        ' changes.
+        If buffer Is Nothing OrElse buffer.Size <> ClientSize Then
+            If buffer IsNot Nothing Then buffer.Dispose()
             buffer = New Bitmap(ClientSize.Width, _
             ClientSize.Height)
         End If
@@ -61,6 +62,7 @@ Partial Public Class ImageButton
             BSolid = New SolidBrush(Me.Parent.BackColor)
         End If
         g.FillRectangle(BSolid, Me.ClientRectangle)
+        BSolid.Dispose()
 
         If Me._Image IsNot Nothing Then
 
@@ -86,6 +88,7 @@ Partial Public Class ImageButton
             g.DrawImage(_Image, rct, 0, 0, _
             _Image.Width, _Image.Height, GraphicsUnit.Pixel, _
             imageAttributes2)
+            imageAttributes2.Dispose()
         End If
 
         If Me.mDown Then
@@ -96,29 +99,34 @@ Partial Public Class ImageButton
             rcBounds.Height -= 1
             Dim blackPen As New Pen(Color.Black)
             g.DrawRectangle(blackPen, rcBounds)
+            blackPen.Dispose()
         End If
 
         ' The finished frame is copied to the screen in one draw.
+        g.Dispose()
         e.Graphics.DrawImage(buffer, 0, 0)
         MyBase.OnPaint(e)
 
     End Sub
 
     Private Function GetCornerColor(ByVal img As Image) As Color
-        Dim mBitmap As New Bitmap(img)
-        Return mBitmap.GetPixel(0, 0)
+        Using mBitmap As New Bitmap(img)
+            Return mBitmap.GetPixel(0, 0)
+        End Using
     End Function
 
     Protected Overrides Sub OnMouseDown( _
     ByVal e As MouseEventArgs)
         Me.mDown = True
         Me.Invalidate()
+        MyBase.OnMouseDown(e)
     End Sub
 
     Protected Overrides Sub OnMouseUp( _
     ByVal e As MouseEventArgs)
         Me.mDown = False
         Me.Invalidate()
+        MyBase.OnMouseUp(e)
     End Sub
 End Class
 End Namespace
