@@ -257,6 +257,7 @@ Namespace Quiz
         Private Function TryWrapLines(ByRef textBox As TextBox) As Boolean
             Dim changed As Boolean
             Dim g As Graphics
+            Dim img As Image
             Dim boxHeight As Integer
             Dim words As String()
             Dim lineCount As Integer
@@ -267,7 +268,8 @@ Namespace Quiz
 
             boxHeight = GetControlHeightAlt(GetAnswerCheck1Alt2(Me))
             wordSize = New SizeF()
-            g = CreateGraphicsFromImage(GetImageAt(GetImages(GetImageList(Me)), 0))
+            img = GetImageAt(GetImages(GetImageList(Me)), 0)
+            g = CreateGraphicsFromImage(img)
             spaceSize = MeasureTextSize(g, Utilities.DecodeBase64Text("IAA="), GetControlFont3(textBox))
             words = SplitText(GetControlTextAlt(textBox), New Char() {" "c})
             lineWidth = 0.0F
@@ -288,6 +290,8 @@ Namespace Quiz
                     lineCount += 1
                 End If
             Next
+            g.Dispose()
+            img.Dispose()
             ' Each line takes the last measured word height plus a quarter. For example, 3 lines
             ' at height 16 give 3 × 20 = 60.
             boxHeight = CInt(RoundDouble(lineCount * (wordSize.Height + wordSize.Height * 0.25)))
