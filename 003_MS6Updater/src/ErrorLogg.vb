@@ -26,6 +26,7 @@ Public Class ErrorLogg
                     File.Delete(strPath & "\" & fileName & ".old")
                 End If
                 File.Move(strPath & "\" & fileName & ".log", strPath & "\" & fileName & ".old")
+                bFileExists = False
             End If
         End If
 
@@ -64,9 +65,8 @@ Public Class ErrorLogg
         'Beim ersten Anlage des File den SolneTro User rechte für
         'Create und write Daten geben
         If bFileExists = False Then
-            ' Only a log that did not exist at the start of this call gets the user rights. A file
-            ' recreated after a rollover finds the flag True and is skipped. This runs after the
-            ' writer is closed.
+            ' Only a log created by this call, new or after a rollover, gets the user rights. This
+            ' runs after the writer is closed.
             GlobalData.AddUsersToFileSecurity(strPath & "\" & fileName & ".log")
         End If
     End Sub
