@@ -245,8 +245,12 @@ Public Class FormMain
       End If
     Catch ex As Exception
       ErrorLogg.Logg(ex)
+      timWait.Enabled = False
+      timWait.Stop()
       MessageBox.Show(My.Resources.ResLang.FehlerBeimAktualisieren + System.Environment.NewLine + ex.Message, My.Resources.ResLang.FehlerBeimInstallierenDesUpdates, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, System.Windows.Forms.MessageBoxDefaultButton.Button1)
       _lockEnd = False
+      timWait.Enabled = True
+      timWait.Start()
     End Try
 
   End Sub
