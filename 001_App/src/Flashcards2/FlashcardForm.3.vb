@@ -24,7 +24,7 @@ Namespace Flashcards2
 					position = IndexOfFrom(result, TextHelpers.DecodeBase64Unicode("CgA="), position)
 					' The replacement is made only where the searched marker is not already
 					' preceded by the second marker. Matches that already have it are left alone.
-					If IndexOfInRange(result, TextHelpers.DecodeBase64Unicode("DQA="), position - 1, 1) = -1 Then
+					If position = 0 OrElse IndexOfInRange(result, TextHelpers.DecodeBase64Unicode("DQA="), position - 1, 1) = -1 Then
 						result = CStr(RemoveSubstring(result, position, 1))
 						result = CStr(InsertSubstring(result, position, TextHelpers.DecodeBase64Unicode("DQAKAA==")))
 						' After an insertion, this extra step moves past the added text so the

@@ -329,7 +329,7 @@ Namespace Quiz
             Try
                 Do While IndexOfString(result, TextHelpers.DecodeBase64Unicode("CgA="), position) > -1
                     position = IndexOfString(result, TextHelpers.DecodeBase64Unicode("CgA="), position)
-                    If IndexOfStringFrom(result, TextHelpers.DecodeBase64Unicode("DQA="), position - 1, 1) = -1 Then
+                    If position = 0 OrElse IndexOfStringFrom(result, TextHelpers.DecodeBase64Unicode("DQA="), position - 1, 1) = -1 Then
                         result = CStr(RemoveString(result, position, 1))
                         result = CStr(InsertString(result, position, TextHelpers.DecodeBase64Unicode("DQAKAA==")))
                         position = position + 1

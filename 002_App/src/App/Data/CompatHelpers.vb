@@ -283,7 +283,7 @@ Partial Friend Class CompatHelpers
             Do While IndexOfFrom(work, Utilities.DecodeBase64Text("CgA="), index) > -1
                 index = IndexOfFrom(work, Utilities.DecodeBase64Text("CgA="), index)
 
-                If IndexOfRange(work, Utilities.DecodeBase64Text("DQA="), index - 1, 1) = -1 Then
+                If index = 0 OrElse IndexOfRange(work, Utilities.DecodeBase64Text("DQA="), index - 1, 1) = -1 Then
                     work = DirectCast(RemoveSubstring(work, index, 1), String)
                     work = DirectCast(InsertString(work, index, Utilities.DecodeBase64Text("DQAKAA==")), String)
                     index += 1
