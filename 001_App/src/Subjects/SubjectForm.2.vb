@@ -326,9 +326,9 @@ Partial Public Class SubjectForm
             _service = CType(25, Sorting.SortOrder)
 
             If Me.txtNewSubject.Text.Length > 0 Then
-                SetControllerNameAgain(_dataSource, Me.txtNewSubject.Text)
+                SetControllerNameAgain(_dataSource, Me.txtNewSubject.Text.Trim())
             ElseIf Me.txtRenameSubject.Text.Length > 0 Then
-                SetControllerNameAgain(_dataSource, Me.txtRenameSubject.Text)
+                SetControllerNameAgain(_dataSource, Me.txtRenameSubject.Text.Trim())
             End If
         Else
             _service = CType(23, Sorting.SortOrder)
