@@ -192,7 +192,7 @@ Public Class DataLayerTests
 
     <Test>
     Public Sub SettingsFileIsWrittenAndRead()
-        Dim file As String = Path.Combine(ErrorHandling2.ErrorReporter.npz(), ErrorHandling2.ErrorReporter.SettingsFileName)
+        Dim file As String = Path.Combine(ErrorHandling2.ErrorReporter.GetAppDirectory(), ErrorHandling2.ErrorReporter.SettingsFileName)
         If System.IO.File.Exists(file) Then System.IO.File.Delete(file)
 
         Dim operations As New Interop.DataOperations(_repository)

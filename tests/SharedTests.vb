@@ -18,7 +18,7 @@ Public Class SharedTests
     <Test>
     Public Sub MissingDeviceIdIsLoggedThroughTheJoinedReporter()
         ' LicenseStore reports through ErrorHandling2.ErrorReporter.npu, which is the 002 error log.
-        Dim log As String = Path.Combine(ErrorHandling2.ErrorReporter.npz(), GetType(Licensing2.LicenseStore).Assembly.GetName().Name)
+        Dim log As String = Path.Combine(ErrorHandling2.ErrorReporter.GetAppDirectory(), GetType(Licensing2.LicenseStore).Assembly.GetName().Name)
         If File.Exists(log) Then File.Delete(log)
 
         Assert.AreEqual("", New Licensing2.LicenseStore().BuildSerialCode())

@@ -19,7 +19,7 @@ Public Class ErrorForm
     End Sub
 
     Private Sub frmError_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = ErrorHandling2.ErrorReporter.npq()
+        Me.BackColor = ErrorHandling2.ErrorReporter.CurrentColor
         Me.txtError.Text = m_sName
         setApplicationButtons()
     End Sub
@@ -77,7 +77,7 @@ Public Class ErrorForm
 
 
         Catch ex As Exception
-            ErrorHandling2.ErrorReporter.npt(ex, True)
+            ErrorHandling2.ErrorReporter.LogError(ex, True)
         End Try
         Me.Close()
     End Sub

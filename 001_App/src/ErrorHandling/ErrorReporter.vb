@@ -19,7 +19,7 @@ Public Partial Class ErrorReporter
         Catch error_type As ApplicationException
             Dim error_message As String
             error_message = error_type.Message
-            MessageBox.Show(error_message, ErrorHandling2.ErrorReporter.npi, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            MessageBox.Show(error_message, ErrorHandling2.ErrorReporter.ApplicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
         End Try
 
         ' Reached after success or a shown ApplicationException; both close the application.

@@ -1,12 +1,8 @@
 Namespace ErrorHandling2
 ''' <summary>
-''' The names the screens and the data store use for the members of this class.
+''' The names the screens, the data store and the licence store use for the members of this class.
 ''' </summary>
 Partial Public Class ErrorReporter
-    Friend Shared Function npi() As String
-        Return ApplicationTitle
-    End Function
-
     Friend Shared Function FormTitle() As String
         Return ApplicationTitle
     End Function
@@ -25,10 +21,6 @@ Partial Public Class ErrorReporter
         Return SettingsFileName()
     End Function
 
-    Friend Shared Function npq() As Color
-        Return CurrentColor
-    End Function
-
     Friend Shared Function GetFormBackColor() As Color
         Return CurrentColor
     End Function
@@ -40,26 +32,6 @@ Partial Public Class ErrorReporter
     Friend Shared Function npz() As String
         Return GetAppDirectory()
     End Function
-
-    Friend Shared Sub nqa(ByVal db As Interop.DataOperations)
-        CreateProgramShortcut(db)
-    End Sub
-
-    Friend Shared Sub npx(ByVal sender As Object, ByVal ex As Exception, ByVal message As String)
-        LogError(sender, ex, message)
-    End Sub
-
-    Friend Shared Sub npv(ByVal sender As Object, ByVal ex As Exception)
-        LogError(sender, ex)
-    End Sub
-
-    Friend Shared Sub nps(ByVal ex As Exception)
-        LogError(ex)
-    End Sub
-
-    Friend Shared Sub npt(ByVal ex As Exception, ByVal showMessage As Boolean)
-        LogError(ex, showMessage)
-    End Sub
 
     Friend Shared Sub npu(ByVal ex As Exception, ByVal message As String)
         LogError(ex, message)

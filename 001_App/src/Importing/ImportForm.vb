@@ -19,7 +19,7 @@ Public Class ImportForm
 		Try
 			dc = New Interop.DataOperations
 
-			ErrorHandling2.ErrorReporter.nqa(dc)
+			ErrorHandling2.ErrorReporter.CreateProgramShortcut(dc)
 
 			' Initialize navigator with the start activity
 			Dim navigator As New Client.Views.ViewHost(Me.dc)
@@ -37,10 +37,10 @@ Public Class ImportForm
 
 						Try
 						Catch exOperation As App.Failures.OperationException
-							ErrorHandling2.ErrorReporter.npx(Me, exOperation, TextHelpers.DecodeBase64Unicode(""))
+							ErrorHandling2.ErrorReporter.LogError(Me, exOperation, TextHelpers.DecodeBase64Unicode(""))
 							Exit While
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("QgBlAGkAbQAgAEEAdQBzAGwAZQBzAGUAbgAgAGQAZQByACAAQgBlAG4AdQB0AHoAZQByACAAaQBzAHQAIABlAGkAbgAgAEYAZQBsAGUAcgAgAGEAdQBmAGcAZQB0AHIAZQB0AGUAbgAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("QgBlAGkAbQAgAEEAdQBzAGwAZQBzAGUAbgAgAGQAZQByACAAQgBlAG4AdQB0AHoAZQByACAAaQBzAHQAIABlAGkAbgAgAEYAZQBsAGUAcgAgAGEAdQBmAGcAZQB0AHIAZQB0AGUAbgAuAA=="))
 							Exit While
 						End Try
 
@@ -48,7 +48,7 @@ Public Class ImportForm
 							params = navigator.ShowReportForm(reportList)
 							dc.SetCurrentItem(params.bov)
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABTAHQAYQByAHQAZgBlAG4AcwB0AGUAcgBzAC4A"))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABTAHQAYQByAHQAZgBlAG4AcwB0AGUAcgBzAC4A"))
 						End Try
 
 						Select Case params.bou
@@ -71,7 +71,7 @@ Public Class ImportForm
 						Try
 							summaryResult = navigator.ShowSummaryDialog()
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode(""))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode(""))
 						End Try
 						Select Case summaryResult
 							Case Rendering.ColorScheme.Edit
@@ -97,7 +97,7 @@ Public Class ImportForm
 								nextActivity = Input.KeyCode.Picker
 							End If
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABBAHUAcwB3AGEAaABsAGYAZQBuAHMAdABlAHIAcwAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABBAHUAcwB3AGEAaABsAGYAZQBuAHMAdABlAHIAcwAuAA=="))
 							nextActivity = Input.KeyCode.Start
 						End Try
 
@@ -106,13 +106,13 @@ Public Class ImportForm
 							Try
 								Dim syncResult As Synchronization.SyncState = navigator.ShowPickerDialog()
 							Catch ex As Exception
-								ErrorHandling2.ErrorReporter.npx(Me, ex, "Fehler beim Laden der Belohnungen.")
+								ErrorHandling2.ErrorReporter.LogError(Me, ex, "Fehler beim Laden der Belohnungen.")
 							End Try
 						Else
 							Try
 								Dim syncResult As Synchronization.SyncState = navigator.ShowPickerDialog()
 							Catch ex As Exception
-								ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABMAGUAcgBuAGYAZQBuAHMAdABlAHIAcwAuAA=="))
+								ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABMAGUAcgBuAGYAZQBuAHMAdABlAHIAcwAuAA=="))
 							End Try
 						End If
 						nextActivity = Input.KeyCode.Selection
@@ -131,7 +131,7 @@ Public Class ImportForm
 									nextActivity = Input.KeyCode.Start
 							End Select
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABBAHUAcwB3AGEAaABsAGYAZQBuAHMAdABlAHIAcwAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABBAHUAcwB3AGEAaABsAGYAZQBuAHMAdABlAHIAcwAuAA=="))
 							nextActivity = Input.KeyCode.Start
 						End Try
 
@@ -140,7 +140,7 @@ Public Class ImportForm
 						Try
 							logResult = navigator.ShowLogDialog()
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGkAbgBnAGEAYgBlAGYAZQBuAHMAdABlAHIAcwAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGkAbgBnAGEAYgBlAGYAZQBuAHMAdABlAHIAcwAuAA=="))
 						End Try
 						nextActivity = Input.KeyCode.List
 
@@ -150,7 +150,7 @@ Public Class ImportForm
 						Try
 							editResult = navigator.OpenEditor(nextActivity = Input.KeyCode.EditorExtended)
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGQAaQB0AGkAZQByAGYAZQBuAHMAdABlAHIAcwAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGQAaQB0AGkAZQByAGYAZQBuAHMAdABlAHIAcwAuAA=="))
 						End Try
 						Select Case editResult
 							Case Sorting.SortOrder.Next
@@ -170,7 +170,7 @@ Public Class ImportForm
 						Try
 							exportResult = navigator.OpenExport(nextActivity = Input.KeyCode.ExportExtended)
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGQAaQB0AGkAZQByAGYAZQBuAHMAdABlAHIAcwAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGQAaQB0AGkAZQByAGYAZQBuAHMAdABlAHIAcwAuAA=="))
 						End Try
 						Select Case exportResult
 							Case Priorities.Priority.Back
@@ -200,7 +200,7 @@ Public Class ImportForm
 						Try
 							confirmResult = navigator.ShowConfirmDialog()
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGQAaQB0AGkAZQByAGYAZQBuAHMAdABlAHIAcwAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGQAaQB0AGkAZQByAGYAZQBuAHMAdABlAHIAcwAuAA=="))
 						End Try
 						nextActivity = Input.KeyCode.Summary
 
@@ -209,7 +209,7 @@ Public Class ImportForm
 						Try
 							importResult = navigator.ShowImportDialog()
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABBAHUAcwB3AGEAaABsAGYAZQBuAHMAdABlAHIAcwAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABBAHUAcwB3AGEAaABsAGYAZQBuAHMAdABlAHIAcwAuAA=="))
 						End Try
 						Select Case importResult
 							Case Power.PowerState.Details
@@ -223,14 +223,14 @@ Public Class ImportForm
 						Try
 							reviewResult = navigator.ShowReviewDialog()
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGQAaQB0AGkAZQByAGYAZQBuAHMAdABlAHIAcwAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABFAGQAaQB0AGkAZQByAGYAZQBuAHMAdABlAHIAcwAuAA=="))
 						End Try
 						nextActivity = Input.KeyCode.Import
 
 					Case Input.KeyCode.Backup
 						Try
 						Catch ex As Exception
-							ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABGAGUAbgBzAHQAZQByAHMAIAB6AHUAcgAgAEQAYQB0AGUAbgBzAGkAYwBoAGUAcgB1AG4AZwAuAA=="))
+							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABGAGUAbgBzAHQAZQByAHMAIAB6AHUAcgAgAEQAYQB0AGUAbgBzAGkAYwBoAGUAcgB1AG4AZwAuAA=="))
 						End Try
 						nextActivity = Input.KeyCode.Start
 
@@ -241,9 +241,9 @@ Public Class ImportForm
 			navigator.Dispose()
 			dc = Nothing
 		Catch exAppl As ApplicationException
-			MessageBox.Show(exAppl.Message, ErrorHandling2.ErrorReporter.npi, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+			MessageBox.Show(exAppl.Message, ErrorHandling2.ErrorReporter.ApplicationTitle, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 		Catch ex As Exception
-			ErrorHandling2.ErrorReporter.npx(Me, ex, TextHelpers.DecodeBase64Unicode("RQBzACAAaQBzAHQAIABlAGkAbgAgAGEAbABsAGcAZQBtAGUAaQBuAGUAcgAgAEYAZQBoAGwAZQByACAAYQB1AGYAZwBlAHQAcgBlAHQAZQBuAC4A"))
+			ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RQBzACAAaQBzAHQAIABlAGkAbgAgAGEAbABsAGcAZQBtAGUAaQBuAGUAcgAgAEYAZQBoAGwAZQByACAAYQB1AGYAZwBlAHQAcgBlAHQAZQBuAC4A"))
 		End Try
 	End Sub
 

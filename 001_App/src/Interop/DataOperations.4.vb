@@ -74,7 +74,7 @@ Partial Friend Class DataOperations
     End Sub
 
     Friend Shared Sub LogExceptionTo(ByVal value As Object, ByVal first As Object)
-        ErrorHandling2.ErrorReporter.npv(value, CType(first, Exception))
+        ErrorHandling2.ErrorReporter.LogError(value, CType(first, Exception))
 
     End Sub
 
@@ -87,7 +87,7 @@ Partial Friend Class DataOperations
     End Function
 
     Friend Shared Sub LogExceptionWithContext(ByVal value As Object, ByVal first As Object, ByVal second As Object)
-        ErrorHandling2.ErrorReporter.npx(value, CType(first, Exception), DirectCast(second, String))
+        ErrorHandling2.ErrorReporter.LogError(value, CType(first, Exception), DirectCast(second, String))
 
     End Sub
 
@@ -253,7 +253,7 @@ Partial Friend Class DataOperations
     End Function
 
     Friend Shared Function GetLastState() As Object
-        Return ErrorHandling2.ErrorReporter.npz()
+        Return ErrorHandling2.ErrorReporter.GetAppDirectory()
 
     End Function
 
@@ -529,7 +529,7 @@ Partial Friend Class DataOperations
     End Sub
 
     Friend Shared Sub LogFailure(ByVal value As Object)
-        ErrorHandling2.ErrorReporter.nps(CType(value, Exception))
+        ErrorHandling2.ErrorReporter.LogError(CType(value, Exception))
     End Sub
 
     Friend Shared Sub ClearStoredError()
@@ -639,7 +639,7 @@ Partial Friend Class DataOperations
     End Sub
 
     Friend Shared Sub LogFailureDetail(ByVal value As Object)
-        ErrorHandling2.ErrorReporter.nps(CType(value, Exception))
+        ErrorHandling2.ErrorReporter.LogError(CType(value, Exception))
     End Sub
 
     Friend Shared Sub ClearMarkedError()
@@ -767,7 +767,7 @@ Partial Friend Class DataOperations
     End Sub
 
     Friend Shared Sub LogSignalFailure(ByVal value As Object)
-        ErrorHandling2.ErrorReporter.nps(CType(value, Exception))
+        ErrorHandling2.ErrorReporter.LogError(CType(value, Exception))
 
     End Sub
 

@@ -20,7 +20,7 @@ Partial Friend Class DataOperations
     End Function
 
     Friend Shared Function GetSharedState() As Object
-        Return ErrorHandling2.ErrorReporter.npz()
+        Return ErrorHandling2.ErrorReporter.GetAppDirectory()
     End Function
 
     ''' <summary>
@@ -158,7 +158,7 @@ Partial Friend Class DataOperations
     End Sub
 
     Friend Shared Sub ReportError(ByVal source As Object, ByVal exception As Object)
-        ErrorHandling2.ErrorReporter.npv(source, DirectCast(exception, Exception))
+        ErrorHandling2.ErrorReporter.LogError(source, DirectCast(exception, Exception))
     End Sub
 
     Friend Shared Function AlwaysTrueAlt() As Boolean

@@ -148,7 +148,7 @@ Public Class MainForm
         If lstUser.SelectedIndex >= 0 Then
             _session.bov = _users(CStr(lstUser.SelectedItem))
         ElseIf direction <> Navigation.Direction.Close Then
-            MessageBox.Show("Bitte wählen Sie einen Benutzer.", ErrorHandling2.ErrorReporter.npi)
+            MessageBox.Show("Bitte wählen Sie einen Benutzer.", ErrorHandling2.ErrorReporter.ApplicationTitle)
             Exit Sub
         End If
         _session.bou = direction
@@ -160,12 +160,12 @@ Public Class MainForm
     ''' </summary>
     Private Sub cmdNewUser_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdNewUser.Click
         If txtNewUser.Text.Trim().Length = 0 Then
-            MessageBox.Show("Bitte geben Sie einen Namen ein.", ErrorHandling2.ErrorReporter.npi)
+            MessageBox.Show("Bitte geben Sie einen Namen ein.", ErrorHandling2.ErrorReporter.ApplicationTitle)
             Exit Sub
         End If
         Dim user As App.Reporting.ReportDocument = _dataStore.AddUser(txtNewUser.Text.Trim())
         If user Is Nothing Then
-            MessageBox.Show("Diesen Benutzer gibt es schon.", ErrorHandling2.ErrorReporter.npi)
+            MessageBox.Show("Diesen Benutzer gibt es schon.", ErrorHandling2.ErrorReporter.ApplicationTitle)
             Exit Sub
         End If
         txtNewUser.Text = ""

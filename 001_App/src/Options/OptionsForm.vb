@@ -180,7 +180,7 @@ Public Class OptionsForm
 
     Private Sub miSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles miSave.Click
         If nudKeyLeft.Value = nudKeyRight.Value Then
-            MessageBox.Show("Bitte wählen Sie zwei verschiedene Hardwaretasten.", ErrorHandling2.ErrorReporter.npi)
+            MessageBox.Show("Bitte wählen Sie zwei verschiedene Hardwaretasten.", ErrorHandling2.ErrorReporter.ApplicationTitle)
             Exit Sub
         End If
         Dim table As DataTable = _settingsStore.GetSettingsTable()
@@ -194,7 +194,7 @@ Public Class OptionsForm
             Interop.DataOperations.CloseWrapped(_settingsStore)
             Interop.DataOperations.WriteDataSetXml2(table.DataSet, Interop.DataOperations.ConcatStrings(Interop.DataOperations.GetSharedState(), TextHelpers.DecodeBase64Unicode("XAA="), ErrorHandling2.ErrorReporter.SettingsFileName))
         Catch ex As Exception
-            ErrorHandling2.ErrorReporter.npv(Me, ex)
+            ErrorHandling2.ErrorReporter.LogError(Me, ex)
         End Try
         Me.Close()
     End Sub

@@ -44,7 +44,7 @@ Partial Public Class QuizForm
 
     Private Overloads Sub OnResize(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim imageOffset As Byte
-        SetControlCaption(Me, ErrorHandling2.ErrorReporter.npi)
+        SetControlCaption(Me, ErrorHandling2.ErrorReporter.ApplicationTitle)
         SetControlBackground(Me, GetThemeColor())
         SetControlBackground(GetSubjectLessonControl(Me), GetControlBackColor(Me))
         SetControlForeground(GetSubjectLessonControl(Me), GetDarkOrangeColor())

@@ -132,7 +132,7 @@ Public Class ListDialog
 
     Private Sub cmdNewCards_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdNewCards.Click
         If cboLesson.SelectedIndex < 0 Then
-            MessageBox.Show("Bitte wählen Sie eine Lektion.", ErrorHandling2.ErrorReporter.npi)
+            MessageBox.Show("Bitte wählen Sie eine Lektion.", ErrorHandling2.ErrorReporter.ApplicationTitle)
             Exit Sub
         End If
         _dataStore.SetCurrentBinding(_lessons(CStr(cboLesson.SelectedItem)))

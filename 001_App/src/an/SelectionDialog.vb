@@ -197,7 +197,7 @@ Public Class SelectionDialog
 
     Private Sub miLearn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles miLearn.Click
         If lstLesson.SelectedIndex < 0 Then
-            MessageBox.Show("Bitte wählen Sie eine Lektion.", ErrorHandling2.ErrorReporter.npi)
+            MessageBox.Show("Bitte wählen Sie eine Lektion.", ErrorHandling2.ErrorReporter.ApplicationTitle)
             Exit Sub
         End If
         _dataStore.SetStartupMode(CType(cboDirection.SelectedIndex, Items.ItemKind))

@@ -151,16 +151,16 @@ Public Class ExportDialog
     ''' </summary>
     Private Function CheckName() As Boolean
         If cboSubject.SelectedIndex < 0 Then
-            MessageBox.Show("Bitte legen Sie zuerst ein Fach an.", ErrorHandling2.ErrorReporter.npi)
+            MessageBox.Show("Bitte legen Sie zuerst ein Fach an.", ErrorHandling2.ErrorReporter.ApplicationTitle)
             Return False
         End If
         If txtName.Text.Trim().Length = 0 Then
-            MessageBox.Show("Bitte geben Sie einen Namen ein.", ErrorHandling2.ErrorReporter.npi)
+            MessageBox.Show("Bitte geben Sie einen Namen ein.", ErrorHandling2.ErrorReporter.ApplicationTitle)
             Return False
         End If
         For Each name As String In _lessons.Keys
             If String.Compare(name, txtName.Text.Trim(), True) = 0 Then
-                MessageBox.Show("Diese Lektion gibt es schon.", ErrorHandling2.ErrorReporter.npi)
+                MessageBox.Show("Diese Lektion gibt es schon.", ErrorHandling2.ErrorReporter.ApplicationTitle)
                 Return False
             End If
         Next
@@ -175,10 +175,10 @@ Public Class ExportDialog
         Try
             ' -1: the trial version holds no more lessons.
             If _dataStore.ValidateColumn(lesson) < 0 Then
-                MessageBox.Show("Die Testversion erlaubt keine weiteren Lektionen.", ErrorHandling2.ErrorReporter.npi)
+                MessageBox.Show("Die Testversion erlaubt keine weiteren Lektionen.", ErrorHandling2.ErrorReporter.ApplicationTitle)
             End If
         Catch ex As Exception
-            ErrorHandling2.ErrorReporter.npv(Me, ex)
+            ErrorHandling2.ErrorReporter.LogError(Me, ex)
         End Try
         FillLessons()
         txtName.Text = ""
@@ -191,7 +191,7 @@ Public Class ExportDialog
         Try
             Interop.DataOperations.ContainsEcItem(Interop.DataOperations.ReadAliValue(_dataStore), lesson)
         Catch ex As Exception
-            ErrorHandling2.ErrorReporter.npv(Me, ex)
+            ErrorHandling2.ErrorReporter.LogError(Me, ex)
         End Try
         FillLessons()
     End Sub
@@ -199,12 +199,12 @@ Public Class ExportDialog
     Private Sub cmdDelete_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdDelete.Click
         If lstLesson.SelectedIndex < 0 Then Exit Sub
         Dim lesson As App.Settings.AppOptions = _lessons(CStr(lstLesson.SelectedItem))
-        If MessageBox.Show("Lektion """ & lesson.GetLabel() & """ mit allen Karten löschen?", ErrorHandling2.ErrorReporter.npi, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then Exit Sub
+        If MessageBox.Show("Lektion """ & lesson.GetLabel() & """ mit allen Karten löschen?", ErrorHandling2.ErrorReporter.ApplicationTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then Exit Sub
         Try
             Interop.DataOperations.HasClItemAt(Interop.DataOperations.ReadAliValue(_dataStore), lesson.Timeout)
             If _dataStore.GetCurrentBinding() IsNot Nothing AndAlso _dataStore.GetCurrentBinding().Timeout = lesson.Timeout Then _dataStore.SetCurrentBinding(Nothing)
         Catch ex As Exception
-            ErrorHandling2.ErrorReporter.npv(Me, ex)
+            ErrorHandling2.ErrorReporter.LogError(Me, ex)
         End Try
         FillLessons()
         txtName.Text = ""
