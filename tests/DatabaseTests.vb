@@ -20,7 +20,7 @@ Public Class DatabaseTests
         _repository = New Flashcards.CardRepository(_database)
         Dim user As New Dictionary(Of String, Object) From {{"@name", "Ann"}}
         _database.ExecuteNonQuery("INSERT INTO tabUser ([User]) VALUES (@name)", user)
-        _userId = _database.ozl("SELECT MAX(id) FROM tabUser")
+        _userId = _database.GetCount("SELECT MAX(id) FROM tabUser")
     End Sub
 
     <TearDown>
@@ -76,7 +76,7 @@ Public Class DatabaseTests
 
     <Test>
     Public Sub BadStatementSurfacesAsSqlCeException()
-        _database.ozh("DROP TABLE tabCard")
+        _database.ExecuteNonQuery("DROP TABLE tabCard")
         Dim ex As Exception = Assert.Catch(Of Exception)(Sub() _repository.CountCards())
         Assert.That(ex, [Is].InstanceOf(Of SqlCeException)())
     End Sub
@@ -85,7 +85,7 @@ Public Class DatabaseTests
     Public Sub FailedBatchLeavesNoStatementDone()
         Dim lesson As App.Settings.AppOptions = AddLesson(AddSubject("Spanish"), "Animals")
         AddCard(lesson, "perro", "dog")
-        Assert.Throws(Of SqlCeException)(Sub() _database.ozn({"DELETE FROM tabCard", "DELETE FROM tabMissing"}))
+        Assert.Throws(Of SqlCeException)(Sub() _database.ExecuteInTransaction({"DELETE FROM tabCard", "DELETE FROM tabMissing"}))
         Assert.That(_repository.CountCards(), [Is].EqualTo(1))
     End Sub
 
@@ -95,7 +95,7 @@ Public Class DatabaseTests
         Dim card As Domain.Card = AddCard(lesson, "perro", "dog")
         Dim values As New Dictionary(Of String, Object) From {{"@rtf", New Byte() {123, 92, 114, 116, 102, 0, 255}}, {"@id", card.Position}}
         Assert.That(_database.ExecuteNonQuery("UPDATE tabCard SET rtfQuestion = @rtf WHERE id = @id", values), [Is].EqualTo(1))
-        Assert.That(_database.ozk("SELECT rtfQuestion FROM tabCard").Rows(0)(0), [Is].EqualTo(New Byte() {123, 92, 114, 116, 102, 0, 255}))
+        Assert.That(_database.getDataTByQuery("SELECT rtfQuestion FROM tabCard").Rows(0)(0), [Is].EqualTo(New Byte() {123, 92, 114, 116, 102, 0, 255}))
     End Sub
 
 End Class

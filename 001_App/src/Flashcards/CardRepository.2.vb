@@ -36,7 +36,7 @@ Partial Friend Class CardRepository
         query = query & reverseFilter
         query = query & TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABbAEwAZQB2AGUAbABdAA==")
 
-        table = _database.ozk(query)
+        table = _database.getDataTByQuery(query)
 
         If table Is Nothing Then
             Throw New System.ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
@@ -94,15 +94,15 @@ Partial Friend Class CardRepository
     End Function
 
     Friend Function GetFilteredCards(ByVal lessonId As Integer, ByVal primaryFilter As String, ByVal secondaryFilter As String) As System.Collections.Generic.Dictionary(Of String, Domain.Card)
-        _database.ozc(True)
-        _database.oze(primaryFilter)
-        _database.ozf(secondaryFilter)
+        _database.SetSessionMode(True)
+        _database.SetSessionQuery(primaryFilter)
+        _database.SetSessionEndQuery(secondaryFilter)
         Try
             Return Me.GetCardsByLesson(lessonId)
         Finally
-            _database.ozc(False)
-            _database.oze("")
-            _database.ozf("")
+            _database.SetSessionMode(False)
+            _database.SetSessionQuery("")
+            _database.SetSessionEndQuery("")
         End Try
     End Function
 
@@ -110,7 +110,7 @@ Partial Friend Class CardRepository
         Dim result As New System.Collections.Generic.Dictionary(Of String, Domain.Card)
         Dim table As System.Data.DataTable = Nothing
         Dim query As String = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIAAqACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQAIABXAEgARQBSAEUAIABbAEwAZQBzAHMAbwBuAF0AIAA9ACAA") & lessonId & TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABSAGUAdgBlAHIAcwBlACAARABFAFMAQwA=")
-        table = _database.ozk(query)
+        table = _database.getDataTByQuery(query)
         If table Is Nothing Then
             Throw New System.ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         End If
@@ -129,7 +129,7 @@ Partial Friend Class CardRepository
         Dim result As New System.Collections.Generic.Dictionary(Of String, Domain.Card)
         Dim table As System.Data.DataTable = Nothing
         Dim query As String = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIABbAGkAZABdACwAIABbAFEAdQBlAHMAdABpAG8AbgBdACwAIABbAEEAbgBzAHcAZQByAF0ALAAgAFsAUgBlAHYAZQByAHMAZQBdACwAIABbAEwAZQB2AGUAbABdACwAIABbAEwAYQBzAHQARABhAHQAZQBdACwAIABbAE8AcgBpAGcAaQBuAEQAYQB0AGUAXQAsACAAWwBOAGUAeAB0AEQAYQB0AGUAXQAsACAAWwBMAGkAYwBlAG4AYwBlAEkAZABdACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQAIABXAEgARQBSAEUAIABbAEwAZQBzAHMAbwBuAF0AIAA9ACAA") & lessonId & TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABSAGUAdgBlAHIAcwBlACAARABFAFMAQwA=")
-        table = _database.ozk(query)
+        table = _database.getDataTByQuery(query)
         If table Is Nothing Then
             Throw New System.ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         End If
@@ -197,7 +197,7 @@ Partial Friend Class CardRepository
             query = query & TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA9ACAA") & level
         End If
         query = query & TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABbAEwAZQB2AGUAbABdACAAQQBTAEMA")
-        table = Me._database.ozk(query)
+        table = Me._database.getDataTByQuery(query)
         If table Is Nothing Then
             Throw New System.ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         End If
@@ -293,7 +293,7 @@ Partial Friend Class CardRepository
             query = query & TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA9ACAA") & level
         End If
         query = query & TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABpAGQA")
-        table = Me._database.ozk(query)
+        table = Me._database.getDataTByQuery(query)
         If table Is Nothing Then
             Throw New System.ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         End If
@@ -340,7 +340,7 @@ Partial Friend Class CardRepository
         query = query & TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA+ACAAMAA=")
         query = query & reverseFilter
         query = query & TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABMAGUAcwBzAG8AbgA=")
-        table = _database.ozk(query)
+        table = _database.getDataTByQuery(query)
 
         If table Is Nothing Then
             Throw New System.ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
@@ -421,7 +421,7 @@ Partial Friend Class CardRepository
         query = query & TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABTAHUAYgBqAGUAYwB0ACAAPQAgAA==") & subjectId & TextHelpers.DecodeBase64Unicode("KQA=")
         query = query & reverseFilter
         query = query & TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABMAGUAcwBzAG8AbgA=")
-        table = _database.ozk(query)
+        table = _database.getDataTByQuery(query)
         If table Is Nothing Then
             Throw New System.ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         End If

@@ -8,7 +8,7 @@ Partial Friend Class CardRepository
         Dim nFile As String = ""
         Dim sq As String = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIABbAE0AZQBkAGkAYQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgBdACwAIABbAE0AZQBkAGkAYQBGAGkAbABlAEEAbgBzAHcAZQByAF0ALAAgAFsAUABpAGMAdAB1AHIAZQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgBdACwAIABbAFAAaQBjAHQAdQByAGUARgBpAGwAZQBBAG4AcwB3AGUAcgBdACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQAIAA=")
         sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABMAGUAcwBzAG8AbgAgAD0AIAA=") & lessonId
-        dt = Me._database.ozk(sq)
+        dt = Me._database.getDataTByQuery(sq)
         If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         For Each dr In dt.Rows
             For i As Integer = 0 To 3
@@ -28,7 +28,7 @@ Partial Friend Class CardRepository
         sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABbAEwAZQBzAHMAbwBuAF0AIABJAE4AIAA=")
         sq &= TextHelpers.DecodeBase64Unicode("IAAoAFMARQBMAEUAQwBUACAAaQBkACAARgBSAE8ATQAgAHQAYQBiAEwAZQBzAHMAbwBuAA==")
         sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABTAHUAYgBqAGUAYwB0ACAAPQAgAA==") & subjectId & TextHelpers.DecodeBase64Unicode("KQA=")
-        dt = Me._database.ozk(sq)
+        dt = Me._database.getDataTByQuery(sq)
         If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         For Each dr In dt.Rows
             For i As Integer = 0 To 3
@@ -68,7 +68,7 @@ Partial Friend Class CardRepository
         End If
         If andok = 0 Then Return False
 
-        dt = Me._database.ozk(sq)
+        dt = Me._database.getDataTByQuery(sq)
         If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
 
         For Each dr In dt.Rows
@@ -95,7 +95,7 @@ Partial Friend Class CardRepository
         sq &= TextHelpers.DecodeBase64Unicode("IABJAE4ATgBFAFIAIABKAE8ASQBOACAAdABhAGIAUwB1AGIAagBlAGMAdAA=")
         sq &= TextHelpers.DecodeBase64Unicode("IABPAE4AIAB0AGEAYgBMAGUAcwBzAG8AbgAuAFsAUwB1AGIAagBlAGMAdABdACAAPQAgAHQAYQBiAFMAdQBiAGoAZQBjAHQALgBpAGQAKQA=")
         sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBVAHMAZQByAF0AIAA9ACAA") & userId
-        dt = Me._database.ozk(sq)
+        dt = Me._database.getDataTByQuery(sq)
         If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         For Each dr In dt.Rows
             For i As Integer = 0 To 3
@@ -120,7 +120,7 @@ Partial Friend Class CardRepository
         sq &= TextHelpers.DecodeBase64Unicode("IABPAE4AIAB0AGEAYgBMAGUAcwBzAG8AbgAuAFsAUwB1AGIAagBlAGMAdABdACAAPQAgAHQAYQBiAFMAdQBiAGoAZQBjAHQALgBpAGQAKQA=")
         sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBVAHMAZQByAF0AIAA9ACAA") & userId
         sq &= TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBTAHUAYgBqAGUAYwB0AF0ALAAgAHQAYQBiAEwAZQBzAHMAbwBuAC4AWwBMAGUAcwBzAG8AbgBdACwAIAB0AGEAYgBDAGEAcgBkAC4AWwBOAGUAeAB0AEQAYQB0AGUAXQA=")
-        dt = Me._database.ozk(sq)
+        dt = Me._database.getDataTByQuery(sq)
         Return dt
     End Function
 
@@ -136,7 +136,7 @@ Partial Friend Class CardRepository
         sq &= TextHelpers.DecodeBase64Unicode("IABPAE4AIAB0AGEAYgBMAGUAcwBzAG8AbgAuAFsAUwB1AGIAagBlAGMAdABdACAAPQAgAHQAYQBiAFMAdQBiAGoAZQBjAHQALgBpAGQAKQA=")
         sq &= TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBVAHMAZQByAF0AIAA9ACAA") & userId
         sq &= TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBTAHUAYgBqAGUAYwB0AF0ALAAgAHQAYQBiAEwAZQBzAHMAbwBuAC4AWwBMAGUAcwBzAG8AbgBdAA==")
-        dt = Me._database.ozk(sq)
+        dt = Me._database.getDataTByQuery(sq)
         Return dt
     End Function
 
@@ -147,7 +147,7 @@ Partial Friend Class CardRepository
         Dim dr As DataRow
 
         sq = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIABDAG8AbgB0AGUAbgB0AEkAZAAgAEYAUgBPAE0AIAB0AGEAYgBDAGEAcgBkAA==")
-        dt = Me._database.ozk(sq)
+        dt = Me._database.getDataTByQuery(sq)
         If dt Is Nothing Then Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         For Each dr In dt.Rows
             If nByy.ContainsKey(dr(0).ToString) = False Then nByy.Add(dr(0).ToString, "")

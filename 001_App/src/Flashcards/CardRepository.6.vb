@@ -209,7 +209,7 @@ Partial Friend Class CardRepository
 			queries(index) = queries(index) & TextHelpers.DecodeBase64Unicode("KQA=")
 			index += 1
 		Next
-		saved = _database.ozn(queries)
+		saved = _database.ExecuteInTransaction(queries)
 		Return saved = records.Count
 	End Function
 

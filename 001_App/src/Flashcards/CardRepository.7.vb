@@ -3,14 +3,14 @@ Namespace Flashcards
     Partial Friend Class CardRepository
 
         Friend Function QueryForUser(ByVal userId As String, ByVal query As String) As Dictionary(Of String, e.KeyRef)
-            _database.ozc(True)
-            _database.oze(query)
+            _database.SetSessionMode(True)
+            _database.SetSessionQuery(query)
 
             Try
                 Return Me.ReadStatistics(userId)
             Finally
-                _database.ozc(False)
-                _database.oze("")
+                _database.SetSessionMode(False)
+                _database.SetSessionQuery("")
             End Try
         End Function
 
@@ -24,7 +24,7 @@ Namespace Flashcards
                 sql = sql & TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABbAFUAcwBlAHIASQBkAF0AIAA9ACAA") & userId
             End If
             sql &= TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABTAHQAYQByAHQAVABpAG0AZQA=")
-            table = _database.ozk(sql)
+            table = _database.getDataTByQuery(sql)
 
             If table Is Nothing Then
                 Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
@@ -77,7 +77,7 @@ Namespace Flashcards
 
             sql &= TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABTAHQAYQByAHQAVABpAG0AZQA=")
 
-            table = _database.ozk(sql)
+            table = _database.getDataTByQuery(sql)
 
             If table Is Nothing Then
                 Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
@@ -220,7 +220,7 @@ Namespace Flashcards
         End Function
 
         Friend Shared Function RunQuery(ByVal database As Object, ByVal sql As Object) As Object
-            Return DirectCast(database, Persistence.Database).ozk(DirectCast(sql, String))
+            Return DirectCast(database, Persistence.Database).getDataTByQuery(DirectCast(sql, String))
         End Function
 
         Friend Shared Function GetRows(ByVal table As Object) As Object

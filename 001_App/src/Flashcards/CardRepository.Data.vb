@@ -8,7 +8,7 @@ Partial Friend Class CardRepository
 
     Friend Function LoadStyles() As SortedList(Of String, App.Reporting.ReportDocument)
         Dim result As New SortedList(Of String, App.Reporting.ReportDocument)
-        For Each row As DataRow In _database.ozk("SELECT * FROM tabUser ORDER BY [User]").Rows
+        For Each row As DataRow In _database.getDataTByQuery("SELECT * FROM tabUser ORDER BY [User]").Rows
             Dim user As App.Reporting.ReportDocument = ParseFont(New App.Reporting.ReportDocument(), row)
             If Not result.ContainsKey(user.Title) Then result.Add(user.Title, user)
         Next
@@ -51,7 +51,7 @@ Partial Friend Class CardRepository
     End Function
 
     Friend Function CountAllSubjects() As Integer
-        Return _database.ozl("SELECT COUNT(id) FROM tabSubject")
+        Return _database.GetCount("SELECT COUNT(id) FROM tabSubject")
     End Function
 
     ''' <summary>Adds a subject for its user (Index); returns the new id, 0 when the user has a subject of that name.</summary>
@@ -63,7 +63,7 @@ Partial Friend Class CardRepository
             If String.Compare(row("Subject").ToString(), subject.Caption, True) = 0 Then Return 0
         Next
         _database.ExecuteNonQuery("INSERT INTO tabSubject ([User], Subject) VALUES (@user, @name)", parameters)
-        subject.Depth = _database.ozl("SELECT MAX(id) FROM tabSubject")
+        subject.Depth = _database.GetCount("SELECT MAX(id) FROM tabSubject")
         Return subject.Depth
     End Function
 
@@ -115,7 +115,7 @@ Partial Friend Class CardRepository
             If String.Compare(row("Lesson").ToString(), lesson.GetLabel(), True) = 0 Then Return 0
         Next
         _database.ExecuteNonQuery("INSERT INTO tabLesson (Lesson, Subject) VALUES (@name, @subject)", parameters)
-        lesson.Timeout = _database.ozl("SELECT MAX(id) FROM tabLesson")
+        lesson.Timeout = _database.GetCount("SELECT MAX(id) FROM tabLesson")
         Return lesson.Timeout
     End Function
 
@@ -143,7 +143,7 @@ Partial Friend Class CardRepository
     Friend Function BuildRecordScript(ByVal card As Domain.Card) As Integer
         _database.ExecuteNonQuery("INSERT INTO tabCard (Lesson, Question, Answer, rtfQuestion, rtfAnswer, [Level], LastDate, NextDate, Reverse, PicOwner, SoundOwner, MediaFileQuestion, MediaFileAnswer, PictureFileQuestion, PictureFileAnswer, Repetition, Uncorrect, ModifycationDate, OriginDate, LicenceId, BandId) " & _
             "VALUES (@lesson, @question, @answer, @rtfQuestion, @rtfAnswer, @level, @lastDate, @nextDate, @reverse, @picOwner, @soundOwner, @mediaQuestion, @mediaAnswer, @pictureQuestion, @pictureAnswer, @repetition, @uncorrect, @modified, @created, @licence, @band)", CardParameters(card))
-        card.Position = _database.ozl("SELECT MAX(id) FROM tabCard")
+        card.Position = _database.GetCount("SELECT MAX(id) FROM tabCard")
         Return CInt(card.Position)
     End Function
 
@@ -213,7 +213,7 @@ Partial Friend Class CardRepository
 
     ''' <summary>The rows of a query without values whose column holds the given value.</summary>
     Private Function QueryRows(ByVal sql As String, ByVal column As String, ByVal value As Integer) As DataRow()
-        Return _database.ozk(sql).Rows.Cast(Of DataRow)().Where(Function(row) CInt(row(column)) = value).ToArray()
+        Return _database.getDataTByQuery(sql).Rows.Cast(Of DataRow)().Where(Function(row) CInt(row(column)) = value).ToArray()
     End Function
 
 #End Region

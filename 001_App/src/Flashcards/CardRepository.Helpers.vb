@@ -4,11 +4,11 @@ Partial Friend Class CardRepository
 #Region "Call-site helpers"
 
     Friend Shared Sub ApplyFlag5(ByVal database As Object, ByVal value As Boolean)
-        DirectCast(database, Persistence.Database).ozc(value)
+        DirectCast(database, Persistence.Database).SetSessionMode(value)
     End Sub
 
     Friend Shared Sub ApplyLabel5(ByVal database As Object, ByVal value As Object)
-        DirectCast(database, Persistence.Database).oze(DirectCast(value, String))
+        DirectCast(database, Persistence.Database).SetSessionQuery(DirectCast(value, String))
     End Sub
 
     Friend Shared Function ReadSlice3(ByVal repository As Object, ByVal id As Integer, ByVal text As Object) As Object
@@ -84,75 +84,75 @@ Partial Friend Class CardRepository
     End Function
 
     Friend Shared Function CountItems3(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozl(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
     Friend Shared Function CountItems4(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozl(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzlText(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozl(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzlTextAlt(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozl(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzlTextThird(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozl(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzlTextFourth(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozl(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzlTextFifth(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozl(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzlTextSixth(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozl(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzmArray(ByVal database As Object, ByVal sqls As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozm(DirectCast(sqls, String()))
+        Return DirectCast(database, Persistence.Database).GetCountSum(DirectCast(sqls, String()))
     End Function
 
     Friend Shared Function ResolveOzhText(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozh(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).ExecuteNonQuery(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzhTextAlt(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozh(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).ExecuteNonQuery(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzhTextThird(ByVal database As Object, ByVal sql As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozh(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).ExecuteNonQuery(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOznArrayThree(ByVal database As Object, ByVal sqls As Object) As Integer
-        Return DirectCast(database, Persistence.Database).ozn(DirectCast(sqls, String()))
+        Return DirectCast(database, Persistence.Database).ExecuteInTransaction(DirectCast(sqls, String()))
     End Function
 
     Friend Shared Function ResolveOzkText(ByVal database As Object, ByVal sql As Object) As Object
-        Return DirectCast(database, Persistence.Database).ozk(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).getDataTByQuery(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ResolveOzkTextAlt(ByVal database As Object, ByVal sql As Object) As Object
-        Return DirectCast(database, Persistence.Database).ozk(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).getDataTByQuery(DirectCast(sql, String))
     End Function
 
     Friend Shared Function FdLookupByName1(ByVal database As Object, ByVal sql As Object) As Object
-        Return DirectCast(database, Persistence.Database).ozk(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).getDataTByQuery(DirectCast(sql, String))
     End Function
 
     Friend Shared Function FdLookupByName2(ByVal database As Object, ByVal sql As Object) As Object
-        Return DirectCast(database, Persistence.Database).ozk(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).getDataTByQuery(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ReadField4(ByVal database As Object, ByVal sql As Object) As Object
-        Return DirectCast(database, Persistence.Database).ozk(DirectCast(sql, String))
+        Return DirectCast(database, Persistence.Database).getDataTByQuery(DirectCast(sql, String))
     End Function
 
     Friend Shared Function ReadColumn4(ByVal row As Object, ByVal column As Object) As Object

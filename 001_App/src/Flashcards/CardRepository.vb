@@ -19,19 +19,19 @@ Partial Friend Class CardRepository
 #Region "Sessions"
 
     Friend Function QueryScoped(ByVal pdaid As Integer, ByVal arr As ArrayList, ByVal SessionSetQuery As String, ByVal SessionSetEndQuery As String) As Generic.SortedList(Of String, App.Settings.AppOptions)
-        _database.ozc(True)
-        _database.oze(SessionSetQuery)
+        _database.SetSessionMode(True)
+        _database.SetSessionQuery(SessionSetQuery)
         Dim ret As Generic.SortedList(Of String, App.Settings.AppOptions)
         Dim oo = _schemaVersion
         _schemaVersion = _batchCount
-        _database.ozf(SessionSetEndQuery)
+        _database.SetSessionEndQuery(SessionSetEndQuery)
         Try
             ret = QueryEntries(pdaid, arr)
         Finally
             _schemaVersion = oo
-            _database.ozc(False)
-            _database.oze("")
-            _database.ozf("")
+            _database.SetSessionMode(False)
+            _database.SetSessionQuery("")
+            _database.SetSessionEndQuery("")
         End Try
         Return ret
     End Function
@@ -54,7 +54,7 @@ Partial Friend Class CardRepository
 
         sn = (sn + TextHelpers.DecodeBase64Unicode("KQA="))
 
-        Dim dt As DataTable = _database.ozk(sn)
+        Dim dt As DataTable = _database.getDataTByQuery(sn)
         If dt Is Nothing Then
             Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         End If
@@ -96,7 +96,7 @@ Partial Friend Class CardRepository
         sn += TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABbAFUAcwBlAHIAXQAgAD0AIAA=") & pdaid & TextHelpers.DecodeBase64Unicode("KQA=")
         sn += TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABMAGUAcwBzAG8AbgA=")
 
-        Dim dt As DataTable = _database.ozk(sn)
+        Dim dt As DataTable = _database.getDataTByQuery(sn)
         If dt Is Nothing Then
             Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
         End If
@@ -323,7 +323,7 @@ Partial Friend Class CardRepository
             iii += 1
         Next
 
-        dt = _database.ozk(sn)
+        dt = _database.getDataTByQuery(sn)
 
         If dt Is Nothing Then
             Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))

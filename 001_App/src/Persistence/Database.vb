@@ -27,47 +27,43 @@ Public Class Database
         End If
         _connection = New SqlCeConnection(connectionString)
         _connection.Open()
-        If schema IsNot Nothing Then ozn(schema)
+        If schema IsNot Nothing Then ExecuteInTransaction(schema)
     End Sub
 
 #Region "Session"
     ' While the session mode is set, each read runs the session's set statement before it and its
     ' end statement after it, on the same connection. Callers set the mode before a read and reset
     ' it (with empty statements) after it.
-    Friend Sub ozc(ByVal sessionMode As Boolean)
+    Friend Sub SetSessionMode(ByVal sessionMode As Boolean)
         _sessionMode = sessionMode
     End Sub
 
-    Friend Sub oze(ByVal setQuery As String)
+    Friend Sub SetSessionQuery(ByVal setQuery As String)
         _sessionSetQuery = If(setQuery, "")
     End Sub
 
-    Friend Sub ozf(ByVal endQuery As String)
+    Friend Sub SetSessionEndQuery(ByVal endQuery As String)
         _sessionEndQuery = If(endQuery, "")
     End Sub
 #End Region
 
 #Region "Reads"
     ''' <summary>Runs a query and returns its rows.</summary>
-    Friend Function ozk(ByVal sql As String) As DataTable
+    Friend Function getDataTByQuery(ByVal sql As String) As DataTable
         Dim table As New DataTable()
-        If _sessionMode AndAlso _sessionSetQuery.Trim().Length > 0 Then ozh(_sessionSetQuery)
+        If _sessionMode AndAlso _sessionSetQuery.Trim().Length > 0 Then ExecuteNonQuery(_sessionSetQuery)
         Try
             Using command As New SqlCeCommand(sql, _connection), adapter As New SqlCeDataAdapter(command)
                 adapter.Fill(table)
             End Using
         Finally
-            If _sessionMode AndAlso _sessionEndQuery.Trim().Length > 0 Then ozh(_sessionEndQuery)
+            If _sessionMode AndAlso _sessionEndQuery.Trim().Length > 0 Then ExecuteNonQuery(_sessionEndQuery)
         End Try
         Return table
     End Function
 
-    Friend Function getDataTByQuery(ByVal sql As String) As DataTable
-        Return ozk(sql)
-    End Function
-
     ''' <summary>Runs a counting query and returns its single value.</summary>
-    Friend Function ozl(ByVal sql As String) As Integer
+    Friend Function GetCount(ByVal sql As String) As Integer
         Using command As New SqlCeCommand(sql, _connection)
             Dim value As Object = command.ExecuteScalar()
             If value Is Nothing OrElse IsDBNull(value) Then Return 0
@@ -76,10 +72,10 @@ Public Class Database
     End Function
 
     ''' <summary>Runs counting queries and returns the sum of their values.</summary>
-    Friend Function ozm(ByVal sqls() As String) As Integer
+    Friend Function GetCountSum(ByVal sqls() As String) As Integer
         Dim total As Integer = 0
         For Each sql As String In sqls
-            total += ozl(sql)
+            total += GetCount(sql)
         Next
         Return total
     End Function
@@ -87,7 +83,7 @@ Public Class Database
 
 #Region "Writes"
     ''' <summary>Runs a statement and returns the number of rows it changed.</summary>
-    Friend Function ozh(ByVal sql As String) As Integer
+    Friend Function ExecuteNonQuery(ByVal sql As String) As Integer
         Return ExecuteNonQuery(sql, Nothing)
     End Function
 
@@ -97,7 +93,7 @@ Public Class Database
     End Function
 
     ''' <summary>Runs statements in one transaction and returns how many ran; on an error none stays done.</summary>
-    Friend Function ozn(ByVal sqls() As String) As Integer
+    Friend Function ExecuteInTransaction(ByVal sqls() As String) As Integer
         Dim count As Integer = 0
         RunInTransaction(Sub(transaction)
                              For Each sql As String In sqls
