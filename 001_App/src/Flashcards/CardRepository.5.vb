@@ -51,7 +51,7 @@ Namespace Flashcards
             Return cardResult + rowsAffected + reverseResult
         End Function
 
-        Friend Function GetCardId(ByVal card As Domain.Card) As Integer
+        Friend Function SaveRepetitionCounts(ByVal card As Domain.Card) As Integer
             Dim rowsAffected As Integer
             Dim sSQL As String
 

@@ -66,7 +66,7 @@ Partial Friend Class DataOperations
 
     Friend Shared Function CompareEntries(ByVal value As Object, ByVal first As Object, ByVal second As Object) As Integer
         Dim operations = CType(value, DataOperations)
-        Return operations.aog(CType(first, Domain.Card), CType(second, Domain.Card))
+        Return operations.SaveLearningResult(CType(first, Domain.Card), CType(second, Domain.Card))
     End Function
 
     Friend Shared Sub ReportProjectError(ByVal value As Object)
@@ -93,7 +93,7 @@ Partial Friend Class DataOperations
 
     Friend Shared Function GetEntryIndex(ByVal value As Object, ByVal first As Object) As Integer
         Dim operations = CType(value, DataOperations)
-        Return operations.aom(CType(first, Domain.Card))
+        Return operations.SaveRepetitionCounts(CType(first, Domain.Card))
     End Function
 
     Friend Shared Function GetCurrentContext() As Object
@@ -548,7 +548,7 @@ Partial Friend Class DataOperations
 
     Friend Shared Function LookupTextValue(ByVal value As Object, ByVal first As Object) As Object
         Dim operations = CType(value, DataOperations)
-        Return operations.apl(DirectCast(first, String))
+        Return operations.GetMediaPath(DirectCast(first, String))
     End Function
 
     Friend Shared Function IsTextEmpty(ByVal value As Object) As Boolean
@@ -658,7 +658,7 @@ Partial Friend Class DataOperations
 
     Friend Shared Function LookupTextEntry(ByVal value As Object, ByVal first As Object) As Object
         Dim operations = CType(value, DataOperations)
-        Return operations.apl(DirectCast(first, String))
+        Return operations.GetMediaPath(DirectCast(first, String))
     End Function
 
     Friend Shared Function IsTextBlank(ByVal value As Object) As Boolean
@@ -793,7 +793,7 @@ Partial Friend Class DataOperations
 
     Friend Shared Function LookupNamedText(ByVal value As Object, ByVal first As Object) As Object
         Dim operations = CType(value, DataOperations)
-        Return operations.apl(DirectCast(first, String))
+        Return operations.GetMediaPath(DirectCast(first, String))
     End Function
 
     Friend Shared Function IsNameEmpty(ByVal value As Object) As Boolean

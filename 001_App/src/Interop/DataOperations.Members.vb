@@ -21,23 +21,19 @@ Partial Friend Class DataOperations
     End Function
 
     ''' <summary>Saves the learning result of a card (level, next date, counts); returns the rows changed.</summary>
-    Friend Function aog(ByVal card As Domain.Card, ByVal previous As Domain.Card) As Integer
+    Friend Function SaveLearningResult(ByVal card As Domain.Card, ByVal previous As Domain.Card) As Integer
         If Not card.Compressed OrElse previous Is Nothing Then Return _dataProvider.SaveCardSettings(card)
         Return _dataProvider.SaveCardSettings(card) + _dataProvider.SaveCardSettings(previous)
     End Function
 
     ''' <summary>Saves only the repetition and error counts of a card.</summary>
-    Friend Function aom(ByVal card As Domain.Card) As Integer
-        Return _dataProvider.GetCardId(card)
+    Friend Function SaveRepetitionCounts(ByVal card As Domain.Card) As Integer
+        Return _dataProvider.SaveRepetitionCounts(card)
     End Function
 
     ''' <summary>The full path of a stored media file.</summary>
-    Friend Function apl(ByVal storedName As String) As String
-        Return Path.Combine(GetMediaFolder(), storedName)
-    End Function
-
     Friend Function GetMediaPath(ByVal storedName As String) As String
-        Return apl(storedName)
+        Return Path.Combine(GetMediaFolder(), storedName)
     End Function
 
     Private Shared Function GetMediaFolder() As String
@@ -49,7 +45,7 @@ Partial Friend Class DataOperations
         Try
             Directory.CreateDirectory(GetMediaFolder())
             Dim storedName As String = Guid.NewGuid().ToString("N") & Path.GetExtension(sourcePath)
-            File.Copy(sourcePath, apl(storedName), True)
+            File.Copy(sourcePath, GetMediaPath(storedName), True)
             Return storedName
         Catch ex As Exception
             If showErrors Then MessageBox.Show(ex.Message)
