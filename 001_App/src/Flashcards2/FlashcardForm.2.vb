@@ -153,7 +153,7 @@ Partial Public Class FlashcardForm
     End Sub
 
     Private Sub HandleShuffle(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If _levelSettings.nla Then
+        If _levelSettings.IsPlaying Then
             TriggerCalStep2(Me)
         Else
             ApplyCakState2(Me, True, False)
@@ -163,7 +163,7 @@ Partial Public Class FlashcardForm
     Private Sub ApplyStatus(ByVal newState As Integer)
         If newState = 8 Then
             If _levelSettings IsNot Nothing Then
-                _levelSettings.nla = False
+                _levelSettings.IsPlaying = False
             End If
         End If
     End Sub
@@ -229,7 +229,7 @@ Partial Public Class FlashcardForm
                     PlayMedia(GetPlayerControls2(_mediaPlayer))
                     ' This flag marks playback as running. StopPlayback only stops the player
                     ' while it is set, and ApplyStatus clears it when the state is 8.
-                    _levelSettings.nla = True
+                    _levelSettings.IsPlaying = True
                     currentTime = GetCurrentTime()
                     startTicks = currentTime.Ticks
                     ' This loop blocks until playback stops. It pumps pending events and sleeps
@@ -250,12 +250,12 @@ Partial Public Class FlashcardForm
                 If GetProgressIndex(_levelSettings) = 2 AndAlso _mediaPlayer IsNot Nothing Then
                     SetMediaUrl(_mediaPlayer, soundPath)
                     PlayMedia(GetPlayerControls2(_mediaPlayer))
-                    _levelSettings.nla = True
+                    _levelSettings.IsPlaying = True
                 End If
             End If
 
-            If _levelSettings.nlb IsNot Nothing AndAlso isUserAction Then
-                ShowAppMessage(GetExceptionMessage(_levelSettings.nlb), GetSettingsPrimary())
+            If _levelSettings.LastError IsNot Nothing AndAlso isUserAction Then
+                ShowAppMessage(GetExceptionMessage(_levelSettings.LastError), GetSettingsPrimary())
             End If
         Catch ex As Exception
             ' Errors are reported only for user-triggered playback; automatic playback fails
@@ -270,10 +270,10 @@ Partial Public Class FlashcardForm
         Try
             ' This only stops the player if the playing flag is set. Any exception is discarded,
             ' so stopping never interrupts the caller.
-            If _levelSettings.nla Then
+            If _levelSettings.IsPlaying Then
                 If GetProgressTotal(_levelSettings) = 2 AndAlso _mediaPlayer IsNot Nothing Then
                     StopMedia(FetchPlayerControls(_mediaPlayer))
-                    _levelSettings.nla = False
+                    _levelSettings.IsPlaying = False
                 End If
             End If
         Catch ex As Exception

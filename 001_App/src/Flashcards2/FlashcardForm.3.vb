@@ -293,7 +293,7 @@ Namespace Flashcards2
 			' While a picture animation or delay is running, the tick is skipped so slide steps do
 			' not overlap.
 			If IsAluActive(_cardDeck) Then
-				If _levelSettings.nla Then
+				If _levelSettings.IsPlaying Then
 					Exit Sub
 				End If
 				If IsTimerEnabled3(GetTimExplodePicture(Me)) Then

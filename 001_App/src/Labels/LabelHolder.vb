@@ -8,7 +8,7 @@ Partial Friend Class LabelHolder
     Public Sub New()
         ' This runs before the fields below are set, so it sees StateIndex as 0 and the strings as
         ' Nothing.
-        bio(Me)
+        Initialize(Me)
         StateIndex = -1
         displayText = ""
         Summary = ""

@@ -275,7 +275,7 @@ Partial Public Class QuizForm
     End Sub
 
     Private Sub OnIdle(ByVal sender As Object, ByVal e As System.EventArgs)
-        If _mediaItem.nla Then
+        If _mediaItem.IsPlaying Then
             ShutDownForm(Me)
         Else
             SetLowState(Me, True)

@@ -18,12 +18,12 @@ Partial Public Class QuizForm
                         If _mediaPlayer IsNot Nothing Then
                             SetMediaUrl(_mediaPlayer, _answerText)
                             PlayMedia(GetMediaControls2(_mediaPlayer))
-                            _mediaItem.nla = True
+                            _mediaItem.IsPlaying = True
                         End If
                     End If
-                    If _mediaItem.nlb IsNot Nothing Then
+                    If _mediaItem.LastError IsNot Nothing Then
                         If showMessages Then
-                            ShowConfirmation(GetErrorMessage(_mediaItem.nlb), FetchFallbackResource())
+                            ShowConfirmation(GetErrorMessage(_mediaItem.LastError), FetchFallbackResource())
                         End If
                         AttachMenu(Me, GetMenuBar(Me))
                     End If
@@ -41,12 +41,12 @@ Partial Public Class QuizForm
                         If _mediaPlayer IsNot Nothing Then
                             SetMediaUrl(_mediaPlayer, _questionText)
                             PlayMedia(GetMediaControls2(_mediaPlayer))
-                            _mediaItem.nla = True
+                            _mediaItem.IsPlaying = True
                         End If
                     End If
-                    If _mediaItem.nlb IsNot Nothing Then
+                    If _mediaItem.LastError IsNot Nothing Then
                         If showMessages Then
-                            ShowConfirmation(GetErrorMessage(_mediaItem.nlb), FetchFallbackResource())
+                            ShowConfirmation(GetErrorMessage(_mediaItem.LastError), FetchFallbackResource())
                         End If
                         AttachMenu(Me, GetMenuBar(Me))
                     End If
@@ -74,11 +74,11 @@ Partial Public Class QuizForm
 
     Private Sub PollPlaybackState()
         Try
-            If _mediaItem.nla Then
+            If _mediaItem.IsPlaying Then
                 If GetAnswerTotal(_mediaItem) = 2 Then
                     If _mediaPlayer IsNot Nothing Then
                         StopMedia(GetPlayerControls(_mediaPlayer))
-                        _mediaItem.nla = False
+                        _mediaItem.IsPlaying = False
                     End If
                 End If
             End If
@@ -270,7 +270,7 @@ Partial Public Class QuizForm
     Private Sub ResetPlaybackFlag(ByVal newState As Integer)
         If newState = 8 Then
             If _mediaItem IsNot Nothing Then
-                _mediaItem.nla = False
+                _mediaItem.IsPlaying = False
             End If
         End If
     End Sub

@@ -1,15 +1,15 @@
 Namespace bi
 ''' <summary>
 ''' The sound of a card, played through the media player (WMPLib). Prepare takes the file; the
-''' form then plays it with its player when PlayerKind is 2. nla is set while a sound plays and
-''' nlb holds the error of the last Prepare, if any.
+''' form then plays it with its player when PlayerKind is 2. IsPlaying is set while a sound plays and
+''' LastError holds the error of the last Prepare, if any.
 ''' </summary>
 Public Class PlaybackSession
 
     Public Const MediaPlayerKind As Integer = 2
 
-    Public nla As Boolean
-    Public nlb As Exception
+    Private _isPlaying As Boolean
+    Private _lastError As Exception
 
     Private _playerKind As Integer
     Private _source As String = ""
@@ -18,15 +18,15 @@ Public Class PlaybackSession
     End Sub
 
     ''' <summary>
-    ''' A missing file leaves PlayerKind at 0 and puts a FileNotFoundException into nlb, so the
+    ''' A missing file leaves PlayerKind at 0 and puts a FileNotFoundException into LastError, so the
     ''' caller plays nothing and can tell the user why.
     ''' </summary>
     Public Sub Prepare(ByVal path As String)
-        nlb = Nothing
+        _lastError = Nothing
         _playerKind = 0
         _source = If(path, "")
         If _source.Length = 0 OrElse Not System.IO.File.Exists(_source) Then
-            nlb = New System.IO.FileNotFoundException(_source)
+            _lastError = New System.IO.FileNotFoundException(_source)
             Return
         End If
         _playerKind = MediaPlayerKind
@@ -46,16 +46,16 @@ Public Class PlaybackSession
 
     Public Property IsPlaying() As Boolean
         Get
-            Return nla
+            Return _isPlaying
         End Get
         Set(ByVal value As Boolean)
-            nla = value
+            _isPlaying = value
         End Set
     End Property
 
     Public ReadOnly Property LastError() As Exception
         Get
-            Return nlb
+            Return _lastError
         End Get
     End Property
 

@@ -2,7 +2,7 @@ Namespace Domain
 Partial Friend Class Card
 
     ' Runs first in New; every field it could set is assigned again by New.
-    Friend Shared Sub ali(ByVal item As Object)
+    Friend Shared Sub Initialize(ByVal item As Object)
     End Sub
 
 End Class

@@ -55,9 +55,9 @@ Partial Friend Class Card
 
 
     Public Sub New()
-        ' ali runs before any default below is assigned, so every field it sets is overwritten by
+        ' Initialize runs before any default below is assigned, so every field it sets is overwritten by
         ' the assignments that follow.
-        ali(Me)
+        Initialize(Me)
         Position = 0
         UserName = ""
         Host = ""
