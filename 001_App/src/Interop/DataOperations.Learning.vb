@@ -148,12 +148,12 @@ Partial Friend Class DataOperations
 
         Dim card As Domain.Card
         Dim total As Integer
-        Dim index As Integer
+        Dim rowsSaved As Integer
 
         Dim status As Status.StatusRecord
         Dim group As SortedList(Of String, Domain.Card)
 
-        index = 0
+        rowsSaved = 0
         card = Me._currentGroup.Values(Me._activeCount)
         changed = False
 
@@ -172,7 +172,7 @@ Partial Friend Class DataOperations
 
         If (Not Me._hasPending And Not Me._isDirty) Or changed Then
             Try
-                index = CompareEntries(Me, card, Nothing)
+                rowsSaved = CompareEntries(Me, card, Nothing)
             Catch ex As App.Failures.OperationException
                 LogExceptionTo(Me, ex)
             Catch ex As Exception
@@ -180,7 +180,7 @@ Partial Friend Class DataOperations
             End Try
         Else
             Try
-                index = GetEntryIndex(Me, card)
+                rowsSaved = GetEntryIndex(Me, card)
             Catch ex As App.Failures.OperationException
                 LogExceptionTo(Me, ex)
             Catch ex As Exception
@@ -191,7 +191,7 @@ Partial Friend Class DataOperations
         status.Count = card.Retries
 
         If Not Me._isDirty Then
-            If (index > 0 Or Me._hasPending) And correct Then
+            If (rowsSaved > 0 Or Me._hasPending) And correct Then
                 RemoveEntryAt(Me._currentGroup, Me._activeCount)
             Else
                 If Not Me._pendingEdits.ContainsKey(LongToString(card.Position)) Then
