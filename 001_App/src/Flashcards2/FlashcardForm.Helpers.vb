@@ -1079,7 +1079,7 @@ Partial Public Class FlashcardForm
     End Function
 
     Friend Shared Function GetAlyValue(ByVal session As Object) As Integer
-        Return DirectCast(session, Global.Interop.DataOperations).GetLoadAttempts()
+        Return DirectCast(session, Global.Interop.DataOperations).GetCardsLeft()
     End Function
 
     Friend Shared Function GetAniValue(ByVal session As Object) As Integer

@@ -21,7 +21,7 @@ Partial Friend Class DataOperations
         Me._currentGroup = Nothing
         ClearSortedList(Me._pendingEdits)
         Me._dirty = False
-        Me._activeCount = 0
+        Me._currentIndex = 0
 
         If Me._hasPending Or Me._isDirty Then
             Me._nestedEntries = LoadEntriesFiltered(Me._currentBinding.Timeout, Me._mode, False, Not Me._isDirty, False, 0, False, 0, 10000)
@@ -123,23 +123,23 @@ Partial Friend Class DataOperations
         End If
 
         RandomizeSeed()
-        Me._activeCount = NextRandomInRange(rnd, 0, GetEntryCount(Me._currentGroup) - 1)
+        Me._currentIndex = NextRandomInRange(rnd, 0, GetEntryCount(Me._currentGroup) - 1)
 
         For Each group In Me._nestedEntries.Values
             total += GetEntryCount(group)
         Next
         total += GetEntryCount(Me._currentGroup) + GetEntryCount(Me._pendingEdits)
         count = total
-        Me._loadAttempts = count
+        Me._cardsLeft = count
 
         If GetEntryCount(Me._currentGroup) <= 0 Then
             Return Nothing
         End If
-        If Me._activeCount > GetEntryCount(Me._currentGroup) - 1 Then
-            Me._activeCount = GetEntryCount(Me._currentGroup) - 1
+        If Me._currentIndex > GetEntryCount(Me._currentGroup) - 1 Then
+            Me._currentIndex = GetEntryCount(Me._currentGroup) - 1
         End If
 
-        result = Me._currentGroup.Values(Me._activeCount)
+        result = Me._currentGroup.Values(Me._currentIndex)
         Return result
     End Function
 
@@ -154,7 +154,7 @@ Partial Friend Class DataOperations
         Dim group As SortedList(Of String, Domain.Card)
 
         rowsSaved = 0
-        card = Me._currentGroup.Values(Me._activeCount)
+        card = Me._currentGroup.Values(Me._currentIndex)
         changed = False
 
         If Me._isDirty Then
@@ -172,7 +172,7 @@ Partial Friend Class DataOperations
 
         If (Not Me._hasPending And Not Me._isDirty) Or changed Then
             Try
-                rowsSaved = CompareEntries(Me, card, Nothing)
+                rowsSaved = SaveCardResult(Me, card, Nothing)
             Catch ex As App.Failures.OperationException
                 LogExceptionTo(Me, ex)
             Catch ex As Exception
@@ -180,7 +180,7 @@ Partial Friend Class DataOperations
             End Try
         Else
             Try
-                rowsSaved = GetEntryIndex(Me, card)
+                rowsSaved = SaveCardCounts(Me, card)
             Catch ex As App.Failures.OperationException
                 LogExceptionTo(Me, ex)
             Catch ex As Exception
@@ -192,12 +192,12 @@ Partial Friend Class DataOperations
 
         If Not Me._isDirty Then
             If (rowsSaved > 0 Or Me._hasPending) And correct Then
-                RemoveEntryAt(Me._currentGroup, Me._activeCount)
+                RemoveEntryAt(Me._currentGroup, Me._currentIndex)
             Else
                 If Not Me._pendingEdits.ContainsKey(LongToString(card.Position)) Then
                     Me._pendingEdits.Add(LongToString(card.Position), card)
                 End If
-                RemoveEntryAt(Me._currentGroup, Me._activeCount)
+                RemoveEntryAt(Me._currentGroup, Me._currentIndex)
             End If
             Try
                 CollectGarbage2()
@@ -211,7 +211,7 @@ Partial Friend Class DataOperations
             total += GetEntryTotal(group)
         Next
         total += GetEntryTotal(Me._currentGroup) + GetEntryTotal(Me._pendingEdits)
-        Me._loadAttempts = total
+        Me._cardsLeft = total
         status.Limit = total
 
         If correct Then
@@ -231,8 +231,8 @@ Partial Friend Class DataOperations
     End Function
 
     Friend Function TrimAndCount() As Integer
-        If CountEntries(Me._currentGroup) > Me._activeCount Then
-            DeleteEntryAt(Me._currentGroup, Me._activeCount)
+        If CountEntries(Me._currentGroup) > Me._currentIndex Then
+            DeleteEntryAt(Me._currentGroup, Me._currentIndex)
         End If
         Return CountEntries(Me._currentGroup)
     End Function

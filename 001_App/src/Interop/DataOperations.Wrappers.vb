@@ -64,7 +64,7 @@ Partial Friend Class DataOperations
         Return False
     End Function
 
-    Friend Shared Function CompareEntries(ByVal value As Object, ByVal first As Object, ByVal second As Object) As Integer
+    Friend Shared Function SaveCardResult(ByVal value As Object, ByVal first As Object, ByVal second As Object) As Integer
         Dim operations = CType(value, DataOperations)
         Return operations.SaveLearningResult(CType(first, Domain.Card), CType(second, Domain.Card))
     End Function
@@ -91,7 +91,7 @@ Partial Friend Class DataOperations
 
     End Sub
 
-    Friend Shared Function GetEntryIndex(ByVal value As Object, ByVal first As Object) As Integer
+    Friend Shared Function SaveCardCounts(ByVal value As Object, ByVal first As Object) As Integer
         Dim operations = CType(value, DataOperations)
         Return operations.SaveRepetitionCounts(CType(first, Domain.Card))
     End Function

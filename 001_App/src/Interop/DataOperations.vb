@@ -23,7 +23,7 @@ Partial Friend Class DataOperations
 
     Dim _pendingEdits As SortedList(Of String, Domain.Card) = New SortedList(Of String, Domain.Card)
 
-    Dim _activeCount As Integer = 0
+    Dim _currentIndex As Integer = 0
 
     Dim _hasPending As Boolean = False
 
@@ -51,7 +51,7 @@ Partial Friend Class DataOperations
 
     Dim _dataTable As DataTable = Nothing
 
-    Dim _loadAttempts As Integer = 0
+    Dim _cardsLeft As Integer = 0
 
     Dim _changeTracker As Licensing2.LicenseStore = New Licensing2.LicenseStore
 
@@ -358,8 +358,8 @@ Partial Friend Class DataOperations
         _dirty = value
     End Sub
 
-    Friend Function GetLoadAttempts() As Integer
-        Return _loadAttempts
+    Friend Function GetCardsLeft() As Integer
+        Return _cardsLeft
     End Function
 
     Friend Function GetIsEnabled() As Boolean
