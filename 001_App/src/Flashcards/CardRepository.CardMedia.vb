@@ -23,16 +23,16 @@ Namespace Flashcards
             Dim list3 As New SortedList(Of String, Domain.Card)
             Dim listOld As New SortedList(Of String, Domain.Card)
             Dim dtb As DataTable = Nothing
-            Dim searchLevel As String = ""
+            Dim directionClause As String = ""
             ' direction 1 appends the fixed clause with 0 and direction 2 with 1. Any other value
             ' leaves the direction unfiltered.
             Select Case directionFilter
                 Case 1
-                    searchLevel = TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUgBlAHYAZQByAHMAZQBdACAAPQAgAA==") & 0
+                    directionClause = TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUgBlAHYAZQByAHMAZQBdACAAPQAgAA==") & 0
                 Case 2
-                    searchLevel = TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUgBlAHYAZQByAHMAZQBdACAAPQAgAA==") & 1
+                    directionClause = TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUgBlAHYAZQByAHMAZQBdACAAPQAgAA==") & 1
                 Case Else
-                    searchLevel = ""
+                    directionClause = ""
             End Select
 
             s = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIAAqACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQA")
@@ -44,7 +44,7 @@ Namespace Flashcards
             If onlyStarted Then
                 s &= TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA+ACAAMAA=")
             End If
-            s &= searchLevel
+            s &= directionClause
             If belowMaxLevel Then
                 s &= TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA8ACAANgA=")
             End If
@@ -263,7 +263,7 @@ Namespace Flashcards
             Dim dtb As DataTable = Nothing
             Dim card As Domain.Card = Nothing
             Dim result As New Dictionary(Of String, String)
-            Dim iCard As String = ""
+            Dim fileName As String = ""
             Dim s As String = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIAB0AGEAYgBDAGEAcgBkAC4AWwBNAGUAZABpAGEARgBpAGwAZQBRAHUAZQBzAHQAaQBvAG4AXQAsACAAdABhAGIAQwBhAHIAZAAuAFsATQBlAGQAaQBhAEYAaQBsAGUAQQBuAHMAdwBlAHIAXQAsACAAdABhAGIAQwBhAHIAZAAuAFsAUABpAGMAdAB1AHIAZQBGAGkAbABlAFEAdQBlAHMAdABpAG8AbgBdACwAIAB0AGEAYgBDAGEAcgBkAC4AWwBQAGkAYwB0AHUAcgBlAEYAaQBsAGUAQQBuAHMAdwBlAHIAXQAgAEYAUgBPAE0AIAB0AGEAYgBDAGEAcgBkACAA")
 
             Dim numAdd As Integer = 0
@@ -301,26 +301,26 @@ Namespace Flashcards
                 Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
             End If
 
-            Dim iColDate As Integer
+            Dim columnIndex As Integer
 
             For Each r As DataRow In dtb.Rows
 
                 ' columns 0 to 3 of each row are read, and only values of 32 or more characters
                 ' are kept. Empty and null cells become "" and are skipped, and a name used by
                 ' several cards is stored once.
-                iColDate = 0
+                columnIndex = 0
 
                 Do
-                    iCard = r.Item(iColDate).ToString()
-                    If iCard.Length >= 32 AndAlso _
-                    Not result.ContainsKey(iCard) Then
+                    fileName = r.Item(columnIndex).ToString()
+                    If fileName.Length >= 32 AndAlso _
+                    Not result.ContainsKey(fileName) Then
 
                         ' the dictionary is used as a set, so the value is always "".
-                        result.Add(iCard, "")
+                        result.Add(fileName, "")
 
                     End If
-                    iColDate += 1
-                Loop Until iColDate > 3
+                    columnIndex += 1
+                Loop Until columnIndex > 3
 
             Next
 
@@ -335,7 +335,7 @@ Namespace Flashcards
             Dim dtb As DataTable = Nothing
             Dim card As Domain.Card = Nothing
             Dim result As New Dictionary(Of String, String)
-            Dim iCard As String = ""
+            Dim fileName As String = ""
 
             ' a Nothing or empty input returns Nothing rather than an empty dictionary.
             If listIDs Is Nothing OrElse listIDs.Count = 0 Then
@@ -381,22 +381,22 @@ Namespace Flashcards
                 Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
             End If
 
-            Dim iColDate As Integer
+            Dim columnIndex As Integer
 
             For Each r As DataRow In dtb.Rows
 
-                iColDate = 0
+                columnIndex = 0
 
                 Do
-                    iCard = r.Item(iColDate).ToString()
-                    If iCard.Length >= 32 AndAlso _
-                    Not result.ContainsKey(iCard) Then
+                    fileName = r.Item(columnIndex).ToString()
+                    If fileName.Length >= 32 AndAlso _
+                    Not result.ContainsKey(fileName) Then
 
-                        result.Add(iCard, "")
+                        result.Add(fileName, "")
 
                     End If
-                    iColDate += 1
-                Loop Until iColDate > 3
+                    columnIndex += 1
+                Loop Until columnIndex > 3
 
             Next
 
@@ -412,7 +412,7 @@ Namespace Flashcards
             Dim dtb As DataTable = Nothing
             Dim card As Domain.Card = Nothing
             Dim result As New Dictionary(Of String, String)
-            Dim iCard As String = ""
+            Dim fileName As String = ""
             Dim s As String = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIAB0AGEAYgBDAGEAcgBkAC4AWwBNAGUAZABpAGEARgBpAGwAZQBRAHUAZQBzAHQAaQBvAG4AXQAsACAAdABhAGIAQwBhAHIAZAAuAFsATQBlAGQAaQBhAEYAaQBsAGUAQQBuAHMAdwBlAHIAXQAgAEYAUgBPAE0AIAB0AGEAYgBDAGEAcgBkACAA")
 
             Dim numAdd As Integer = 0
@@ -453,24 +453,24 @@ Namespace Flashcards
                 Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
             End If
 
-            Dim iColDate As Integer
+            Dim columnIndex As Integer
 
             For Each r As DataRow In dtb.Rows
 
-                iColDate = 0
+                columnIndex = 0
 
                 ' only columns 0 and 1 are read here, unlike the four-column loops above, so a
                 ' third column added to the query would be ignored.
                 Do
-                    iCard = r.Item(iColDate).ToString()
-                    If iCard.Length >= 32 AndAlso _
-                    Not result.ContainsKey(iCard) Then
+                    fileName = r.Item(columnIndex).ToString()
+                    If fileName.Length >= 32 AndAlso _
+                    Not result.ContainsKey(fileName) Then
 
-                        result.Add(iCard, "")
+                        result.Add(fileName, "")
 
                     End If
-                    iColDate += 1
-                Loop Until iColDate > 1
+                    columnIndex += 1
+                Loop Until columnIndex > 1
 
             Next
 
