@@ -50,7 +50,7 @@ Partial Friend Class CardRepository
 		ElseIf levelMode = 2 Then
 			query = DirectCast(JoinThreeKeys(query, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA9ACAA"), ByteToKey(level)), String)
 		End If
-		result = ResolveOzlTextFifth(_database, query)
+		result = ResolveCountTextFifth(_database, query)
 		Return result
 	End Function
 
@@ -106,7 +106,7 @@ Partial Friend Class CardRepository
 		ElseIf levelMode = 2 Then
 			query = DirectCast(JoinThreeSuffixes(query, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA9ACAA"), ByteToSuffix(level)), String)
 		End If
-		result = ResolveOzlTextSixth(_database, query)
+		result = ResolveCountTextSixth(_database, query)
 		Return result
 	End Function
 
@@ -143,7 +143,7 @@ Partial Friend Class CardRepository
 				queries(index) = DirectCast(JoinTwoPrefixes(queries(index), TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA+ACAAMAA=")), String)
 			End If
 		Next index
-		result = ResolveOzmArray(_database, queries)
+		result = ResolveCountSumArray(_database, queries)
 		Return result
 	End Function
 
@@ -174,7 +174,7 @@ Partial Friend Class CardRepository
 		query = DirectCast(JoinThreeSegments(query, IntToSegment(record.Segment15), TextHelpers.DecodeBase64Unicode("LAAgAA==")), String)
 		query = DirectCast(JoinThreeSegments(query, IntToSegment(record.Segment14), ""), String)
 		query = DirectCast(JoinTwoSegments(query, TextHelpers.DecodeBase64Unicode("KQA=")), String)
-		affected = ResolveOzhTextThird(_database, query)
+		affected = ResolveNonQueryTextThird(_database, query)
 		Return affected > 0
 	End Function
 
@@ -230,7 +230,7 @@ Partial Friend Class CardRepository
 		query = DirectCast(JoinTwoSections(query, TextHelpers.DecodeBase64Unicode("IAAoAFMARQBMAEUAQwBUACAAaQBkACAARgBSAE8ATQAgAHQAYQBiAEwAZQBzAHMAbwBuAA==")), String)
 		query = DirectCast(JoinFourSections(query, TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABTAHUAYgBqAGUAYwB0ACAASQBOACAAKABTAEUATABFAEMAVAAgAGkAZAAgAEYAUgBPAE0AIAB0AGEAYgBTAHUAYgBqAGUAYwB0ACAAVwBIAEUAUgBFACAAWwBVAHMAZQByAF0AIAA9ACAA"), IntToSection(userId), TextHelpers.DecodeBase64Unicode("KQApAA==")), String)
 		query = DirectCast(JoinTwoSections(query, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA8ACAANgA=")), String)
-		table = DirectCast(ResolveOzkText(_database, query), DataTable)
+		table = DirectCast(ResolveDataTableText(_database, query), DataTable)
 		If table Is Nothing Then
 			Throw New ArgumentNullException(TextHelpers.DecodeBase64Unicode("ZABhAHQAYQBUAGEAYgBsAGUA"))
 		End If

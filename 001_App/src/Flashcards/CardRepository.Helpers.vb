@@ -91,55 +91,55 @@ Partial Friend Class CardRepository
         Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzlText(ByVal database As Object, ByVal sql As Object) As Integer
+    Friend Shared Function ResolveCountText(ByVal database As Object, ByVal sql As Object) As Integer
         Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzlTextAlt(ByVal database As Object, ByVal sql As Object) As Integer
+    Friend Shared Function ResolveCountTextAlt(ByVal database As Object, ByVal sql As Object) As Integer
         Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzlTextThird(ByVal database As Object, ByVal sql As Object) As Integer
+    Friend Shared Function ResolveCountTextThird(ByVal database As Object, ByVal sql As Object) As Integer
         Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzlTextFourth(ByVal database As Object, ByVal sql As Object) As Integer
+    Friend Shared Function ResolveCountTextFourth(ByVal database As Object, ByVal sql As Object) As Integer
         Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzlTextFifth(ByVal database As Object, ByVal sql As Object) As Integer
+    Friend Shared Function ResolveCountTextFifth(ByVal database As Object, ByVal sql As Object) As Integer
         Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzlTextSixth(ByVal database As Object, ByVal sql As Object) As Integer
+    Friend Shared Function ResolveCountTextSixth(ByVal database As Object, ByVal sql As Object) As Integer
         Return DirectCast(database, Persistence.Database).GetCount(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzmArray(ByVal database As Object, ByVal sqls As Object) As Integer
+    Friend Shared Function ResolveCountSumArray(ByVal database As Object, ByVal sqls As Object) As Integer
         Return DirectCast(database, Persistence.Database).GetCountSum(DirectCast(sqls, String()))
     End Function
 
-    Friend Shared Function ResolveOzhText(ByVal database As Object, ByVal sql As Object) As Integer
+    Friend Shared Function ResolveNonQueryText(ByVal database As Object, ByVal sql As Object) As Integer
         Return DirectCast(database, Persistence.Database).ExecuteNonQuery(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzhTextAlt(ByVal database As Object, ByVal sql As Object) As Integer
+    Friend Shared Function ResolveNonQueryTextAlt(ByVal database As Object, ByVal sql As Object) As Integer
         Return DirectCast(database, Persistence.Database).ExecuteNonQuery(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzhTextThird(ByVal database As Object, ByVal sql As Object) As Integer
+    Friend Shared Function ResolveNonQueryTextThird(ByVal database As Object, ByVal sql As Object) As Integer
         Return DirectCast(database, Persistence.Database).ExecuteNonQuery(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOznArrayThree(ByVal database As Object, ByVal sqls As Object) As Integer
+    Friend Shared Function ResolveTransactionArrayThree(ByVal database As Object, ByVal sqls As Object) As Integer
         Return DirectCast(database, Persistence.Database).ExecuteInTransaction(DirectCast(sqls, String()))
     End Function
 
-    Friend Shared Function ResolveOzkText(ByVal database As Object, ByVal sql As Object) As Object
+    Friend Shared Function ResolveDataTableText(ByVal database As Object, ByVal sql As Object) As Object
         Return DirectCast(database, Persistence.Database).getDataTByQuery(DirectCast(sql, String))
     End Function
 
-    Friend Shared Function ResolveOzkTextAlt(ByVal database As Object, ByVal sql As Object) As Object
+    Friend Shared Function ResolveDataTableTextAlt(ByVal database As Object, ByVal sql As Object) As Object
         Return DirectCast(database, Persistence.Database).getDataTByQuery(DirectCast(sql, String))
     End Function
 

@@ -62,7 +62,7 @@ Namespace Flashcards
             sSQL = CStr(JoinThreeCaptions(sSQL, TextHelpers.DecodeBase64Unicode("LAAgAFsAVQBuAGMAbwByAHIAZQBjAHQAXQAgAD0AIAA="), IntToCaption(ReadCgHv(card))))
             sSQL = CStr(JoinThreeCaptions(sSQL, TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABpAGQAIAA9ACAA"), LongToCaption(card.Position)))
             rowsAffected = 0
-            rowsAffected = ResolveOzhText(_database, sSQL)
+            rowsAffected = ResolveNonQueryText(_database, sSQL)
             Return rowsAffected
         End Function
 
@@ -107,7 +107,7 @@ Namespace Flashcards
         Friend Function CardExists(ByVal id As Integer) As Boolean
             Dim rowsAffected As Integer
             Dim sSQL As String = CStr(JoinTwoTags(TextHelpers.DecodeBase64Unicode("RABFAEwARQBUAEUAIABGAFIATwBNACAAdABhAGIAQwBhAHIAZAAgAFcASABFAFIARQAgAGkAZAAgAD0AIAA="), IntToTag(id)))
-            rowsAffected = ResolveOzhTextAlt(_database, sSQL)
+            rowsAffected = ResolveNonQueryTextAlt(_database, sSQL)
             Return rowsAffected > 0
         End Function
 
@@ -120,7 +120,7 @@ Namespace Flashcards
             Next
 
             result = 0
-            result = ResolveOznArrayThree(_database, sqls)
+            result = ResolveTransactionArrayThree(_database, sqls)
             Return result
         End Function
 
@@ -131,7 +131,7 @@ Namespace Flashcards
             sSQL = ""
             count = 0
             sSQL = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIABDAE8AVQBOAFQAKABpAGQAKQAgAEYAUgBPAE0AIAB0AGEAYgBDAGEAcgBkAA==")
-            count = ResolveOzlText(_database, sSQL)
+            count = ResolveCountText(_database, sSQL)
             Return count
         End Function
 
@@ -163,7 +163,7 @@ Namespace Flashcards
             sSQL = CStr(JoinTwoNames(sSQL, sReverse))
             sSQL = CStr(JoinTwoNames(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA8ACAANgA=")))
             sSQL = CStr(JoinTwoNames(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA+ACAAMAA=")))
-            count = ResolveOzlTextAlt(_database, sSQL)
+            count = ResolveCountTextAlt(_database, sSQL)
             Return count
         End Function
 
@@ -191,7 +191,7 @@ Namespace Flashcards
             sSQL = CStr(JoinTwoNameParts(sSQL, sReverse))
             sSQL = CStr(JoinTwoNameParts(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA8ACAANgA=")))
             sSQL = CStr(JoinTwoNameParts(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA+ACAAMAA=")))
-            count = ResolveOzlTextThird(_database, sSQL)
+            count = ResolveCountTextThird(_database, sSQL)
             Return count
         End Function
 
@@ -220,7 +220,7 @@ Namespace Flashcards
             sSQL = CStr(JoinTwoCodes(sSQL, sReverse))
             sSQL = CStr(JoinTwoCodes(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA8ACAANgA=")))
             sSQL = CStr(JoinTwoCodes(sSQL, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsATABlAHYAZQBsAF0AIAA+ACAAMAA=")))
-            count = ResolveOzlTextFourth(_database, sSQL)
+            count = ResolveCountTextFourth(_database, sSQL)
             Return count
         End Function
 

@@ -137,7 +137,7 @@ Namespace Flashcards
             sql = DirectCast(JoinThreeFragments(sql, TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUgBlAHAAZQB0AGkAdABpAG8AbgBdACAAPgAgAA=="), IntToFragment(minRepetitions)), String)
             sql = DirectCast(JoinTwoFragments(sql, TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIAB0AGEAYgBTAHUAYgBqAGUAYwB0AC4AWwBTAHUAYgBqAGUAYwB0AF0ALAAgAHQAYQBiAEwAZQBzAHMAbwBuAC4AWwBMAGUAcwBzAG8AbgBdACwAIABbAEwARQBWAEUATABdAA==")), String)
 
-            table = DirectCast(ResolveOzkTextAlt(Me._database, sql), DataTable)
+            table = DirectCast(ResolveDataTableTextAlt(Me._database, sql), DataTable)
 
             Return table
         End Function
