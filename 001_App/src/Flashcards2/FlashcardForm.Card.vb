@@ -4,73 +4,73 @@ Namespace Flashcards2
 Partial Public Class FlashcardForm
     Inherits System.Windows.Forms.Form
 
-    Private _config As Domain.Card
-    Private _levelSettings As bi.PlaybackSession
+    Private _card As Domain.Card
+    Private _playback As bi.PlaybackSession
     Private _isLevelChanged As Boolean
-    Private _isActive2 As Boolean
+    Private _isMultipleChoice As Boolean
     Private _mediaPlayer As WindowsMediaPlayer
-    Private _isDirty As Boolean
+    Private _isQuestionPicture As Boolean
 
     Private Sub RefreshControls()
         Dim isReady As Boolean
         ' With no current card there is nothing to show, so no control is touched.
-        If _config Is Nothing Then
+        If _card Is Nothing Then
             Return
         End If
         If IsControlVisible22(GetInputPicture22(Me)) Then
             AssignPictureBox(Me, GetInputPicture22(Me))
         End If
-        SetControlText3(GetAnswerTextBox2(Me), LookupSessionItem(_cardDeck, _config.Label))
-        If _isExpanded AndAlso Not _isActive2 Then
+        SetControlText3(GetAnswerTextBox2(Me), LookupSessionItem(_cardDeck, _card.Label))
+        If _isExpanded AndAlso Not _isMultipleChoice Then
             CompareTypedAnswer()
         End If
         isReady = False
-        If _isActive2 Then
+        If _isMultipleChoice Then
             isReady = IsCcaReady(Me)
         End If
 
         ' The button is shown if either sound path has at least 32 characters, but it is enabled
         ' only for the answer path. For example, a 40-character question path with an empty answer
         ' path gives a visible but disabled button.
-        SetControlVisible22(GetPlaySoundButton22(Me), Not (GetStringLength(_config.Path) < 32 AndAlso GetStringLength(_config.Domain) < 32))
-        SetActionButtonEnabled(GetPlaySoundButton22(Me), GetStringLength(_config.Path) >= 32)
+        SetControlVisible22(GetPlaySoundButton22(Me), Not (GetStringLength(_card.Path) < 32 AndAlso GetStringLength(_card.Domain) < 32))
+        SetActionButtonEnabled(GetPlaySoundButton22(Me), GetStringLength(_card.Path) >= 32)
         ' The same rule applies to the picture button: it is visible if either picture path is
         ' long enough, and enabled only for Address.
-        SetControlVisible22(GetShowPictureButton22(Me), Not (GetStringLength(_config.Address) < 32 AndAlso GetStringLength(_config.Server) < 32))
-        SetActionButtonEnabled(GetShowPictureButton22(Me), GetStringLength(_config.Address) >= 32)
+        SetControlVisible22(GetShowPictureButton22(Me), Not (GetStringLength(_card.Address) < 32 AndAlso GetStringLength(_card.Server) < 32))
+        SetActionButtonEnabled(GetShowPictureButton22(Me), GetStringLength(_card.Address) >= 32)
         If IsControlVisible22(GetShowPictureButton22(Me)) Then
             SendControlToBack(GetShowPictureButton22(Me))
         End If
 
-        ' _isDirty is cleared before the picture delay timer starts. RebuildView sets it to True
+        ' _isQuestionPicture is cleared before the picture delay timer starts. RebuildView sets it to True
         ' on the same path.
-        If GetStringLength(_config.Address) >= 32 AndAlso IsSessionComplete(_cardDeck) Then
-            _isDirty = False
+        If GetStringLength(_card.Address) >= 32 AndAlso IsSessionComplete(_cardDeck) Then
+            _isQuestionPicture = False
             SetTimerEnabled5(GetPicDelayTimer22(Me), True)
         End If
 
         ApplyViewState(Me, DisplayMode.Answer)
 
-        If Not HasPendingCards(_cardDeck) AndAlso _isActive2 Then
+        If Not HasPendingCards(_cardDeck) AndAlso _isMultipleChoice Then
             SetMenuItemText22(GetLeftMenuItem3(Me), TextHelpers.DecodeBase64Unicode("IAA="))
             SetMenuItemText22(GetRightMenuItem22(Me), TextHelpers.DecodeBase64Unicode("IAA="))
         End If
 
         ' Pending cards always force this state off. Otherwise it follows IsCcaReady, which is
-        ' only checked while _isActive2 is set.
+        ' only checked while _isMultipleChoice is set.
         If HasPendingCards(_cardDeck) Then
             ApplyCamState(Me, False)
         ElseIf isReady Then
-            If _isActive2 Then
+            If _isMultipleChoice Then
                 ApplyCamState(Me, True)
             End If
-        ElseIf _isActive2 Then
+        ElseIf _isMultipleChoice Then
             ApplyCamState(Me, False)
         End If
 
         ' Both menu items stay disabled while the question box takes focus and the step runs, and
         ' are re-enabled only after it finishes.
-        If GetStringLength(_config.Path) >= 32 AndAlso IsSessionAnbReady(_cardDeck) Then
+        If GetStringLength(_card.Path) >= 32 AndAlso IsSessionAnbReady(_cardDeck) Then
             SetMenuItemEnabled(GetRightMenuItem22(Me), False)
             SetMenuItemEnabled(GetLeftMenuItem3(Me), False)
             SetSelectionStart(GetQuestionTextBox2(Me), 1)
@@ -119,7 +119,7 @@ Partial Public Class FlashcardForm
     Private Sub HandleSettingsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         SetControlVisible3(GetFinishPanel22(Me), False)
         SetMenuItemText3(GetRightMenuItem32(Me), TextHelpers.DecodeBase64Unicode("IAA="))
-        SetControlVisible3(GetShowPictureButton32(Me), Not (GetStringLength2(_config.Server) < 32 AndAlso GetStringLength2(_config.Address) < 32))
+        SetControlVisible3(GetShowPictureButton32(Me), Not (GetStringLength2(_card.Server) < 32 AndAlso GetStringLength2(_card.Address) < 32))
         If IsControlVisible4(GetShowPictureButton32(Me)) Then
             SendControlToBack2(GetShowPictureButton32(Me))
         End If
@@ -153,7 +153,7 @@ Partial Public Class FlashcardForm
     End Sub
 
     Private Sub HandleShuffle(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If _levelSettings.nla Then
+        If _playback.nla Then
             TriggerCalStep2(Me)
         Else
             ApplyCakState2(Me, True, False)
@@ -162,8 +162,8 @@ Partial Public Class FlashcardForm
 
     Private Sub ApplyStatus(ByVal newState As Integer)
         If newState = 8 Then
-            If _levelSettings IsNot Nothing Then
-                _levelSettings.nla = False
+            If _playback IsNot Nothing Then
+                _playback.nla = False
             End If
         End If
     End Sub
@@ -179,13 +179,13 @@ Partial Public Class FlashcardForm
                 ' otherwise whichever single sound exists. If none of these applies, the learner
                 ' is told to pick a field, and nothing plays.
                 If IsQuestionFocused(FetchQuestionTextBox(Me)) OrElse GetStringLength3(FetchControlText(FetchAnswerTextBox(Me))) = 0 Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Domain), String)
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _card.Domain), String)
                 ElseIf IsQuestionFocused(FetchAnswerTextBox(Me)) Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Path), String)
-                ElseIf GetStringLength3(_config.Domain) >= 32 AndAlso GetStringLength3(_config.Path) = 0 Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Domain), String)
-                ElseIf GetStringLength3(_config.Domain) = 0 AndAlso GetStringLength3(_config.Path) >= 32 AndAlso GetStringLength3(FetchControlText(FetchAnswerTextBox(Me))) = 0 Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Path), String)
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _card.Path), String)
+                ElseIf GetStringLength3(_card.Domain) >= 32 AndAlso GetStringLength3(_card.Path) = 0 Then
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _card.Domain), String)
+                ElseIf GetStringLength3(_card.Domain) = 0 AndAlso GetStringLength3(_card.Path) >= 32 AndAlso GetStringLength3(FetchControlText(FetchAnswerTextBox(Me))) = 0 Then
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _card.Path), String)
                 Else
                     If Not IsCardReady2(_cardDeck) Then
                         If IsControlShown(FetchMultipleChoicePanel(Me)) Then
@@ -198,9 +198,9 @@ Partial Public Class FlashcardForm
                 End If
             Else
                 If isQuestion Then
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Domain), String)
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _card.Domain), String)
                 Else
-                    soundPath = DirectCast(GetCardByName(_cardDeck, _config.Path), String)
+                    soundPath = DirectCast(GetCardByName(_cardDeck, _card.Path), String)
                 End If
                 ' Automatic playback with no path for the requested side ends here without any
                 ' message.
@@ -219,17 +219,17 @@ Partial Public Class FlashcardForm
             End If
 
             IsCardAnswered(Me)
-            SetProgressText(_levelSettings, soundPath)
+            SetProgressText(_playback, soundPath)
             If IsCardReady2(_cardDeck) Then
                 ' The slideshow timer is paused for the whole blocking playback and started again
                 ' afterwards, so the slideshow cannot move to another card mid-sound.
                 SetTimerEnabled8(GetSlideShowTimer4(Me), False)
-                If GetProgressCount(_levelSettings) = 2 AndAlso _mediaPlayer IsNot Nothing Then
+                If GetProgressCount(_playback) = 2 AndAlso _mediaPlayer IsNot Nothing Then
                     SetMediaUrl(_mediaPlayer, soundPath)
                     PlayMedia(GetPlayerControls2(_mediaPlayer))
                     ' This flag marks playback as running. StopPlayback only stops the player
                     ' while it is set, and ApplyStatus clears it when the state is 8.
-                    _levelSettings.nla = True
+                    _playback.nla = True
                     currentTime = GetCurrentTime()
                     startTicks = currentTime.Ticks
                     ' This loop blocks until playback stops. It pumps pending events and sleeps
@@ -247,15 +247,15 @@ Partial Public Class FlashcardForm
                 End If
                 SetTimerEnabled8(GetSlideShowTimer4(Me), True)
             Else
-                If GetProgressIndex(_levelSettings) = 2 AndAlso _mediaPlayer IsNot Nothing Then
+                If GetProgressIndex(_playback) = 2 AndAlso _mediaPlayer IsNot Nothing Then
                     SetMediaUrl(_mediaPlayer, soundPath)
                     PlayMedia(GetPlayerControls2(_mediaPlayer))
-                    _levelSettings.nla = True
+                    _playback.nla = True
                 End If
             End If
 
-            If _levelSettings.nlb IsNot Nothing AndAlso isUserAction Then
-                ShowAppMessage(GetExceptionMessage(_levelSettings.nlb), GetSettingsPrimary())
+            If _playback.nlb IsNot Nothing AndAlso isUserAction Then
+                ShowAppMessage(GetExceptionMessage(_playback.nlb), GetSettingsPrimary())
             End If
         Catch ex As Exception
             ' Errors are reported only for user-triggered playback; automatic playback fails
@@ -270,10 +270,10 @@ Partial Public Class FlashcardForm
         Try
             ' This only stops the player if the playing flag is set. Any exception is discarded,
             ' so stopping never interrupts the caller.
-            If _levelSettings.nla Then
-                If GetProgressTotal(_levelSettings) = 2 AndAlso _mediaPlayer IsNot Nothing Then
+            If _playback.nla Then
+                If GetProgressTotal(_playback) = 2 AndAlso _mediaPlayer IsNot Nothing Then
                     StopMedia(FetchPlayerControls(_mediaPlayer))
-                    _levelSettings.nla = False
+                    _playback.nla = False
                 End If
             End If
         Catch ex As Exception
@@ -282,16 +282,16 @@ Partial Public Class FlashcardForm
 
     Private Sub StartLoad(ByVal isCorrect As Boolean)
         Dim result As Status.StatusRecord
-        If _config IsNot Nothing AndAlso Not IsCardDone(_cardDeck) Then
+        If _card IsNot Nothing AndAlso Not IsCardDone(_cardDeck) Then
             ' The level goes up one step on a correct answer unless it was already changed, and
             ' otherwise down one step, never below 1. For example, level 3 becomes 4 if correct
             ' and 2 if wrong, and level 1 stays 1 when wrong.
             If isCorrect And Not _isLevelChanged Then
-                SetQuestionIndex(Me, _config.Retries + 1)
-            ElseIf _config.Retries > 1 Then
-                SetQuestionIndex(Me, _config.Retries - 1)
+                SetQuestionIndex(Me, _card.Retries + 1)
+            ElseIf _card.Retries > 1 Then
+                SetQuestionIndex(Me, _card.Retries - 1)
             Else
-                SetQuestionIndex(Me, _config.Retries)
+                SetQuestionIndex(Me, _card.Retries)
             End If
             RefreshControl2(Me)
         End If
@@ -364,44 +364,44 @@ Partial Public Class FlashcardForm
 
         If _isBusy Then
             Try
-                _config = DirectCast(GetCardValue(_cardDeck, cardIndex), Domain.Card)
+                _card = DirectCast(GetCardValue(_cardDeck, cardIndex), Domain.Card)
             Catch ex As Exception
                 LogErrorContext(Me, ex, GetSettingsNonary())
             End Try
 
             ' With no card loaded, both counters are reset to 0.
-            If _config Is Nothing Then
+            If _card Is Nothing Then
                 SetCaqValue(Me, 0)
                 SetCarValue(Me, 0)
             Else
-                SetControlText4(ReadQuestionTextBox(Me), GetCardByKey(_cardDeck, _config.Title))
-                SetCurrentCard(Me, _config)
+                SetControlText4(ReadQuestionTextBox(Me), GetCardByKey(_cardDeck, _card.Title))
+                SetCurrentCard(Me, _card)
                 EnableAnswerInput(Me, False)
                 RepaintControl(Me)
 
                 ' Here only Server decides whether the picture button is visible, unlike
                 ' RefreshControls, which also checks Address.
-                ApplyVisibility(GetShowPictureButton4(Me), MeasureText(_config.Server) >= 32)
+                ApplyVisibility(GetShowPictureButton4(Me), MeasureText(_card.Server) >= 32)
                 If IsControlOnScreen(GetShowPictureButton4(Me)) Then
                     SendControlToBack3(GetShowPictureButton4(Me))
                 End If
-                SetButtonActive(GetShowPictureButton4(Me), MeasureText(_config.Server) >= 32)
+                SetButtonActive(GetShowPictureButton4(Me), MeasureText(_card.Server) >= 32)
 
-                If MeasureText(_config.Server) >= 32 AndAlso CanAdvanceCard(_cardDeck) Then
+                If MeasureText(_card.Server) >= 32 AndAlso CanAdvanceCard(_cardDeck) Then
                     RepaintControl(Me)
-                    _isDirty = True
+                    _isQuestionPicture = True
                     ApplyTimerEnabled(GetPicDelayTimer4(Me), True)
                 End If
 
-                ApplyVisibility(GetPlaySoundButton4(Me), MeasureText(_config.Domain) >= 32)
-                SetButtonActive(GetPlaySoundButton4(Me), MeasureText(_config.Domain) >= 32)
-                SetCaqValue(Me, _config.Retries)
+                ApplyVisibility(GetPlaySoundButton4(Me), MeasureText(_card.Domain) >= 32)
+                SetButtonActive(GetPlaySoundButton4(Me), MeasureText(_card.Domain) >= 32)
+                SetCaqValue(Me, _card.Retries)
                 SetCarValue(Me, cardIndex)
                 ApplyDisplayMode(Me, DisplayMode.Question)
 
                 ' This uses the same disable, focus, run, re-enable order as in RefreshControls,
                 ' for when the question sound is available.
-                If MeasureText(_config.Domain) >= 32 AndAlso IsAnbSet(_cardDeck) Then
+                If MeasureText(_card.Domain) >= 32 AndAlso IsAnbSet(_cardDeck) Then
                     SetMenuItemEnabled2(GetMiRight(Me), False)
                     SetMenuItemEnabled2(GetMiLeft(Me), False)
                     SetSelectionStart2(ReadQuestionTextBox(Me), 1)

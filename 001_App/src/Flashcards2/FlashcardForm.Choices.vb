@@ -7,14 +7,14 @@ Namespace Flashcards2
 Partial Public Class FlashcardForm
     Inherits System.Windows.Forms.Form
 
-    Private _questionLocation As Point
-    Private _answerLocation As Point
-    Private _inputLocation As Point
-    Private _pictureLocation As Point
-    Private _columnAnchor As Point
-    Private _explodeEndLocation As Point
-    Private _implodeStartLocation As Point
-    Private _currentPosition As Point
+    Private _choiceRow1Location As Point
+    Private _choiceRow2Location As Point
+    Private _choiceRow3Location As Point
+    Private _choiceRow4Location As Point
+    Private _choiceRow5Location As Point
+    Private _choiceRow6Location As Point
+    Private _choiceRow7Location As Point
+    Private _choiceRow8Location As Point
 
     Private Sub ParseCommand(ByVal T As Domain.Card)
 
@@ -33,24 +33,24 @@ Partial Public Class FlashcardForm
 
         command = DirectCast(TrimString(T.Label), String)
         hasMarkers = False
-        _isActive2 = False
+        _isMultipleChoice = False
         InvokeSetFlag(Me, False)
         InvokeResetState(Me)
         If StringLength(command) > 0 Then
             ' Two marker forms, each with its matching closing marker. The closing marker must sit
-            ' at least 3 characters in, after the opening one. These set only _isActive2.
+            ' at least 3 characters in, after the opening one. These set only _isMultipleChoice.
             If StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAqACMA")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("IwAqAH0A")) >= 3 Then
-                _isActive2 = True
+                _isMultipleChoice = True
             ElseIf StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAqAD4A")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("PAAqAH0A")) >= 3 Then
-                _isActive2 = True
+                _isMultipleChoice = True
             End If
             ' These shorter marker forms also set hasMarkers, which picks the single-character
             ' split below and skips the rewrite at 63.
-            If Not _isActive2 AndAlso StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAjAA==")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("IwB9AA==")) >= 2 Then
-                _isActive2 = True
+            If Not _isMultipleChoice AndAlso StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAjAA==")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("IwB9AA==")) >= 2 Then
+                _isMultipleChoice = True
                 hasMarkers = True
             ElseIf StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewA+AA==")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("PAB9AA==")) >= 2 Then
-                _isActive2 = True
+                _isMultipleChoice = True
                 hasMarkers = True
             End If
         End If
@@ -62,7 +62,7 @@ Partial Public Class FlashcardForm
         screenBounds = GetScreenBounds4(GetPrimaryScreen5())
         isSquare = screenBounds.Width = GetScreenBounds4(GetPrimaryScreen5()).Height
 
-        If _isActive2 Then
+        If _isMultipleChoice Then
             ' Screens rotated 90 or 270 degrees, and square screens, share one layout. The
             ' question box is sized to the answer panel height plus 2.
             If (GetScreenOrientation4() = ScreenOrientation.Angle90 Or GetScreenOrientation4() = ScreenOrientation.Angle270) OrElse isSquare Then
@@ -228,7 +228,7 @@ Partial Public Class FlashcardForm
         ' In the rotated or square layout the input box is hidden while the answer panel is
         ' active. Otherwise it follows _isExpanded alone.
         If (GetScreenOrientation4() = ScreenOrientation.Angle90 Or GetScreenOrientation4() = ScreenOrientation.Angle270) OrElse isSquare Then
-            SetVisibleValue(GetInputBox2(Me), _isExpanded And Not _isActive2)
+            SetVisibleValue(GetInputBox2(Me), _isExpanded And Not _isMultipleChoice)
         Else
             SetVisibleValue(GetInputBox2(Me), _isExpanded)
         End If
@@ -241,15 +241,15 @@ Partial Public Class FlashcardForm
     ''' </summary>
     Private Sub SyncPointCoordinates()
 
-        If _questionLocation.Y = -100 Then
-            _questionLocation.Y = GetControlTop2(GetTextAnswer1(Me))
-            _answerLocation.Y = GetControlTop2(GetTextAnswer2(Me))
-            _inputLocation.Y = GetControlTop2(GetTextAnswer3Again(Me))
-            _pictureLocation.Y = GetControlTop2(GetTextAnswer4Again(Me))
-            _columnAnchor.Y = GetControlTop2(GetTextAnswer5Again(Me))
-            _explodeEndLocation.Y = GetControlTop2(GetTextAnswer6Again(Me))
-            _implodeStartLocation.Y = GetControlTop2(GetTextAnswer7Again(Me))
-            _currentPosition.Y = GetControlTop2(GetTextAnswer8Again(Me))
+        If _choiceRow1Location.Y = -100 Then
+            _choiceRow1Location.Y = GetControlTop2(GetTextAnswer1(Me))
+            _choiceRow2Location.Y = GetControlTop2(GetTextAnswer2(Me))
+            _choiceRow3Location.Y = GetControlTop2(GetTextAnswer3Again(Me))
+            _choiceRow4Location.Y = GetControlTop2(GetTextAnswer4Again(Me))
+            _choiceRow5Location.Y = GetControlTop2(GetTextAnswer5Again(Me))
+            _choiceRow6Location.Y = GetControlTop2(GetTextAnswer6Again(Me))
+            _choiceRow7Location.Y = GetControlTop2(GetTextAnswer7Again(Me))
+            _choiceRow8Location.Y = GetControlTop2(GetTextAnswer8Again(Me))
         End If
 
     End Sub
@@ -259,7 +259,7 @@ Partial Public Class FlashcardForm
         Dim height As Integer
 
         ' Nothing is restored until SyncPointCoordinates has captured the positions.
-        If _questionLocation.Y = -100 Then
+        If _choiceRow1Location.Y = -100 Then
             Return
         End If
 
@@ -279,14 +279,14 @@ Partial Public Class FlashcardForm
         SetScrollPosition(GetAnswerPanel(Me), New Point(0, 0))
         RefreshControlAgain(GetAnswerPanel(Me))
 
-        SetControlTop4(GetTextAnswer1Again(Me), _questionLocation.Y)
-        SetControlTop4(GetTextAnswer2Again(Me), _answerLocation.Y)
-        SetControlTop4(GetTextAnswer3Third(Me), _inputLocation.Y)
-        SetControlTop4(GetTextAnswer4Third(Me), _pictureLocation.Y)
-        SetControlTop4(GetTextAnswer5Third(Me), _columnAnchor.Y)
-        SetControlTop4(GetTextAnswer6Third(Me), _explodeEndLocation.Y)
-        SetControlTop4(GetTextAnswer7Third(Me), _implodeStartLocation.Y)
-        SetControlTop4(GetTextAnswer8Third(Me), _currentPosition.Y)
+        SetControlTop4(GetTextAnswer1Again(Me), _choiceRow1Location.Y)
+        SetControlTop4(GetTextAnswer2Again(Me), _choiceRow2Location.Y)
+        SetControlTop4(GetTextAnswer3Third(Me), _choiceRow3Location.Y)
+        SetControlTop4(GetTextAnswer4Third(Me), _choiceRow4Location.Y)
+        SetControlTop4(GetTextAnswer5Third(Me), _choiceRow5Location.Y)
+        SetControlTop4(GetTextAnswer6Third(Me), _choiceRow6Location.Y)
+        SetControlTop4(GetTextAnswer7Third(Me), _choiceRow7Location.Y)
+        SetControlTop4(GetTextAnswer8Third(Me), _choiceRow8Location.Y)
 
         ' Each check box sits 1 pixel below the top of its text box.
         SetControlTop4(GetCheckAnswer1(Me), GetControlTopAgain(GetTextAnswer1Again(Me)) + 1)

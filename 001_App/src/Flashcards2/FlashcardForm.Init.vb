@@ -21,8 +21,8 @@ Partial Public Class FlashcardForm
     Public Sub New()
         InitializeComponent()
         _pageSize = 1500
-        _questionLocation.Y = -100
-        _levelSettings = New bi.PlaybackSession()
+        _choiceRow1Location.Y = -100
+        _playback = New bi.PlaybackSession()
         Try
             _mediaPlayer = New WindowsMediaPlayer()
             SubscribePlayStateChange(_mediaPlayer, New _WMPOCXEvents_PlayStateChangeEventHandler(AddressOf ApplyStatus))
@@ -70,7 +70,7 @@ Partial Public Class FlashcardForm
     ''' shown again.
     ''' </summary>
     Private Sub ShowFinishWhenNoCard(ByVal sender As Object, ByVal e As EventArgs)
-        If _config Is Nothing Then RefreshPanel(3)
+        If _card Is Nothing Then RefreshPanel(3)
     End Sub
 
         <System.Diagnostics.DebuggerStepThrough()>

@@ -6,11 +6,11 @@ Namespace Flashcards2
 	Partial Public Class FlashcardForm
 		Inherits System.Windows.Forms.Form
 
-		<VBFixedString(12)> Private _questionText As String
-		<VBFixedString(12)> Private _answerText As String
-		Dim _level As Integer
-		Dim _isAnswerChecked As Boolean
-		Dim _isActive As Boolean
+		<VBFixedString(12)> Private _cardsToDoText As String
+		<VBFixedString(12)> Private _levelText As String
+		Dim _slideStep As Integer
+		Dim _isUprightLayout As Boolean
+		Dim _isWideLayout As Boolean
 
 		Private Function NormalizeText(ByVal text As String) As String
 			Dim count As Integer
@@ -49,19 +49,19 @@ Namespace Flashcards2
 
 		Private Sub UpdateDisplayText(ByVal level As Integer)
 			If level >= 0 Then
-				_answerText = CStr(FormatText(GetPinValue(), IntToString(level)))
+				_levelText = CStr(FormatText(GetPinValue(), IntToString(level)))
 			Else
-				_answerText = ""
+				_levelText = ""
 			End If
-			SetControlText5(GetLblLevel(Me), _answerText)
+			SetControlText5(GetLblLevel(Me), _levelText)
 			' The level timer runs only at level 6. A negative level clears the caption.
 			SetTimerEnabled9(GetTimLevel(Me), level = 6)
 		End Sub
 
 		Private Sub ApplyStatus2(ByVal cardsToDo As Integer)
 			_retryCount = cardsToDo
-			_questionText = CStr(FormatMessage(GetPgxValue(), cardsToDo))
-			SetControlCaption(GetLblNumOfCardsToDo(Me), _questionText)
+			_cardsToDoText = CStr(FormatMessage(GetPgxValue(), cardsToDo))
+			SetControlCaption(GetLblNumOfCardsToDo(Me), _cardsToDoText)
 			SetBackColor(GetLblNumOfCardsToDo(Me), GetBackColor(Me))
 			SetForeColor(GetLblNumOfCardsToDo(Me), BlackColor())
 			SetForeColor(GetLblNumOfCardsToDo(Me), WhiteColor())
@@ -108,7 +108,7 @@ Namespace Flashcards2
 		Private Function CreateReport() As Logging.LogLevel
 			Dim reportForm As Quiz.MainForm
 			' The deck is given the config's Position value before the report window opens.
-			SetCnAmi(_cardDeck, CInt(_config.Position))
+			SetCnAmi(_cardDeck, CInt(_card.Position))
 			reportForm = New Quiz.MainForm()
 			SetAutoScroll2(reportForm, False)
 			SetHostForm(reportForm, Me)
@@ -139,8 +139,8 @@ Namespace Flashcards2
 				' A square screen gets the same side-by-side layout as a rotated one.
 				isSquare = GetScreenBounds2(GetPrimaryScreen3()).Width = GetScreenBounds2(GetPrimaryScreen3()).Height
 				If GetScreenOrientation2() = ScreenOrientation.Angle90 Or GetScreenOrientation2() = ScreenOrientation.Angle270 Or isSquare Then
-					_isAnswerChecked = False
-					_isActive = True
+					_isUprightLayout = False
+					_isWideLayout = True
 					' The tags keep the original locations. They are saved only the first time the
 					' wide layout runs, so switching back and forth never overwrites them with
 					' wide positions.
@@ -175,9 +175,9 @@ Namespace Flashcards2
 					SetControlHeight(GetPanMC(Me), GetControlHeight3(GetTxtAnswer(Me)) - 2)
 					SetControlWidth(GetPanMC(Me), GetControlWidth3(GetTxtAnswer(Me)) - 1)
 					RaiseControl(GetPanMC(Me))
-					' The input box is shown only when expanded and _isActive2 is off. Clearing
+					' The input box is shown only when expanded and _isMultipleChoice is off. Clearing
 					' extraOffset here makes the finish panel one pixel shorter.
-					If _isExpanded AndAlso Not _isActive2 Then
+					If _isExpanded AndAlso Not _isMultipleChoice Then
 						extraOffset = 0
 						' For a 240 px form the input box is 50 px tall.
 						SetControlHeight(GetTxtInput(Me), CInt(RoundValue3(GetControlHeight3(Me) * 0.20833333)))
@@ -190,8 +190,8 @@ Namespace Flashcards2
 					SetControlLeft2(GetLblSlideTime(Me), GetControlRight(GetLblDescQuestion(Me)))
 					SendControlToBack4(GetLblSlideTime(Me))
 				Else
-					_isActive = False
-					_isAnswerChecked = True
+					_isWideLayout = False
+					_isUprightLayout = True
 					' The saved tags are read back as Points here, so nothing else may store a
 					' different type in these controls' Tag.
 					If GetControlTag(GetTxtQuestion(Me)) IsNot Nothing Then
@@ -258,7 +258,7 @@ Namespace Flashcards2
 				SetControlWidth(GetFinishTitleLabel2(Me), CInt(RoundValue3(GetControlWidth3(GetFinishPanel4(Me)) - GetControlWidth3(Me) * 0.03125)))
 				SetControlWidth(GetFinishLabel2(Me), CInt(RoundValue3(GetControlWidth3(GetFinishPanel4(Me)) - GetControlWidth3(Me) * 0.046875)))
 				SetControlWidth(GetTxtInput(Me), GetControlWidth3(Me))
-				SetControlVisibility(GetTxtInput(Me), _isExpanded And Not _isActive2)
+				SetControlVisibility(GetTxtInput(Me), _isExpanded And Not _isMultipleChoice)
 				SetControlVisibility(GetLblDescAnswer(Me), _isExpanded)
 				SetControlVisibility(GetLblDescAnswer(Me), _isExpanded)
 				If GetControlVisible(GetPicInput(Me)) Then
@@ -293,7 +293,7 @@ Namespace Flashcards2
 			' While a picture animation or delay is running, the tick is skipped so slide steps do
 			' not overlap.
 			If IsAluActive(_cardDeck) Then
-				If _levelSettings.nla Then
+				If _playback.nla Then
 					Exit Sub
 				End If
 				If IsTimerEnabled3(GetTimExplodePicture(Me)) Then
@@ -306,18 +306,18 @@ Namespace Flashcards2
 					Exit Sub
 				End If
 			End If
-			' _level alternates 1, 2, 1, 2. A starting value of 0 runs nothing on the first tick
+			' _slideStep alternates 1, 2, 1, 2. A starting value of 0 runs nothing on the first tick
 			' and then moves to 1.
-			Select Case _level
+			Select Case _slideStep
 				Case 1
 					RunCao(Me)
 				Case 2
 					RunBzz(Me)
 					GetAniValue(_cardDeck)
 			End Select
-			_level = _level + 1
-			If _level >= 3 Then
-				_level = 1
+			_slideStep = _slideStep + 1
+			If _slideStep >= 3 Then
+				_slideStep = 1
 			End If
 			_mode = DisplayMode.SlideShow
 		End Sub

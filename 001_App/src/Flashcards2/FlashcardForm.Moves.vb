@@ -48,7 +48,7 @@ Partial Public Class FlashcardForm
 
     Private Sub ResetOptions(ByVal sender As Object, ByVal e As EventArgs)
         SetTimerEnabled62(GetPicDelayTimer32(Me), False)
-        ApplyDjeStep(Me, False, _isDirty)
+        ApplyDjeStep(Me, False, _isQuestionPicture)
     End Sub
 
     Private Function CanContinue() As Boolean
@@ -252,17 +252,17 @@ Partial Public Class FlashcardForm
     ''' </summary>
     Private Sub UpdatePictureInfo(ByVal isUserAction As Boolean, ByVal isQuestion As Boolean)
         Dim pictureName As String
-        If _config Is Nothing Then
+        If _card Is Nothing Then
             Return
         End If
         Try
             If isUserAction Then
-                isQuestion = GetStringLength(_config.Address) < 32 OrElse GetStringLength(GetControlText(GetAnswerTextBox22(Me))) = 0
+                isQuestion = GetStringLength(_card.Address) < 32 OrElse GetStringLength(GetControlText(GetAnswerTextBox22(Me))) = 0
             End If
             If isQuestion Then
-                pictureName = _config.Server
+                pictureName = _card.Server
             Else
-                pictureName = _config.Address
+                pictureName = _card.Address
             End If
             If GetStringLength(pictureName) < 32 Then
                 Return
@@ -327,7 +327,7 @@ Partial Public Class FlashcardForm
     End Function
 
     Private Sub EditCard(ByVal sender As Object, ByVal e As EventArgs)
-        If _config Is Nothing Then
+        If _card Is Nothing Then
             Return
         End If
         StopPlayback()
