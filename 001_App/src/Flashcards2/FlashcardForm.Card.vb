@@ -85,7 +85,7 @@ Partial Public Class FlashcardForm
         SelectTextRange(GetAnswerTextBox2(Me), 1, 0)
     End Sub
 
-    Private Sub HandleLoad(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AnsweredRight(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If IsCbpReady2(Me) Then
             Return
         End If
@@ -97,14 +97,14 @@ Partial Public Class FlashcardForm
         HandleBzx(Me, Nothing, Nothing)
     End Sub
 
-    Private Sub HandleStop(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AnsweredWrong(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Not IsCbpReady3(Me) Then
             ApplyCamState3(Me, False)
             HandleBzx2(Me, Nothing, Nothing)
         End If
     End Sub
 
-    Private Sub HandleTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TogglePicture(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If IsControlVisible3(GetInputPicture3(Me)) Then
             AssignPictureBox2(Me, GetInputPicture3(Me))
         Else
@@ -112,7 +112,7 @@ Partial Public Class FlashcardForm
         End If
     End Sub
 
-    Private Sub HandleVolumeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DismissPicture(ByVal sender As System.Object, ByVal e As System.EventArgs)
         AssignPictureBox3(Me, GetInputPicture4(Me))
     End Sub
 
@@ -137,7 +137,7 @@ Partial Public Class FlashcardForm
         SetTimerEnabled6(GetLearnDurationTimer22(Me), True)
     End Sub
 
-    Private Sub HandleOpenFile(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FinishPanelClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             ' A count of zero or less takes the first path. If either path throws, the error is
             ' reported and the main menu bar is put back.
@@ -152,7 +152,7 @@ Partial Public Class FlashcardForm
         End Try
     End Sub
 
-    Private Sub HandleShuffle(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToggleSound(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If _playback.nla Then
             TriggerCalStep2(Me)
         Else
@@ -160,7 +160,7 @@ Partial Public Class FlashcardForm
         End If
     End Sub
 
-    Private Sub ApplyStatus(ByVal newState As Integer)
+    Private Sub PlayStateChanged(ByVal newState As Integer)
         If newState = 8 Then
             If _playback IsNot Nothing Then
                 _playback.nla = False
@@ -168,7 +168,7 @@ Partial Public Class FlashcardForm
         End If
     End Sub
 
-    Private Sub UpdateTrackInfo(ByVal isUserAction As Boolean, ByVal isQuestion As Boolean)
+    Private Sub PlayCardSound(ByVal isUserAction As Boolean, ByVal isQuestion As Boolean)
         Dim startTicks As Long
         Dim currentTime As DateTime
         Dim soundPath As String = ""
@@ -228,7 +228,7 @@ Partial Public Class FlashcardForm
                     SetMediaUrl(_mediaPlayer, soundPath)
                     PlayMedia(GetPlayerControls2(_mediaPlayer))
                     ' This flag marks playback as running. StopPlayback only stops the player
-                    ' while it is set, and ApplyStatus clears it when the state is 8.
+                    ' while it is set, and PlayStateChanged clears it when the state is 8.
                     _playback.nla = True
                     currentTime = GetCurrentTime()
                     startTicks = currentTime.Ticks
@@ -280,7 +280,7 @@ Partial Public Class FlashcardForm
         End Try
     End Sub
 
-    Private Sub StartLoad(ByVal isCorrect As Boolean)
+    Private Sub RecordAnswer(ByVal isCorrect As Boolean)
         Dim result As Status.StatusRecord
         If _card IsNot Nothing AndAlso Not IsCardDone(_cardDeck) Then
             ' The level goes up one step on a correct answer unless it was already changed, and

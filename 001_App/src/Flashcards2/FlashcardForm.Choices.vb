@@ -16,7 +16,7 @@ Partial Public Class FlashcardForm
     Private _choiceRow7Location As Point
     Private _choiceRow8Location As Point
 
-    Private Sub ParseCommand(ByVal T As Domain.Card)
+    Private Sub PrepareChoices(ByVal T As Domain.Card)
 
         Dim command As String
         Dim hasMarkers As Boolean, isSquare As Boolean
@@ -239,7 +239,7 @@ Partial Public Class FlashcardForm
     ''' A Y of -100 means the row positions have not been captured yet. They are captured once, from
     ''' the current row tops, and later calls leave them alone.
     ''' </summary>
-    Private Sub SyncPointCoordinates()
+    Private Sub SaveChoiceRowTops()
 
         If _choiceRow1Location.Y = -100 Then
             _choiceRow1Location.Y = GetControlTop2(GetTextAnswer1(Me))
@@ -254,11 +254,11 @@ Partial Public Class FlashcardForm
 
     End Sub
 
-    Private Sub ApplyPointOffsets()
+    Private Sub RestoreChoiceRowTops()
 
         Dim height As Integer
 
-        ' Nothing is restored until SyncPointCoordinates has captured the positions.
+        ' Nothing is restored until SaveChoiceRowTops has captured the positions.
         If _choiceRow1Location.Y = -100 Then
             Return
         End If

@@ -133,7 +133,7 @@ Partial Class FlashcardForm
     End Function
 
     Friend Shared Sub ApplyCavState(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, FlashcardForm).ApplyVisibility(value)
+        DirectCast(form, FlashcardForm).ShowWaitCursor(value)
     End Sub
 
     Friend Shared Sub SetSessionIndex(ByVal session As Object, ByVal index As Integer)
@@ -284,7 +284,7 @@ Partial Class FlashcardForm
     End Sub
 
     Friend Shared Function IsCcaReady(ByVal form As Object) As Boolean
-        Return DirectCast(form, FlashcardForm).ValidateParity()
+        Return DirectCast(form, FlashcardForm).MarkChoices()
     End Function
 
     Friend Shared Function GetPlaySoundButton22(ByVal form As Object) As Object
@@ -344,7 +344,7 @@ Partial Class FlashcardForm
     End Function
 
     Friend Shared Sub ApplyCamState(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, FlashcardForm).StartLoad(value)
+        DirectCast(form, FlashcardForm).RecordAnswer(value)
     End Sub
 
     Friend Shared Function IsSessionAnbReady(ByVal session As Object) As Boolean
@@ -372,7 +372,7 @@ Partial Class FlashcardForm
     End Sub
 
     Friend Shared Sub ApplyCakState(ByVal form As Object, ByVal first As Boolean, ByVal second As Boolean)
-        DirectCast(form, FlashcardForm).UpdateTrackInfo(first, second)
+        DirectCast(form, FlashcardForm).PlayCardSound(first, second)
     End Sub
 
     Friend Shared Function GetEditCardButton22(ByVal form As Object) As Object
@@ -404,7 +404,7 @@ Partial Class FlashcardForm
     End Function
 
     Friend Shared Sub ApplyCamState2(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, FlashcardForm).StartLoad(value)
+        DirectCast(form, FlashcardForm).RecordAnswer(value)
     End Sub
 
     Friend Shared Sub HandleBzx(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
@@ -424,7 +424,7 @@ Partial Class FlashcardForm
     End Function
 
     Friend Shared Sub ApplyCamState3(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, FlashcardForm).StartLoad(value)
+        DirectCast(form, FlashcardForm).RecordAnswer(value)
     End Sub
 
     Friend Shared Sub HandleBzx2(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
@@ -604,7 +604,7 @@ Partial Class FlashcardForm
     End Sub
 
     Friend Shared Sub ApplyCakState2(ByVal form As Object, ByVal first As Boolean, ByVal second As Boolean)
-        DirectCast(form, FlashcardForm).UpdateTrackInfo(first, second)
+        DirectCast(form, FlashcardForm).PlayCardSound(first, second)
     End Sub
 
     Friend Shared Function ConstantTrue12() As Boolean

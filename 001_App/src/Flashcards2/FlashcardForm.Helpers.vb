@@ -887,19 +887,19 @@ Partial Public Class FlashcardForm
     End Sub
 
     Friend Shared Sub ForwardCaaEvent(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
-        DirectCast(form, FlashcardForm).HandleLoad(sender, DirectCast(e, System.EventArgs))
+        DirectCast(form, FlashcardForm).AnsweredRight(sender, DirectCast(e, System.EventArgs))
     End Sub
 
     Friend Shared Sub HandleCaaEvent(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
-        DirectCast(form, FlashcardForm).HandleLoad(sender, DirectCast(e, System.EventArgs))
+        DirectCast(form, FlashcardForm).AnsweredRight(sender, DirectCast(e, System.EventArgs))
     End Sub
 
     Friend Shared Sub ForwardCabEvent(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
-        DirectCast(form, FlashcardForm).HandleStop(sender, DirectCast(e, System.EventArgs))
+        DirectCast(form, FlashcardForm).AnsweredWrong(sender, DirectCast(e, System.EventArgs))
     End Sub
 
     Friend Shared Sub HandleCabEvent(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
-        DirectCast(form, FlashcardForm).HandleStop(sender, DirectCast(e, System.EventArgs))
+        DirectCast(form, FlashcardForm).AnsweredWrong(sender, DirectCast(e, System.EventArgs))
     End Sub
 
     Friend Shared Sub ForwardCaeEvent(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
@@ -931,19 +931,19 @@ Partial Public Class FlashcardForm
     End Sub
 
     Friend Shared Sub SetCakFlags(ByVal form As Object, ByVal first As Boolean, ByVal second As Boolean)
-        DirectCast(form, FlashcardForm).UpdateTrackInfo(first, second)
+        DirectCast(form, FlashcardForm).PlayCardSound(first, second)
     End Sub
 
     Friend Shared Sub ApplyStateFlag(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, FlashcardForm).ApplyVisibility(value)
+        DirectCast(form, FlashcardForm).ShowWaitCursor(value)
     End Sub
 
     Friend Shared Sub EnableAnswerInput(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, FlashcardForm).ApplyVisibility(value)
+        DirectCast(form, FlashcardForm).ShowWaitCursor(value)
     End Sub
 
     Friend Shared Sub SetAnswerEnabled(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, FlashcardForm).ApplyVisibility(value)
+        DirectCast(form, FlashcardForm).ShowWaitCursor(value)
     End Sub
 
     Friend Shared Sub InvokeSetFlag(ByVal form As Object, ByVal value As Boolean)
@@ -963,7 +963,7 @@ Partial Public Class FlashcardForm
     End Sub
 
     Friend Shared Sub InvokeDkoHandler(ByVal form As Object)
-        DirectCast(form, FlashcardForm).ApplyPointOffsets()
+        DirectCast(form, FlashcardForm).RestoreChoiceRowTops()
     End Sub
 
     Friend Shared Sub InvokeResetState(ByVal form As Object)
@@ -999,7 +999,7 @@ Partial Public Class FlashcardForm
     End Sub
 
     Friend Shared Sub RefreshPanels(ByVal form As Object)
-        DirectCast(form, FlashcardForm).SyncPointCoordinates()
+        DirectCast(form, FlashcardForm).SaveChoiceRowTops()
     End Sub
 
     Friend Shared Sub ResetDisplay2(ByVal form As Object)
@@ -1027,11 +1027,11 @@ Partial Public Class FlashcardForm
     End Sub
 
     Friend Shared Sub SetCarValue(ByVal form As Object, ByVal value As Integer)
-        DirectCast(form, FlashcardForm).ApplyStatus2(value)
+        DirectCast(form, FlashcardForm).ShowCardsToDo(value)
     End Sub
 
     Friend Shared Sub SetStageIndex(ByVal form As Object, ByVal value As Integer)
-        DirectCast(form, FlashcardForm).ApplyStatus2(value)
+        DirectCast(form, FlashcardForm).ShowCardsToDo(value)
     End Sub
 
     Friend Shared Sub SetCasValue(ByVal form As Object, ByVal value As Integer)
@@ -1039,7 +1039,7 @@ Partial Public Class FlashcardForm
     End Sub
 
     Friend Shared Sub SetCurrentCard(ByVal form As Object, ByVal card As Object)
-        DirectCast(form, FlashcardForm).ParseCommand(DirectCast(card, Domain.Card))
+        DirectCast(form, FlashcardForm).PrepareChoices(DirectCast(card, Domain.Card))
     End Sub
 
     Friend Shared Function CanAdvanceCard(ByVal session As Object) As Boolean

@@ -25,7 +25,7 @@ Partial Public Class FlashcardForm
         _playback = New bi.PlaybackSession()
         Try
             _mediaPlayer = New WindowsMediaPlayer()
-            SubscribePlayStateChange(_mediaPlayer, New _WMPOCXEvents_PlayStateChangeEventHandler(AddressOf ApplyStatus))
+            SubscribePlayStateChange(_mediaPlayer, New _WMPOCXEvents_PlayStateChangeEventHandler(AddressOf PlayStateChanged))
         Catch ex As Exception
             _mediaPlayer = Nothing
         End Try
@@ -42,16 +42,16 @@ Partial Public Class FlashcardForm
         AddHandler miLeft.Click, AddressOf HandleModeChange
         AddHandler miRight.Click, AddressOf HandleNavigation
         AddHandler txtAnswer.Click, AddressOf OnResized
-        AddHandler cmdShowPicture.Click, AddressOf HandleTimerTick
-        AddHandler picInput.Click, AddressOf HandleVolumeChanged
-        AddHandler cmdPlaySound.Click, AddressOf HandleShuffle
+        AddHandler cmdShowPicture.Click, AddressOf TogglePicture
+        AddHandler picInput.Click, AddressOf DismissPicture
+        AddHandler cmdPlaySound.Click, AddressOf ToggleSound
         AddHandler cmdEditCard.Click, AddressOf EditCard
-        AddHandler panFinish.Click, AddressOf HandleOpenFile
-        AddHandler lblFinish.Click, AddressOf HandleOpenFile
+        AddHandler panFinish.Click, AddressOf FinishPanelClicked
+        AddHandler lblFinish.Click, AddressOf FinishPanelClicked
         AddHandler timSlideShow.Tick, AddressOf HandleTimerTick2
         AddHandler timPicDelay.Tick, AddressOf ResetOptions
         AddHandler timExplodePicture.Tick, AddressOf ArrangeWindow
-        AddHandler timImplodePicture.Tick, AddressOf HandleResize
+        AddHandler timImplodePicture.Tick, AddressOf ImplodePicture
         AddHandler timButtonDelay.Tick, AddressOf EndButtonDelay
         AddHandler timLevel.Tick, AddressOf FlashLevel
         AddHandler timFinish.Tick, AddressOf FlashCardsToDo

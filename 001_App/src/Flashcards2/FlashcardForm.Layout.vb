@@ -58,7 +58,7 @@ Namespace Flashcards2
 			SetTimerEnabled9(GetTimLevel(Me), level = 6)
 		End Sub
 
-		Private Sub ApplyStatus2(ByVal cardsToDo As Integer)
+		Private Sub ShowCardsToDo(ByVal cardsToDo As Integer)
 			_retryCount = cardsToDo
 			_cardsToDoText = CStr(FormatMessage(GetPgxValue(), cardsToDo))
 			SetControlCaption(GetLblNumOfCardsToDo(Me), _cardsToDoText)
@@ -105,7 +105,7 @@ Namespace Flashcards2
 			BringControlToFront2(GetPanFinish(Me))
 		End Sub
 
-		Private Function CreateReport() As Logging.LogLevel
+		Private Function OpenCardEditor() As Logging.LogLevel
 			Dim reportForm As Quiz.MainForm
 			' The deck is given the config's Position value before the report window opens.
 			SetCnAmi(_cardDeck, CInt(_card.Position))
@@ -273,7 +273,7 @@ Namespace Flashcards2
 			End Try
 		End Sub
 
-		Private Sub ApplyVisibility(ByVal showWait As Boolean)
+		Private Sub ShowWaitCursor(ByVal showWait As Boolean)
 			If showWait Then
 				SetCurrentCursor(GetWaitCursor())
 				ShowCursor()
@@ -325,7 +325,7 @@ Namespace Flashcards2
 		Private Sub HandleKeyDown2(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 		End Sub
 
-		Private Sub HandleResize(ByVal sender As Object, ByVal e As EventArgs)
+		Private Sub ImplodePicture(ByVal sender As Object, ByVal e As EventArgs)
 			Try
 				If IsControlVisible2(GetInputPicture2(Me)) AndAlso GetControlWidth22(GetInputPicture2(Me)) > 20 Then
 					SetControlSize4(GetInputPicture2(Me), New Size(CInt(RoundValue22(GetControlWidth22(GetInputPicture2(Me)) - GetControlWidth22(GetInputPicture2(Me)) * 0.2)), _

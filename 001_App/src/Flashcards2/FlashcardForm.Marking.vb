@@ -14,7 +14,7 @@ Partial Public Class FlashcardForm
     ''' Marks the card and locks all eight choices. Returns True only when every check box's ticked
     ''' state matches the correctness flag in its tag, so a right choice left unticked also fails.
     ''' </summary>
-    Private Function ValidateParity() As Boolean
+    Private Function MarkChoices() As Boolean
         ' Slot i belongs to check box i+1. Every slot is overwritten below, so the False start
         ' values never reach the result.
         Dim results As Boolean() = New Boolean() {False, False, False, False, False, False, False, False}

@@ -298,8 +298,8 @@ Partial Public Class FlashcardForm
         Dim rows As TextBox() = {txtAnswer1, txtAnswer2, txtAnswer3, txtAnswer4, txtAnswer5, txtAnswer6, txtAnswer7, txtAnswer8}
         Dim checks As CheckBox() = {chkAnswer1, chkAnswer2, chkAnswer3, chkAnswer4, chkAnswer5, chkAnswer6, chkAnswer7, chkAnswer8}
         Dim nextTop As Integer
-        SyncPointCoordinates()
-        ApplyPointOffsets()
+        SaveChoiceRowTops()
+        RestoreChoiceRowTops()
         nextTop = GetControlTop2(GetTextAnswer1(Me))
         For i As Integer = 0 To rows.Length - 1
             If IsControlVisible3(rows(i)) Then
@@ -331,7 +331,7 @@ Partial Public Class FlashcardForm
             Return
         End If
         StopPlayback()
-        CreateReport()
+        OpenCardEditor()
     End Sub
 
     Private Sub EndButtonDelay(ByVal sender As Object, ByVal e As EventArgs)
