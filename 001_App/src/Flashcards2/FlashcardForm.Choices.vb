@@ -16,9 +16,9 @@ Partial Public Class FlashcardForm
     Private _choiceRow7Location As Point
     Private _choiceRow8Location As Point
 
-    Private Sub PrepareChoices(ByVal T As Domain.Card)
+    Private Sub PrepareChoices(ByVal card As Domain.Card)
 
-        Dim command As String
+        Dim cardLabel As String
         Dim hasMarkers As Boolean, isSquare As Boolean
         Dim parts As String()
         Dim separators As Char()
@@ -31,32 +31,32 @@ Partial Public Class FlashcardForm
         Dim isChecked As Boolean
         Dim screenBounds As Rectangle
 
-        command = DirectCast(TrimString(T.Label), String)
+        cardLabel = DirectCast(TrimString(card.Label), String)
         hasMarkers = False
         _isMultipleChoice = False
         InvokeSetFlag(Me, False)
         InvokeResetState(Me)
-        If StringLength(command) > 0 Then
+        If StringLength(cardLabel) > 0 Then
             ' Two marker forms, each with its matching closing marker. The closing marker must sit
             ' at least 3 characters in, after the opening one. These set only _isMultipleChoice.
-            If StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAqACMA")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("IwAqAH0A")) >= 3 Then
+            If StringStartsWith(cardLabel, TextHelpers.DecodeBase64Unicode("ewAqACMA")) AndAlso StringIndexOf(cardLabel, TextHelpers.DecodeBase64Unicode("IwAqAH0A")) >= 3 Then
                 _isMultipleChoice = True
-            ElseIf StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAqAD4A")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("PAAqAH0A")) >= 3 Then
+            ElseIf StringStartsWith(cardLabel, TextHelpers.DecodeBase64Unicode("ewAqAD4A")) AndAlso StringIndexOf(cardLabel, TextHelpers.DecodeBase64Unicode("PAAqAH0A")) >= 3 Then
                 _isMultipleChoice = True
             End If
             ' These shorter marker forms also set hasMarkers, which picks the single-character
             ' split below and skips the rewrite at 63.
-            If Not _isMultipleChoice AndAlso StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAjAA==")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("IwB9AA==")) >= 2 Then
+            If Not _isMultipleChoice AndAlso StringStartsWith(cardLabel, TextHelpers.DecodeBase64Unicode("ewAjAA==")) AndAlso StringIndexOf(cardLabel, TextHelpers.DecodeBase64Unicode("IwB9AA==")) >= 2 Then
                 _isMultipleChoice = True
                 hasMarkers = True
-            ElseIf StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewA+AA==")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("PAB9AA==")) >= 2 Then
+            ElseIf StringStartsWith(cardLabel, TextHelpers.DecodeBase64Unicode("ewA+AA==")) AndAlso StringIndexOf(cardLabel, TextHelpers.DecodeBase64Unicode("PAB9AA==")) >= 2 Then
                 _isMultipleChoice = True
                 hasMarkers = True
             End If
         End If
 
         If Not hasMarkers Then
-            command = DirectCast(StringReplace(StringReplace(command, TextHelpers.DecodeBase64Unicode("ewAqAA=="), TextHelpers.DecodeBase64Unicode("ewA=")), TextHelpers.DecodeBase64Unicode("KgB9AA=="), TextHelpers.DecodeBase64Unicode("fQA=")), String)
+            cardLabel = DirectCast(StringReplace(StringReplace(cardLabel, TextHelpers.DecodeBase64Unicode("ewAqAA=="), TextHelpers.DecodeBase64Unicode("ewA=")), TextHelpers.DecodeBase64Unicode("KgB9AA=="), TextHelpers.DecodeBase64Unicode("fQA=")), String)
         End If
 
         screenBounds = GetScreenBounds4(GetPrimaryScreen5())
@@ -70,7 +70,7 @@ Partial Public Class FlashcardForm
             End If
 
             separators = New Char() {ConvertToChar(TextHelpers.DecodeBase64Unicode("fQA="))}
-            answerText = DirectCast(InvokeAnswerLookup(_cardDeck, TrimString(command)), String)
+            answerText = DirectCast(InvokeAnswerLookup(_cardDeck, TrimString(cardLabel)), String)
             ' Trims the lookup result to the span from the first opening character through the
             ' last closing character, inclusive.
             answerText = DirectCast(SubstringFrom(answerText, StringIndexOf(answerText, TextHelpers.DecodeBase64Unicode("ewA="))), String)

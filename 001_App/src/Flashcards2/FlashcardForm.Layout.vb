@@ -106,20 +106,20 @@ Namespace Flashcards2
 		End Sub
 
 		Private Function OpenCardEditor() As Logging.LogLevel
-			Dim reportForm As Quiz.MainForm
-			' The deck is given the config's Position value before the report window opens.
+			Dim editorForm As Quiz.MainForm
+			' The deck is given the card's Position value before the card editor opens.
 			SetCnAmi(_cardDeck, CInt(_card.Position))
-			reportForm = New Quiz.MainForm()
-			SetAutoScroll2(reportForm, False)
-			SetHostForm(reportForm, Me)
-			SetHostCn(reportForm, _cardDeck)
-			' The report window is modal. Its screen value is read only after it closes.
+			editorForm = New Quiz.MainForm()
+			SetAutoScroll2(editorForm, False)
+			SetHostForm(editorForm, Me)
+			SetHostCn(editorForm, _cardDeck)
+			' The card editor is modal. Its screen value is read only after it closes.
 			Try
-				ShowFormDialog(reportForm)
+				ShowFormDialog(editorForm)
 				SetControlShown(Me, True)
-				Return GetHostScreen(reportForm)
+				Return GetHostScreen(editorForm)
 			Finally
-				reportForm.Dispose()
+				editorForm.Dispose()
 			End Try
 		End Function
 

@@ -19,10 +19,10 @@ Partial Public Class FlashcardForm
         ' values never reach the result.
         Dim results As Boolean() = New Boolean() {False, False, False, False, False, False, False, False}
 
-        Dim b As Boolean
-        Dim yes As System.Drawing.Color
+        Dim allRight As Boolean
+        Dim rightColor As System.Drawing.Color
         Dim normal As System.Drawing.Color
-        yes = MakeColorFromArgb(128, 255, 128)
+        rightColor = MakeColorFromArgb(128, 255, 128)
         ' Wrongly ticked answers are reset to the panel's back colour so they blend back into the
         ' card.
         normal = ReadBackColor(LookupPanel(Me))
@@ -30,11 +30,11 @@ Partial Public Class FlashcardForm
         ' Right choices are highlighted whether or not they were ticked. Wrong choices that were
         ' not ticked are left unchanged.
         If ToBooleanValue(GetControlTag3(LookupCheckBox1(Me))) Then
-            SetBackColorValue(LookupTextBox1(Me), yes)
+            SetBackColorValue(LookupTextBox1(Me), rightColor)
             ' The font keeps its name and size, but the style becomes Bold alone, which drops any
             ' other style it had.
             SetFontValue(LookupTextBox1(Me), New System.Drawing.Font(CStr(GetFontName(ReadFont(LookupTextBox1(Me)))), GetFontSize(ReadFont(LookupTextBox1(Me))), System.Drawing.FontStyle.Bold))
-            SetBackColorValue(LookupCheckBox1(Me), yes)
+            SetBackColorValue(LookupCheckBox1(Me), rightColor)
         ElseIf ReadCheckBoxChecked(LookupCheckBox1(Me)) Then
             ' Only the text box is reset. The check box keeps its current back colour.
             SetBackColorValue(LookupTextBox1(Me), normal)
@@ -48,8 +48,8 @@ Partial Public Class FlashcardForm
         SetEnabledValue(LookupCheckBox1(Me), False)
 
         If ToBooleanValue(GetControlTag3(LookupCheckBox2(Me))) Then
-            SetBackColorValue(LookupTextBox2(Me), yes)
-            SetBackColorValue(LookupCheckBox2(Me), yes)
+            SetBackColorValue(LookupTextBox2(Me), rightColor)
+            SetBackColorValue(LookupCheckBox2(Me), rightColor)
             SetFontValue(LookupTextBox2(Me), New System.Drawing.Font(CStr(GetFontName(ReadFont(LookupTextBox2(Me)))), GetFontSize(ReadFont(LookupTextBox2(Me))), System.Drawing.FontStyle.Bold))
         ElseIf ReadCheckBoxChecked(LookupCheckBox2(Me)) Then
             SetBackColorValue(LookupTextBox2(Me), normal)
@@ -58,8 +58,8 @@ Partial Public Class FlashcardForm
         SetEnabledValue(LookupCheckBox2(Me), False)
 
         If ToBooleanValue(GetControlTag3(LookupCheckBox3(Me))) Then
-            SetBackColorValue(LookupTextBox3(Me), yes)
-            SetBackColorValue(LookupCheckBox3(Me), yes)
+            SetBackColorValue(LookupTextBox3(Me), rightColor)
+            SetBackColorValue(LookupCheckBox3(Me), rightColor)
             SetFontValue(LookupTextBox3(Me), New System.Drawing.Font(CStr(GetFontName(ReadFont(LookupTextBox3(Me)))), GetFontSize(ReadFont(LookupTextBox3(Me))), System.Drawing.FontStyle.Bold))
         ElseIf ReadCheckBoxChecked(LookupCheckBox3(Me)) Then
             SetBackColorValue(LookupTextBox3(Me), normal)
@@ -68,8 +68,8 @@ Partial Public Class FlashcardForm
         SetEnabledValue(LookupCheckBox3(Me), False)
 
         If ToBooleanValue(GetControlTag3(LookupCheckBox4(Me))) Then
-            SetBackColorValue(LookupTextBox4(Me), yes)
-            SetBackColorValue(LookupCheckBox4(Me), yes)
+            SetBackColorValue(LookupTextBox4(Me), rightColor)
+            SetBackColorValue(LookupCheckBox4(Me), rightColor)
             SetFontValue(LookupTextBox4(Me), New System.Drawing.Font(CStr(GetFontName(ReadFont(LookupTextBox4(Me)))), GetFontSize(ReadFont(LookupTextBox4(Me))), System.Drawing.FontStyle.Bold))
         ElseIf ReadCheckBoxChecked(LookupCheckBox4(Me)) Then
             SetBackColorValue(LookupTextBox4(Me), normal)
@@ -78,8 +78,8 @@ Partial Public Class FlashcardForm
         SetEnabledValue(LookupCheckBox4(Me), False)
 
         If ToBooleanValue(GetControlTag3(LookupCheckBox5(Me))) Then
-            SetBackColorValue(LookupTextBox5(Me), yes)
-            SetBackColorValue(LookupCheckBox5(Me), yes)
+            SetBackColorValue(LookupTextBox5(Me), rightColor)
+            SetBackColorValue(LookupCheckBox5(Me), rightColor)
             SetFontValue(LookupTextBox5(Me), New System.Drawing.Font(CStr(GetFontName(ReadFont(LookupTextBox5(Me)))), GetFontSize(ReadFont(LookupTextBox5(Me))), System.Drawing.FontStyle.Bold))
         ElseIf ReadCheckBoxChecked(LookupCheckBox5(Me)) Then
             SetBackColorValue(LookupTextBox5(Me), normal)
@@ -88,8 +88,8 @@ Partial Public Class FlashcardForm
         SetEnabledValue(LookupCheckBox5(Me), False)
 
         If ToBooleanValue(GetControlTag3(LookupCheckBox6(Me))) Then
-            SetBackColorValue(LookupTextBox6(Me), yes)
-            SetBackColorValue(LookupCheckBox6(Me), yes)
+            SetBackColorValue(LookupTextBox6(Me), rightColor)
+            SetBackColorValue(LookupCheckBox6(Me), rightColor)
             SetFontValue(LookupTextBox6(Me), New System.Drawing.Font(CStr(GetFontName(ReadFont(LookupTextBox6(Me)))), GetFontSize(ReadFont(LookupTextBox6(Me))), System.Drawing.FontStyle.Bold))
         ElseIf ReadCheckBoxChecked(LookupCheckBox6(Me)) Then
             SetBackColorValue(LookupTextBox6(Me), normal)
@@ -98,8 +98,8 @@ Partial Public Class FlashcardForm
         SetEnabledValue(LookupCheckBox6(Me), False)
 
         If ToBooleanValue(GetControlTag3(LookupCheckBox7(Me))) Then
-            SetBackColorValue(LookupTextBox7(Me), yes)
-            SetBackColorValue(LookupCheckBox7(Me), yes)
+            SetBackColorValue(LookupTextBox7(Me), rightColor)
+            SetBackColorValue(LookupCheckBox7(Me), rightColor)
             SetFontValue(LookupTextBox7(Me), New System.Drawing.Font(CStr(GetFontName(ReadFont(LookupTextBox7(Me)))), GetFontSize(ReadFont(LookupTextBox7(Me))), System.Drawing.FontStyle.Bold))
         ElseIf ReadCheckBoxChecked(LookupCheckBox7(Me)) Then
             SetBackColorValue(LookupTextBox7(Me), normal)
@@ -108,8 +108,8 @@ Partial Public Class FlashcardForm
         SetEnabledValue(LookupCheckBox7(Me), False)
 
         If ToBooleanValue(GetControlTag3(LookupCheckBox8(Me))) Then
-            SetBackColorValue(LookupTextBox8(Me), yes)
-            SetBackColorValue(LookupCheckBox8(Me), yes)
+            SetBackColorValue(LookupTextBox8(Me), rightColor)
+            SetBackColorValue(LookupCheckBox8(Me), rightColor)
             SetFontValue(LookupTextBox8(Me), New System.Drawing.Font(CStr(GetFontName(ReadFont(LookupTextBox8(Me)))), GetFontSize(ReadFont(LookupTextBox8(Me))), System.Drawing.FontStyle.Bold))
         ElseIf ReadCheckBoxChecked(LookupCheckBox8(Me)) Then
             SetBackColorValue(LookupTextBox8(Me), normal)
@@ -119,13 +119,13 @@ Partial Public Class FlashcardForm
 
         ' A single False slot makes the card wrong. The loop does not stop early, but the result
         ' is the same as stopping at the first False.
-        b = True
+        allRight = True
         For Each answer As Boolean In results
             If Not answer Then
-                b = False
+                allRight = False
             End If
         Next
-        Return b
+        Return allRight
     End Function
 
 
