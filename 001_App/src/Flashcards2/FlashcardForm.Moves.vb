@@ -48,7 +48,7 @@ Partial Public Class FlashcardForm
 
     Private Sub ResetOptions(ByVal sender As Object, ByVal e As EventArgs)
         SetTimerEnabled62(GetPicDelayTimer32(Me), False)
-        ApplyDjeStep(Me, False, _isDirty)
+        ApplyDjeStep(Me, False, _isQuestionPicture)
     End Sub
 
     Private Function CanContinue() As Boolean
@@ -252,17 +252,17 @@ Partial Public Class FlashcardForm
     ''' </summary>
     Private Sub UpdatePictureInfo(ByVal isUserAction As Boolean, ByVal isQuestion As Boolean)
         Dim pictureName As String
-        If _config Is Nothing Then
+        If _card Is Nothing Then
             Return
         End If
         Try
             If isUserAction Then
-                isQuestion = GetStringLength(_config.Address) < 32 OrElse GetStringLength(GetControlText(GetAnswerTextBox22(Me))) = 0
+                isQuestion = GetStringLength(_card.Address) < 32 OrElse GetStringLength(GetControlText(GetAnswerTextBox22(Me))) = 0
             End If
             If isQuestion Then
-                pictureName = _config.Server
+                pictureName = _card.Server
             Else
-                pictureName = _config.Address
+                pictureName = _card.Address
             End If
             If GetStringLength(pictureName) < 32 Then
                 Return
@@ -298,8 +298,8 @@ Partial Public Class FlashcardForm
         Dim rows As TextBox() = {txtAnswer1, txtAnswer2, txtAnswer3, txtAnswer4, txtAnswer5, txtAnswer6, txtAnswer7, txtAnswer8}
         Dim checks As CheckBox() = {chkAnswer1, chkAnswer2, chkAnswer3, chkAnswer4, chkAnswer5, chkAnswer6, chkAnswer7, chkAnswer8}
         Dim nextTop As Integer
-        SyncPointCoordinates()
-        ApplyPointOffsets()
+        SaveChoiceRowTops()
+        RestoreChoiceRowTops()
         nextTop = GetControlTop2(GetTextAnswer1(Me))
         For i As Integer = 0 To rows.Length - 1
             If IsControlVisible3(rows(i)) Then
@@ -327,11 +327,11 @@ Partial Public Class FlashcardForm
     End Function
 
     Private Sub EditCard(ByVal sender As Object, ByVal e As EventArgs)
-        If _config Is Nothing Then
+        If _card Is Nothing Then
             Return
         End If
         StopPlayback()
-        CreateReport()
+        OpenCardEditor()
     End Sub
 
     Private Sub EndButtonDelay(ByVal sender As Object, ByVal e As EventArgs)

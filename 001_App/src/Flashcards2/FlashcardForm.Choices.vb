@@ -7,18 +7,18 @@ Namespace Flashcards2
 Partial Public Class FlashcardForm
     Inherits System.Windows.Forms.Form
 
-    Private _questionLocation As Point
-    Private _answerLocation As Point
-    Private _inputLocation As Point
-    Private _pictureLocation As Point
-    Private _columnAnchor As Point
-    Private _explodeEndLocation As Point
-    Private _implodeStartLocation As Point
-    Private _currentPosition As Point
+    Private _choiceRow1Location As Point
+    Private _choiceRow2Location As Point
+    Private _choiceRow3Location As Point
+    Private _choiceRow4Location As Point
+    Private _choiceRow5Location As Point
+    Private _choiceRow6Location As Point
+    Private _choiceRow7Location As Point
+    Private _choiceRow8Location As Point
 
-    Private Sub ParseCommand(ByVal T As Domain.Card)
+    Private Sub PrepareChoices(ByVal card As Domain.Card)
 
-        Dim command As String
+        Dim cardLabel As String
         Dim hasMarkers As Boolean, isSquare As Boolean
         Dim parts As String()
         Dim separators As Char()
@@ -31,38 +31,38 @@ Partial Public Class FlashcardForm
         Dim isChecked As Boolean
         Dim screenBounds As Rectangle
 
-        command = DirectCast(TrimString(T.Label), String)
+        cardLabel = DirectCast(TrimString(card.Label), String)
         hasMarkers = False
-        _isActive2 = False
+        _isMultipleChoice = False
         InvokeSetFlag(Me, False)
         InvokeResetState(Me)
-        If StringLength(command) > 0 Then
+        If StringLength(cardLabel) > 0 Then
             ' Two marker forms, each with its matching closing marker. The closing marker must sit
-            ' at least 3 characters in, after the opening one. These set only _isActive2.
-            If StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAqACMA")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("IwAqAH0A")) >= 3 Then
-                _isActive2 = True
-            ElseIf StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAqAD4A")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("PAAqAH0A")) >= 3 Then
-                _isActive2 = True
+            ' at least 3 characters in, after the opening one. These set only _isMultipleChoice.
+            If StringStartsWith(cardLabel, TextHelpers.DecodeBase64Unicode("ewAqACMA")) AndAlso StringIndexOf(cardLabel, TextHelpers.DecodeBase64Unicode("IwAqAH0A")) >= 3 Then
+                _isMultipleChoice = True
+            ElseIf StringStartsWith(cardLabel, TextHelpers.DecodeBase64Unicode("ewAqAD4A")) AndAlso StringIndexOf(cardLabel, TextHelpers.DecodeBase64Unicode("PAAqAH0A")) >= 3 Then
+                _isMultipleChoice = True
             End If
             ' These shorter marker forms also set hasMarkers, which picks the single-character
             ' split below and skips the rewrite at 63.
-            If Not _isActive2 AndAlso StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewAjAA==")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("IwB9AA==")) >= 2 Then
-                _isActive2 = True
+            If Not _isMultipleChoice AndAlso StringStartsWith(cardLabel, TextHelpers.DecodeBase64Unicode("ewAjAA==")) AndAlso StringIndexOf(cardLabel, TextHelpers.DecodeBase64Unicode("IwB9AA==")) >= 2 Then
+                _isMultipleChoice = True
                 hasMarkers = True
-            ElseIf StringStartsWith(command, TextHelpers.DecodeBase64Unicode("ewA+AA==")) AndAlso StringIndexOf(command, TextHelpers.DecodeBase64Unicode("PAB9AA==")) >= 2 Then
-                _isActive2 = True
+            ElseIf StringStartsWith(cardLabel, TextHelpers.DecodeBase64Unicode("ewA+AA==")) AndAlso StringIndexOf(cardLabel, TextHelpers.DecodeBase64Unicode("PAB9AA==")) >= 2 Then
+                _isMultipleChoice = True
                 hasMarkers = True
             End If
         End If
 
         If Not hasMarkers Then
-            command = DirectCast(StringReplace(StringReplace(command, TextHelpers.DecodeBase64Unicode("ewAqAA=="), TextHelpers.DecodeBase64Unicode("ewA=")), TextHelpers.DecodeBase64Unicode("KgB9AA=="), TextHelpers.DecodeBase64Unicode("fQA=")), String)
+            cardLabel = DirectCast(StringReplace(StringReplace(cardLabel, TextHelpers.DecodeBase64Unicode("ewAqAA=="), TextHelpers.DecodeBase64Unicode("ewA=")), TextHelpers.DecodeBase64Unicode("KgB9AA=="), TextHelpers.DecodeBase64Unicode("fQA=")), String)
         End If
 
         screenBounds = GetScreenBounds4(GetPrimaryScreen5())
         isSquare = screenBounds.Width = GetScreenBounds4(GetPrimaryScreen5()).Height
 
-        If _isActive2 Then
+        If _isMultipleChoice Then
             ' Screens rotated 90 or 270 degrees, and square screens, share one layout. The
             ' question box is sized to the answer panel height plus 2.
             If (GetScreenOrientation4() = ScreenOrientation.Angle90 Or GetScreenOrientation4() = ScreenOrientation.Angle270) OrElse isSquare Then
@@ -70,7 +70,7 @@ Partial Public Class FlashcardForm
             End If
 
             separators = New Char() {ConvertToChar(TextHelpers.DecodeBase64Unicode("fQA="))}
-            answerText = DirectCast(InvokeAnswerLookup(_cardDeck, TrimString(command)), String)
+            answerText = DirectCast(InvokeAnswerLookup(_cardDeck, TrimString(cardLabel)), String)
             ' Trims the lookup result to the span from the first opening character through the
             ' last closing character, inclusive.
             answerText = DirectCast(SubstringFrom(answerText, StringIndexOf(answerText, TextHelpers.DecodeBase64Unicode("ewA="))), String)
@@ -228,7 +228,7 @@ Partial Public Class FlashcardForm
         ' In the rotated or square layout the input box is hidden while the answer panel is
         ' active. Otherwise it follows _isExpanded alone.
         If (GetScreenOrientation4() = ScreenOrientation.Angle90 Or GetScreenOrientation4() = ScreenOrientation.Angle270) OrElse isSquare Then
-            SetVisibleValue(GetInputBox2(Me), _isExpanded And Not _isActive2)
+            SetVisibleValue(GetInputBox2(Me), _isExpanded And Not _isMultipleChoice)
         Else
             SetVisibleValue(GetInputBox2(Me), _isExpanded)
         End If
@@ -239,27 +239,27 @@ Partial Public Class FlashcardForm
     ''' A Y of -100 means the row positions have not been captured yet. They are captured once, from
     ''' the current row tops, and later calls leave them alone.
     ''' </summary>
-    Private Sub SyncPointCoordinates()
+    Private Sub SaveChoiceRowTops()
 
-        If _questionLocation.Y = -100 Then
-            _questionLocation.Y = GetControlTop2(GetTextAnswer1(Me))
-            _answerLocation.Y = GetControlTop2(GetTextAnswer2(Me))
-            _inputLocation.Y = GetControlTop2(GetTextAnswer3Again(Me))
-            _pictureLocation.Y = GetControlTop2(GetTextAnswer4Again(Me))
-            _columnAnchor.Y = GetControlTop2(GetTextAnswer5Again(Me))
-            _explodeEndLocation.Y = GetControlTop2(GetTextAnswer6Again(Me))
-            _implodeStartLocation.Y = GetControlTop2(GetTextAnswer7Again(Me))
-            _currentPosition.Y = GetControlTop2(GetTextAnswer8Again(Me))
+        If _choiceRow1Location.Y = -100 Then
+            _choiceRow1Location.Y = GetControlTop2(GetTextAnswer1(Me))
+            _choiceRow2Location.Y = GetControlTop2(GetTextAnswer2(Me))
+            _choiceRow3Location.Y = GetControlTop2(GetTextAnswer3Again(Me))
+            _choiceRow4Location.Y = GetControlTop2(GetTextAnswer4Again(Me))
+            _choiceRow5Location.Y = GetControlTop2(GetTextAnswer5Again(Me))
+            _choiceRow6Location.Y = GetControlTop2(GetTextAnswer6Again(Me))
+            _choiceRow7Location.Y = GetControlTop2(GetTextAnswer7Again(Me))
+            _choiceRow8Location.Y = GetControlTop2(GetTextAnswer8Again(Me))
         End If
 
     End Sub
 
-    Private Sub ApplyPointOffsets()
+    Private Sub RestoreChoiceRowTops()
 
         Dim height As Integer
 
-        ' Nothing is restored until SyncPointCoordinates has captured the positions.
-        If _questionLocation.Y = -100 Then
+        ' Nothing is restored until SaveChoiceRowTops has captured the positions.
+        If _choiceRow1Location.Y = -100 Then
             Return
         End If
 
@@ -279,14 +279,14 @@ Partial Public Class FlashcardForm
         SetScrollPosition(GetAnswerPanel(Me), New Point(0, 0))
         RefreshControlAgain(GetAnswerPanel(Me))
 
-        SetControlTop4(GetTextAnswer1Again(Me), _questionLocation.Y)
-        SetControlTop4(GetTextAnswer2Again(Me), _answerLocation.Y)
-        SetControlTop4(GetTextAnswer3Third(Me), _inputLocation.Y)
-        SetControlTop4(GetTextAnswer4Third(Me), _pictureLocation.Y)
-        SetControlTop4(GetTextAnswer5Third(Me), _columnAnchor.Y)
-        SetControlTop4(GetTextAnswer6Third(Me), _explodeEndLocation.Y)
-        SetControlTop4(GetTextAnswer7Third(Me), _implodeStartLocation.Y)
-        SetControlTop4(GetTextAnswer8Third(Me), _currentPosition.Y)
+        SetControlTop4(GetTextAnswer1Again(Me), _choiceRow1Location.Y)
+        SetControlTop4(GetTextAnswer2Again(Me), _choiceRow2Location.Y)
+        SetControlTop4(GetTextAnswer3Third(Me), _choiceRow3Location.Y)
+        SetControlTop4(GetTextAnswer4Third(Me), _choiceRow4Location.Y)
+        SetControlTop4(GetTextAnswer5Third(Me), _choiceRow5Location.Y)
+        SetControlTop4(GetTextAnswer6Third(Me), _choiceRow6Location.Y)
+        SetControlTop4(GetTextAnswer7Third(Me), _choiceRow7Location.Y)
+        SetControlTop4(GetTextAnswer8Third(Me), _choiceRow8Location.Y)
 
         ' Each check box sits 1 pixel below the top of its text box.
         SetControlTop4(GetCheckAnswer1(Me), GetControlTopAgain(GetTextAnswer1Again(Me)) + 1)
