@@ -9,7 +9,7 @@ Partial Public Class SubjectForm
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub OnSelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnShowRenameSubjectClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
         UpdateRenameSubjectView(Me)
         SetRenameSubjectPanelVisible(GetRenameSubjectPanel(Me), True)
         ' The first subject is chosen only when nothing is shown and the list has items.
@@ -25,12 +25,12 @@ Partial Public Class SubjectForm
         SetTabIndexAgain2(GetRenameSubjectButtonAgain(Me), 3)
     End Sub
 
-    Private Sub OnCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnNewSubjectTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Text made only of spaces leaves the button disabled.
         SetControlEnabled(GetNewSubjectButtonAgain2(Me), (GetStringLengthAgain3(TrimText(GetControlTextAgain(GetNewSubjectTextBoxAgain3(Me)))) > 0))
     End Sub
 
-    Private Sub OnSaveClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnNewSubjectClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim ret As Integer
         Dim item As Subject = Nothing
         If GetTextLength(TrimText2(GetControlText2(GetNewSubjectTextBoxAgain4(Me)))) = 0 Then
@@ -90,7 +90,7 @@ Partial Public Class SubjectForm
         SetControlEnabled2(GetDeleteSubjectButton2(Me), (GetDeleteTextLength(TrimDeleteText(GetDeleteComboText(GetDeleteComboBox(Me)))) > 0))
     End Sub
 
-    Private Sub OnOpenClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnDeleteSubjectClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim name As String = Nothing
         Dim deleted As Boolean
         If GetDeleteComboLength(TrimDeleteComboText(GetDeleteComboSourceText(GetDeleteComboSourceBox(Me)))) = 0 Then
@@ -140,19 +140,19 @@ Partial Public Class SubjectForm
         RefreshDeleteComboBox(GetDeleteComboSourceBox(Me))
     End Sub
 
-    Private Sub OnPageNavigate(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRenameSubjectSelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         SetRenameText(GetRenameTextBox(Me), GetRenameComboText(GetRenameComboBox(Me)))
         FocusRenameControl(GetRenameTextBox(Me))
         SelectAllRenameText(GetRenameTextBox(Me))
     End Sub
 
-    Private Sub OnResize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRenameSubjectTextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Rename is enabled only when both the source and the new name are non-blank after
         ' trimming.
         SetRenameEnabled(GetRenameButton(Me), GetRenameTextLength(TrimRenameText(GetRenameControlText(GetRenameInput(Me)))) > 0 And GetRenameTextLength(TrimRenameText(GetRenameSourceText(GetRenameSourceBox(Me)))) > 0)
     End Sub
 
-    Private Sub OnDeleteClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRenameSubjectClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim renamed As Boolean = False
         Dim newName As String = Nothing
         Dim oldName As String = Nothing

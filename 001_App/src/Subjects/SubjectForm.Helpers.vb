@@ -40,23 +40,23 @@ Partial Public Class SubjectForm
     ''' Attaches the handlers to the controls InitializeComponent made; the constructor calls it.
     ''' </summary>
     Private Sub WireEvents()
-        AddHandler Me.Load, AddressOf HandleSessionChanged
-        AddHandler Me.Resize, AddressOf HandleRefreshClick
+        AddHandler Me.Load, AddressOf HandleFormLoad
+        AddHandler Me.Resize, AddressOf HandleFormResize
         AddHandler Me.KeyDown, AddressOf HandleKeyDown
-        AddHandler cmdBack.Click, AddressOf HandleDataChanged
-        AddHandler miBack.Click, AddressOf HandleDataChanged
-        AddHandler cmdGotoNewLesson.Click, AddressOf HandleStateChanged
-        AddHandler miGotoNewLesson.Click, AddressOf HandleStateChanged
-        AddHandler cmdShowNewSubject.Click, AddressOf HandlePageChanged
-        AddHandler cmdShowDeleteSubject.Click, AddressOf HandleCommandClick
-        AddHandler cmdShowRenameSubject.Click, AddressOf OnSelectionChanged
-        AddHandler txtNewSubject.TextChanged, AddressOf OnCheckedChanged
-        AddHandler cmdNewSubject.Click, AddressOf OnSaveClicked
+        AddHandler cmdBack.Click, AddressOf OnBackClicked
+        AddHandler miBack.Click, AddressOf OnBackClicked
+        AddHandler cmdGotoNewLesson.Click, AddressOf OnGotoNewLessonClicked
+        AddHandler miGotoNewLesson.Click, AddressOf OnGotoNewLessonClicked
+        AddHandler cmdShowNewSubject.Click, AddressOf OnShowNewSubjectClicked
+        AddHandler cmdShowDeleteSubject.Click, AddressOf OnShowDeleteSubjectClicked
+        AddHandler cmdShowRenameSubject.Click, AddressOf OnShowRenameSubjectClicked
+        AddHandler txtNewSubject.TextChanged, AddressOf OnNewSubjectTextChanged
+        AddHandler cmdNewSubject.Click, AddressOf OnNewSubjectClicked
         AddHandler cboDeleteSubject.SelectedIndexChanged, AddressOf OnListItemChanged
-        AddHandler cmdDeleteSubject.Click, AddressOf OnOpenClicked
-        AddHandler cboRenameSubject.SelectedIndexChanged, AddressOf OnPageNavigate
-        AddHandler txtRenameSubject.TextChanged, AddressOf OnResize
-        AddHandler cmdRenameSubject.Click, AddressOf OnDeleteClicked
+        AddHandler cmdDeleteSubject.Click, AddressOf OnDeleteSubjectClicked
+        AddHandler cboRenameSubject.SelectedIndexChanged, AddressOf OnRenameSubjectSelectionChanged
+        AddHandler txtRenameSubject.TextChanged, AddressOf OnRenameSubjectTextChanged
+        AddHandler cmdRenameSubject.Click, AddressOf OnRenameSubjectClicked
         AddHandler ipSubject.EnabledChanged, AddressOf OnLayoutChanged
     End Sub
 
@@ -363,7 +363,7 @@ Partial Public Class SubjectForm
     End Sub
 
     Friend Shared Sub HandleSubjectEvent(form As Object, sender As Object, e As Object)
-        DirectCast(form, SubjectForm).HandleStateChanged(sender, DirectCast(e, EventArgs))
+        DirectCast(form, SubjectForm).OnGotoNewLessonClicked(sender, DirectCast(e, EventArgs))
     End Sub
 
     ' the data store

@@ -216,14 +216,14 @@ Partial Public Class SubjectForm
 
         _dataSource = dataSource
 
-        Me.HandlePageChanged(Nothing, Nothing)
+        Me.OnShowNewSubjectClicked(Nothing, Nothing)
         ResetState(Me)
 
         SetControllerBusy(_dataSource, False)
 
     End Sub
 
-    Private Sub HandleSessionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Me.Text = ErrorHandling2.ErrorReporter.ApplicationTitle
         Me.BackColor = GetBackgroundColor()
@@ -236,7 +236,7 @@ Partial Public Class SubjectForm
 
     End Sub
 
-    Private Sub HandleRefreshClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleFormResize(ByVal sender As Object, ByVal e As System.EventArgs)
         RefreshSubjectList(Me)
     End Sub
 
@@ -265,17 +265,17 @@ Partial Public Class SubjectForm
             Dim key As HardwareKeys = CType(e.KeyCode, HardwareKeys)
 
             If CInt(key) = 192 + GetKeyCodeThree() Then
-                Me.HandleDataChanged(Nothing, Nothing)
+                Me.OnBackClicked(Nothing, Nothing)
                 Return
             ElseIf CInt(key) = 192 + GetKeyCodeFour() Then
-                Me.HandleStateChanged(Nothing, Nothing)
+                Me.OnGotoNewLessonClicked(Nothing, Nothing)
             End If
         Catch ex As Exception
         End Try
 
     End Sub
 
-    Private Sub HandleDataChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnBackClicked(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If Me.ipSubject IsNot Nothing Then
             Me.ipSubject.Enabled = False
@@ -309,7 +309,7 @@ Partial Public Class SubjectForm
 
     End Sub
 
-    Private Sub HandleStateChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnGotoNewLessonClicked(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If Me.ipSubject IsNot Nothing Then
             Me.ipSubject.Enabled = False
@@ -347,7 +347,7 @@ Partial Public Class SubjectForm
 
     End Sub
 
-    Private Sub HandlePageChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnShowNewSubjectClicked(ByVal sender As Object, ByVal e As System.EventArgs)
 
         UpdateNewSubjectView(Me)
         Me.gbNewSubject.Visible = True
@@ -357,7 +357,7 @@ Partial Public Class SubjectForm
 
     End Sub
 
-    Private Sub HandleCommandClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnShowDeleteSubjectClicked(ByVal sender As Object, ByVal e As System.EventArgs)
 
         UpdateDeleteSubjectView(Me)
         Me.gbDeleteSubject.Visible = True
