@@ -117,7 +117,7 @@ Partial Public Class SubjectForm
         Try
             ' The subject is looked up by the displayed text. A text that is not a key throws, and
             ' the general handler reports it.
-            deleted = RemoveSubjectAt(Me._dataSource, Me._documents(CStr(GetDeleteComboSourceText(GetDeleteComboSourceBox(Me)))).Depth)
+            deleted = RemoveSubjectAt(Me._dataSource, Me._subjects(CStr(GetDeleteComboSourceText(GetDeleteComboSourceBox(Me)))).Depth)
             SetDeleteEditingMode(Me, False)
             If Not deleted Then
                 ShowDeleteConfirm(GetDeleteSuccessText(), GetDeleteErrorTitle())
@@ -189,7 +189,7 @@ Partial Public Class SubjectForm
         Try
             ' The item is looked up by the old name, and its name is changed before the store is
             ' asked.
-            item = Me._documents(CStr(GetRenameSourceComboText(GetRenameSourceCombo(Me))))
+            item = Me._subjects(CStr(GetRenameSourceComboText(GetRenameSourceCombo(Me))))
             SetRenameSubjectName(item, TrimRenameSourceText(GetRenameInputText(GetRenameInputBox(Me))))
             renamed = IsSubjectRegistered(Me._dataSource, item)
         Catch ex As OperationException
@@ -257,21 +257,21 @@ Partial Public Class SubjectForm
         End If
     End Sub
 
-    Private Sub LoadDocuments()
+    Private Sub LoadSubjects()
         Dim item As Subject = Nothing
         ClearDeleteComboItems(GetDeleteComboItems(GetDeleteComboSource(Me)))
         ClearDeleteComboItems(GetDeleteComboItems(GetRenameComboSource(Me)))
         ' Both combos and the cached list are cleared first. If loading fails, they stay empty and
-        ' _documents stays Nothing.
-        If Me._documents IsNot Nothing Then
-            ClearSubjectSortedList(Me._documents)
-            Me._documents = Nothing
+        ' _subjects stays Nothing.
+        If Me._subjects IsNot Nothing Then
+            ClearSubjectSortedList(Me._subjects)
+            Me._subjects = Nothing
         End If
         ClearSubjectCache(Me)
         Try
-            Me._documents = Me._dataSource.GetTables()
-            If Me._documents IsNot Nothing Then
-                For Each item In Me._documents.Values
+            Me._subjects = Me._dataSource.GetTables()
+            If Me._subjects IsNot Nothing Then
+                For Each item In Me._subjects.Values
                     AddDeleteComboItem(GetDeleteComboItems(GetDeleteComboSource(Me)), GetSubjectNameValue(item))
                     AddDeleteComboItem(GetDeleteComboItems(GetRenameComboSource(Me)), GetSubjectNameValue(item))
                 Next
@@ -286,13 +286,13 @@ Partial Public Class SubjectForm
     ''' <summary>
     ''' This hides the three panels. It does not disable them.
     ''' </summary>
-    Private Sub DisableButtons()
+    Private Sub HidePanels()
         SetControlVisible(GetDeleteSubjectPanel2(Me), False)
         SetControlVisible(GetNewSubjectPanel2(Me), False)
         SetControlVisible(GetRenameSubjectPanel2(Me), False)
     End Sub
 
-    Private Sub DisableToolbar()
+    Private Sub DisableActionButtons()
         SetControlEnabled3(GetDeleteSubjectButton3(Me), False)
         SetControlEnabled3(GetNewSubjectButton3(Me), False)
         SetControlEnabled3(GetRenameSubjectButton2(Me), False)
@@ -302,8 +302,8 @@ Partial Public Class SubjectForm
     ''' Returns True when the name is already a key, after telling the user, so True means the name
     ''' is taken.
     ''' </summary>
-    Private Function IsNameAvailable(ByVal name As String) As Boolean
-        If Me._documents.ContainsKey(name) Then
+    Private Function IsNameTaken(ByVal name As String) As Boolean
+        If Me._subjects.ContainsKey(name) Then
             MessageDialogs.ShowInfo(CStr(GetFeFirst()), CStr(GetFeSecond()), MessageBoxDefaultButton.Button1)
             SetFormMenu3(Me, GetMenuBar3(Me))
             Return True

@@ -121,7 +121,7 @@ Partial Public Class SubjectForm
     ''' When busy is True, the wait cursor is shown; otherwise the default cursor is set back and
     ''' hidden. The form is refreshed in either case.
     ''' </summary>
-    Private Sub RunStateMachine(ByVal busy As Boolean)
+    Private Sub SetBusyCursor(ByVal busy As Boolean)
         If busy Then
             SetCurrentCursor(GetWaitCursor())
             ShowCursor()

@@ -311,55 +311,55 @@ Partial Public Class SubjectForm
     End Sub
 
     Friend Shared Sub ResetState(form As Object)
-        DirectCast(form, SubjectForm).LoadDocuments()
+        DirectCast(form, SubjectForm).LoadSubjects()
     End Sub
 
     Friend Shared Sub CommitSubjectChanges(form As Object)
-        DirectCast(form, SubjectForm).LoadDocuments()
+        DirectCast(form, SubjectForm).LoadSubjects()
     End Sub
 
     Friend Shared Sub CommitDeletion(form As Object)
-        DirectCast(form, SubjectForm).LoadDocuments()
+        DirectCast(form, SubjectForm).LoadSubjects()
     End Sub
 
     Friend Shared Sub CommitRename(form As Object)
-        DirectCast(form, SubjectForm).LoadDocuments()
+        DirectCast(form, SubjectForm).LoadSubjects()
     End Sub
 
     Friend Shared Sub ClearSubjectCache(form As Object)
-        DirectCast(form, SubjectForm).DisableToolbar()
+        DirectCast(form, SubjectForm).DisableActionButtons()
     End Sub
 
     Friend Shared Sub UpdateNewSubjectView(form As Object)
-        DirectCast(form, SubjectForm).DisableButtons()
+        DirectCast(form, SubjectForm).HidePanels()
     End Sub
 
     Friend Shared Sub UpdateDeleteSubjectView(form As Object)
-        DirectCast(form, SubjectForm).DisableButtons()
+        DirectCast(form, SubjectForm).HidePanels()
     End Sub
 
     Friend Shared Sub UpdateRenameSubjectView(form As Object)
-        DirectCast(form, SubjectForm).DisableButtons()
+        DirectCast(form, SubjectForm).HidePanels()
     End Sub
 
     Friend Shared Function ValidateSubjectName(form As Object, name As Object) As Boolean
-        Return DirectCast(form, SubjectForm).IsNameAvailable(DirectCast(name, String))
+        Return DirectCast(form, SubjectForm).IsNameTaken(DirectCast(name, String))
     End Function
 
     Friend Shared Function ValidateRenameName(form As Object, name As Object) As Boolean
-        Return DirectCast(form, SubjectForm).IsNameAvailable(DirectCast(name, String))
+        Return DirectCast(form, SubjectForm).IsNameTaken(DirectCast(name, String))
     End Function
 
     Friend Shared Sub SetEditingMode(form As Object, busy As Boolean)
-        DirectCast(form, SubjectForm).RunStateMachine(busy)
+        DirectCast(form, SubjectForm).SetBusyCursor(busy)
     End Sub
 
     Friend Shared Sub SetDeleteEditingMode(form As Object, busy As Boolean)
-        DirectCast(form, SubjectForm).RunStateMachine(busy)
+        DirectCast(form, SubjectForm).SetBusyCursor(busy)
     End Sub
 
     Friend Shared Sub SetRenameEditingMode(form As Object, busy As Boolean)
-        DirectCast(form, SubjectForm).RunStateMachine(busy)
+        DirectCast(form, SubjectForm).SetBusyCursor(busy)
     End Sub
 
     Friend Shared Sub HandleSubjectEvent(form As Object, sender As Object, e As Object)

@@ -47,7 +47,7 @@ Partial Public Class SubjectForm
     ''' Keys are kept sorted by the default string comparer, and adding a key that already exists
     ''' throws ArgumentException.
     ''' </summary>
-    Private _documents As SortedList(Of String, Queries.Subject)
+    Private _subjects As SortedList(Of String, Queries.Subject)
     Private _firstHardwareButton As HardwareButton
     Private _hardwareButtonSecond As HardwareButton
 #End Region
