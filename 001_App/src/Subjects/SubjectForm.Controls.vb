@@ -6,8 +6,8 @@ Partial Public Class SubjectForm
         Dim isSquare As Boolean
         Dim screenBounds As System.Drawing.Rectangle
 
-        ' Nothing is moved unless the layout has been marked dirty.
-        If _isDirty Then
+        ' Nothing is moved until the form has loaded.
+        If _formLoaded Then
             screenBounds = GetScreenBounds2(GetPrimaryScreen2())
             ' A screen counts as square only when its width and height match exactly.
             isSquare = screenBounds.Width = GetScreenBounds2(GetPrimaryScreen2()).Height
@@ -29,11 +29,11 @@ Partial Public Class SubjectForm
                     SetControlTag2(GetNewSubjectButtonCopy(Me), GetControlLocation2(GetNewSubjectButtonCopy(Me)))
                     SetControlTag2(GetDeleteSubjectButtonCopy(Me), GetControlLocation2(GetDeleteSubjectButtonCopy(Me)))
                     SetControlTag2(GetRenameSubjectButtonCopy(Me), GetControlLocation2(GetRenameSubjectButtonCopy(Me)))
-                    ' These two saved sizes are what the restore branch puts back. _pageIndex
-                    ' holds the show-new button's original width and _itemIndex the rename panel's
+                    ' These two saved sizes are what the restore branch puts back. _savedButtonWidth
+                    ' holds the show-new button's original width and _savedPanelHeight the rename panel's
                     ' original height.
-                    _pageIndex = GetControlWidth(GetShowNewSubjectButton(Me))
-                    _itemIndex = GetControlHeight(GetRenameSubjectPanelCopy(Me))
+                    _savedButtonWidth = GetControlWidth(GetShowNewSubjectButton(Me))
+                    _savedPanelHeight = GetControlHeight(GetRenameSubjectPanelCopy(Me))
                 End If
 
                 ' The show button takes just under half the form width. For a 320 px form, (320 -
@@ -64,15 +64,15 @@ Partial Public Class SubjectForm
                     SetControlLeft(GetNewSubjectPanelCopy(Me), 3)
                     SetControlLeft(GetDeleteSubjectPanelCopy(Me), 3)
                     SetControlLeft(GetRenameSubjectPanelCopy(Me), 3)
-                    ' _pageIndex is 0 until a width has been saved. While it is 0, the inputs keep
+                    ' _savedButtonWidth is 0 until a width has been saved. While it is 0, the inputs keep
                     ' their width rather than getting a size computed from nothing.
-                    If _pageIndex > 0 Then
+                    If _savedButtonWidth > 0 Then
                         ' Each input box is the saved button width less 58% of the delete-action
                         ' button width. For example, 200 - 60 * 0.58 = 165.2, which rounds to 165.
-                        SetControlWidth(GetDeleteSubjectComboBox2(Me), CInt(RoundValue(_pageIndex - GetControlWidth(GetDeleteSubjectButtonCopy(Me)) * 0.58)))
-                        SetControlWidth(GetRenameSubjectTextBox2(Me), CInt(RoundValue(_pageIndex - GetControlWidth(GetDeleteSubjectButtonCopy(Me)) * 0.58)))
-                        SetControlWidth(GetNewSubjectTextBox3(Me), CInt(RoundValue(_pageIndex - GetControlWidth(GetDeleteSubjectButtonCopy(Me)) * 0.58)))
-                        SetControlWidth(GetRenameSubjectComboBox2(Me), CInt(RoundValue(_pageIndex - GetControlWidth(GetDeleteSubjectButtonCopy(Me)) * 0.58)))
+                        SetControlWidth(GetDeleteSubjectComboBox2(Me), CInt(RoundValue(_savedButtonWidth - GetControlWidth(GetDeleteSubjectButtonCopy(Me)) * 0.58)))
+                        SetControlWidth(GetRenameSubjectTextBox2(Me), CInt(RoundValue(_savedButtonWidth - GetControlWidth(GetDeleteSubjectButtonCopy(Me)) * 0.58)))
+                        SetControlWidth(GetNewSubjectTextBox3(Me), CInt(RoundValue(_savedButtonWidth - GetControlWidth(GetDeleteSubjectButtonCopy(Me)) * 0.58)))
+                        SetControlWidth(GetRenameSubjectComboBox2(Me), CInt(RoundValue(_savedButtonWidth - GetControlWidth(GetDeleteSubjectButtonCopy(Me)) * 0.58)))
                     End If
                 End If
 
@@ -84,7 +84,7 @@ Partial Public Class SubjectForm
                 SetControlLocation2(GetDeleteSubjectButtonCopy(Me), New Point(CInt(RoundValue(GetControlLeft(GetDeleteSubjectComboBox2(Me)) + GetControlWidth(GetDeleteSubjectComboBox2(Me)) + GetControlWidth(Me) * 0.015625)), GetControlTop2(GetDeleteSubjectComboBox2(Me))))
                 SetControlLocation2(GetRenameSubjectButtonCopy(Me), New Point(CInt(RoundValue(GetControlLeft(GetRenameSubjectTextBox2(Me)) + GetControlWidth(GetRenameSubjectTextBox2(Me)) + GetControlWidth(Me) * 0.015625)), GetControlTop2(GetRenameSubjectTextBox2(Me))))
                 ' On rotated and square screens the rename panel is half the form height.
-                ' Restoring sets it back to the saved _itemIndex.
+                ' Restoring sets it back to _savedPanelHeight.
                 SetControlHeight(GetRenameSubjectPanelCopy(Me), CInt(RoundValue(GetControlHeight(Me) * 0.5)))
             ElseIf GetControlTag2(GetNewSubjectPanelCopy(Me)) IsNot Nothing Then
                 ' Each tag must hold a boxed Point, because CType throws on any other value. Only
@@ -100,14 +100,14 @@ Partial Public Class SubjectForm
                 SetControlLocation2(GetRenameSubjectButtonCopy(Me), CType(GetControlTag2(GetRenameSubjectButtonCopy(Me)), Point))
                 ' Every show button and every input box gets the same saved width: the show-new
                 ' button's original width.
-                SetControlWidth(GetShowNewSubjectButton(Me), _pageIndex)
-                SetControlWidth(GetShowDeleteSubjectButton2(Me), _pageIndex)
-                SetControlWidth(GetShowRenameSubjectButton2(Me), _pageIndex)
-                SetControlWidth(GetDeleteSubjectComboBox2(Me), _pageIndex)
-                SetControlWidth(GetRenameSubjectTextBox2(Me), _pageIndex)
-                SetControlWidth(GetNewSubjectTextBox3(Me), _pageIndex)
-                SetControlWidth(GetRenameSubjectComboBox2(Me), _pageIndex)
-                SetControlHeight(GetRenameSubjectPanelCopy(Me), _itemIndex)
+                SetControlWidth(GetShowNewSubjectButton(Me), _savedButtonWidth)
+                SetControlWidth(GetShowDeleteSubjectButton2(Me), _savedButtonWidth)
+                SetControlWidth(GetShowRenameSubjectButton2(Me), _savedButtonWidth)
+                SetControlWidth(GetDeleteSubjectComboBox2(Me), _savedButtonWidth)
+                SetControlWidth(GetRenameSubjectTextBox2(Me), _savedButtonWidth)
+                SetControlWidth(GetNewSubjectTextBox3(Me), _savedButtonWidth)
+                SetControlWidth(GetRenameSubjectComboBox2(Me), _savedButtonWidth)
+                SetControlHeight(GetRenameSubjectPanelCopy(Me), _savedPanelHeight)
             End If
 
             ' In both branches the panels always span the full form width.

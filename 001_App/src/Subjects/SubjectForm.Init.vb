@@ -9,7 +9,7 @@ Partial Public Class SubjectForm
 
     Friend ReadOnly Property CurrentState() As Sorting.SortOrder
         Get
-            Return _service
+            Return _result
         End Get
     End Property
 
@@ -231,7 +231,7 @@ Partial Public Class SubjectForm
         Me.MinimizeBox = False
 
         ResetUi(Me)
-        _isDirty = True
+        _formLoaded = True
         RefreshSubjects(Me)
 
     End Sub
@@ -291,9 +291,9 @@ Partial Public Class SubjectForm
         If IsBusy Then
             SetControllerName(_dataSource, "")
             SetControllerTitle(_dataSource, "")
-            _service = CType(24, Sorting.SortOrder)
+            _result = CType(24, Sorting.SortOrder)
         Else
-            _service = CType(0, Sorting.SortOrder)
+            _result = CType(0, Sorting.SortOrder)
         End If
 
         Try
@@ -323,7 +323,7 @@ Partial Public Class SubjectForm
         End Try
 
         If IsBusy Then
-            _service = CType(25, Sorting.SortOrder)
+            _result = CType(25, Sorting.SortOrder)
 
             If Me.txtNewSubject.Text.Length > 0 Then
                 SetControllerNameAgain(_dataSource, Me.txtNewSubject.Text.Trim())
@@ -331,7 +331,7 @@ Partial Public Class SubjectForm
                 SetControllerNameAgain(_dataSource, Me.txtRenameSubject.Text.Trim())
             End If
         Else
-            _service = CType(23, Sorting.SortOrder)
+            _result = CType(23, Sorting.SortOrder)
         End If
 
         Try

@@ -42,7 +42,7 @@ Partial Public Class SubjectForm
 
 #Region "Old Implements"
     Private _dataSource As Interop.DataOperations
-    Private _service As Sorting.SortOrder
+    Private _result As Sorting.SortOrder
     ''' <summary>
     ''' Keys are kept sorted by the default string comparer, and adding a key that already exists
     ''' throws ArgumentException.
@@ -53,11 +53,11 @@ Partial Public Class SubjectForm
 #End Region
 
     Private _isBusy As Boolean = False
-    Private _isDirty As Boolean = False
+    Private _formLoaded As Boolean = False
     Private _isReady As Boolean = False
 
-    Private _pageIndex As Integer = 0
-    Private _itemIndex As Integer = 0
+    Private _savedButtonWidth As Integer = 0
+    Private _savedPanelHeight As Integer = 0
     Friend IsBusy As Boolean
 
     ''' <summary>
