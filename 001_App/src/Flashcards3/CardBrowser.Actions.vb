@@ -12,7 +12,7 @@ Namespace Flashcards3
     Partial Public Class CardBrowser
         Inherits Form
 
-        Private Sub SaveChanges(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleCancel(ByVal sender As Object, ByVal e As EventArgs)
             Try
 
                 ApplyRecordA(_cardSet, Nothing)
@@ -109,7 +109,7 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ReloadView(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleSelectAll(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormActionI(Me)
 
@@ -121,7 +121,7 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ImportData(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleDeleteCards(ByVal sender As Object, ByVal e As EventArgs)
 
             Try
 
@@ -135,7 +135,7 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ExportData(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleAddReverseCards(ByVal sender As Object, ByVal e As EventArgs)
 
             Try
 
@@ -149,7 +149,7 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ProcessQueue(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleActivateCards(ByVal sender As Object, ByVal e As EventArgs)
 
             Try
 
@@ -163,37 +163,37 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub OpenPage1(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel0(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexA(Me, 0)
 
         End Sub
 
-        Private Sub OpenPage2(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel1(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexB(Me, 1)
 
         End Sub
 
-        Private Sub OpenPage3(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel2(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexC(Me, 2)
 
         End Sub
 
-        Private Sub OpenPage4(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel3(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexD(Me, 3)
 
         End Sub
 
-        Private Sub OpenPage5(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel4(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexE(Me, 4)
 
         End Sub
 
-        Private Sub OpenPage6(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel5(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexF(Me, 5)
 

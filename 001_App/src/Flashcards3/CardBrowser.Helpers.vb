@@ -50,24 +50,24 @@ Partial Public Class CardBrowser
         AddHandler Me.KeyDown, AddressOf HandleKeyDown
         AddHandler Me.KeyUp, AddressOf HandleKeyUp
         AddHandler cboSelectSubject.KeyUp, AddressOf HandleEnterKey
-        AddHandler cboSelectSubject.SelectedIndexChanged, AddressOf HandleFormShown
+        AddHandler cboSelectSubject.SelectedIndexChanged, AddressOf HandleSubjectChanged
         AddHandler cboSelectLesson.KeyUp, AddressOf HandleEnterPressed
-        AddHandler cboSelectLesson.SelectedIndexChanged, AddressOf RefreshCardIndex
+        AddHandler cboSelectLesson.SelectedIndexChanged, AddressOf HandleLessonChanged
         AddHandler dgCards.Click, AddressOf OnSelectionChanged
-        AddHandler dgCards.KeyDown, AddressOf OnKeyDown
-        AddHandler miCancel.Click, AddressOf SaveChanges
+        AddHandler dgCards.KeyDown, AddressOf HandleGridKeyDown
+        AddHandler miCancel.Click, AddressOf HandleCancel
         AddHandler miEditCard.Click, AddressOf UpdateRows
-        AddHandler miSelectAll.Click, AddressOf ReloadView
+        AddHandler miSelectAll.Click, AddressOf HandleSelectAll
         AddHandler miUnselect.Click, AddressOf ClearSelection
-        AddHandler miDeleteCards.Click, AddressOf ImportData
-        AddHandler miAddReverseCard.Click, AddressOf ExportData
-        AddHandler miActivateCards.Click, AddressOf ProcessQueue
-        AddHandler miLevel0.Click, AddressOf OpenPage1
-        AddHandler miLevel1.Click, AddressOf OpenPage2
-        AddHandler miLevel2.Click, AddressOf OpenPage3
-        AddHandler miLevel3.Click, AddressOf OpenPage4
-        AddHandler miLevel4.Click, AddressOf OpenPage5
-        AddHandler miLevel5.Click, AddressOf OpenPage6
+        AddHandler miDeleteCards.Click, AddressOf HandleDeleteCards
+        AddHandler miAddReverseCard.Click, AddressOf HandleAddReverseCards
+        AddHandler miActivateCards.Click, AddressOf HandleActivateCards
+        AddHandler miLevel0.Click, AddressOf HandleMoveToLevel0
+        AddHandler miLevel1.Click, AddressOf HandleMoveToLevel1
+        AddHandler miLevel2.Click, AddressOf HandleMoveToLevel2
+        AddHandler miLevel3.Click, AddressOf HandleMoveToLevel3
+        AddHandler miLevel4.Click, AddressOf HandleMoveToLevel4
+        AddHandler miLevel5.Click, AddressOf HandleMoveToLevel5
         AddHandler MenuItem1.Click, AddressOf HandleNoOp
         AddHandler MenuItem2.Click, AddressOf HandleNoOp
     End Sub
@@ -611,7 +611,7 @@ Partial Public Class CardBrowser
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub HandleFormEvent(form As Object, sender As Object, e As Object)
-        DirectCast(form, CardBrowser).SaveChanges(sender, DirectCast(e, EventArgs))
+        DirectCast(form, CardBrowser).HandleCancel(sender, DirectCast(e, EventArgs))
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>

@@ -260,7 +260,7 @@ Partial Public Class CardBrowser
         End If
     End Sub
 
-    Private Sub HandleFormShown(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleSubjectChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         InvokeFormActionE(Me)
     End Sub
 
@@ -269,7 +269,7 @@ Partial Public Class CardBrowser
         End If
     End Sub
 
-    Private Sub RefreshCardIndex(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandleLessonChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         InvokeFormActionF(Me)
 
         If GetRecordIntA(_cardSet) > -1 Then

@@ -406,7 +406,7 @@ Partial Public Class CardBrowser
     ''' <summary>
     ''' Enter calls HandleKeyEvent with no sender or args. RunRefreshAction runs for every key.
     ''' </summary>
-    Private Sub OnKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub HandleGridKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
         Try
             If GetKeyCode(e) = Keys.Enter Then
                 HandleKeyEvent(Me, Nothing, Nothing)
