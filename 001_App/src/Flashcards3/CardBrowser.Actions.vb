@@ -203,7 +203,7 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ApplyDefaultFont()
+        Private Sub LoadSubjects()
 
             If _cardSet Is Nothing Then
                 Return
@@ -261,7 +261,7 @@ Namespace Flashcards3
             End Try
         End Sub
 
-        Private Sub ShowEntries()
+        Private Sub ShowSubjects()
 
             If Not _cardEntries Is Nothing Then
 
@@ -275,7 +275,7 @@ Namespace Flashcards3
             End If
         End Sub
 
-        Private Sub LoadEntries()
+        Private Sub LoadLessons()
 
             If GetTextLength(GetComboBoxText(GetSubjectComboBox2(Me))) = 0 Then
                 Return

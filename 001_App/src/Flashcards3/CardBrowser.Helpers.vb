@@ -486,7 +486,7 @@ Partial Public Class CardBrowser
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormActionE(form As Object)
-        DirectCast(form, CardBrowser).LoadEntries()
+        DirectCast(form, CardBrowser).LoadLessons()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -496,7 +496,7 @@ Partial Public Class CardBrowser
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormActionG(form As Object)
-        DirectCast(form, CardBrowser).LoadRows()
+        DirectCast(form, CardBrowser).ResetSelection()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -506,12 +506,12 @@ Partial Public Class CardBrowser
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormActionI(form As Object)
-        DirectCast(form, CardBrowser).PopulateItems()
+        DirectCast(form, CardBrowser).SelectAllRows()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormActionJ(form As Object)
-        DirectCast(form, CardBrowser).LoadRows()
+        DirectCast(form, CardBrowser).ResetSelection()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
@@ -521,52 +521,52 @@ Partial Public Class CardBrowser
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormActionL(form As Object)
-        DirectCast(form, CardBrowser).SaveReport()
+        DirectCast(form, CardBrowser).AddReverseCards()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormActionM(form As Object)
-        DirectCast(form, CardBrowser).SubmitBatch()
+        DirectCast(form, CardBrowser).ActivateCards()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormActionN(form As Object)
-        DirectCast(form, CardBrowser).ShowEntries()
+        DirectCast(form, CardBrowser).ShowSubjects()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormIndexA(form As Object, level As Integer)
-        DirectCast(form, CardBrowser).ExportSelected(level)
+        DirectCast(form, CardBrowser).MoveSelectedToLevel(level)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormIndexB(form As Object, level As Integer)
-        DirectCast(form, CardBrowser).ExportSelected(level)
+        DirectCast(form, CardBrowser).MoveSelectedToLevel(level)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormIndexC(form As Object, level As Integer)
-        DirectCast(form, CardBrowser).ExportSelected(level)
+        DirectCast(form, CardBrowser).MoveSelectedToLevel(level)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormIndexD(form As Object, level As Integer)
-        DirectCast(form, CardBrowser).ExportSelected(level)
+        DirectCast(form, CardBrowser).MoveSelectedToLevel(level)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormIndexE(form As Object, level As Integer)
-        DirectCast(form, CardBrowser).ExportSelected(level)
+        DirectCast(form, CardBrowser).MoveSelectedToLevel(level)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub InvokeFormIndexF(form As Object, level As Integer)
-        DirectCast(form, CardBrowser).ExportSelected(level)
+        DirectCast(form, CardBrowser).MoveSelectedToLevel(level)
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>
     Friend Shared Sub RunFormSetup(form As Object)
-        DirectCast(form, CardBrowser).ApplyDefaultFont()
+        DirectCast(form, CardBrowser).LoadSubjects()
     End Sub
 
     <MethodImpl(MethodImplOptions.NoInlining)>

@@ -3,7 +3,7 @@ Partial Public Class CardBrowser
     Inherits System.Windows.Forms.Form
 
 #Region "Methods"
-    Private Sub ExportSelected(ByVal mode As Integer)
+    Private Sub MoveSelectedToLevel(ByVal mode As Integer)
         Dim savedCount As Long = 0
         Dim itemCount As Long = 0
         Dim ids() As Long
@@ -77,7 +77,7 @@ Partial Public Class CardBrowser
         SetEditMenuEnabledB(GetMoveMenuItemB(Me), GetArrayListCountD(Me._cardIndexes) > 0)
     End Sub
 
-    Private Sub LoadRows()
+    Private Sub ResetSelection()
         ' The grid stays hidden while rows are unselected one by one. Every exception is
         ' swallowed, so it is always shown again.
         SetControlVisible(GetCardsGridE(Me), False)
@@ -97,7 +97,7 @@ Partial Public Class CardBrowser
         SetControlVisible(GetCardsGridE(Me), True)
     End Sub
 
-    Private Sub PopulateItems()
+    Private Sub SelectAllRows()
         SetControlVisible2(GetCardsGridValue(Me), False)
         Try
             ' Selects every row in order. The list ends as 0 to n-1 and the label shows n.
@@ -238,7 +238,7 @@ Partial Public Class CardBrowser
         ReapplySelectionB(Me)
     End Sub
 
-    Private Sub SaveReport()
+    Private Sub AddReverseCards()
         Dim items As New SortedList(Of String, String)
         Dim result As Scanning.ScanState = Nothing
         Dim offset As Integer = 0
@@ -300,7 +300,7 @@ Partial Public Class CardBrowser
         SetCardSelectionEnabled(Me, False)
     End Sub
 
-    Private Sub SubmitBatch()
+    Private Sub ActivateCards()
         Dim itemCount As Long = 0
         Dim submitted As Long = 0
         Dim ids() As Long
