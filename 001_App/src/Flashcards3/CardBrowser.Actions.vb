@@ -22,7 +22,7 @@ Namespace Flashcards3
 
             End Try
 
-            _cardProvider = PowerState.None
+            _result = PowerState.None
 
             Try
 
@@ -209,7 +209,7 @@ Namespace Flashcards3
                 Return
             End If
 
-            _cardEntries = _cardSet.GetTables()
+            _subjects = _cardSet.GetTables()
             InvokeFormActionN(Me)
 
             If GetRecordIntB(_cardSet) > -1 Then
@@ -263,12 +263,12 @@ Namespace Flashcards3
 
         Private Sub ShowSubjects()
 
-            If Not _cardEntries Is Nothing Then
+            If Not _subjects Is Nothing Then
 
                 ClearComboItems(GetComboBoxItemsB(GetSubjectComboBoxC(Me)))
                 ClearComboItems(GetComboBoxItemsB(GetLessonComboBoxC(Me)))
 
-                For Each entry As Subject In _cardEntries.Values
+                For Each entry As Subject In _subjects.Values
                     AddComboItem(GetComboBoxItemsB(GetSubjectComboBoxC(Me)), GetEqValueB(entry))
                 Next
 
@@ -283,7 +283,7 @@ Namespace Flashcards3
 
             Try
 
-                AttachCardItem(_cardSet, _cardEntries(CStr(GetComboBoxText(GetSubjectComboBox2(Me)))))
+                AttachCardItem(_cardSet, _subjects(CStr(GetComboBoxText(GetSubjectComboBox2(Me)))))
 
             Catch ex As Exception
 
@@ -294,7 +294,7 @@ Namespace Flashcards3
             Try
 
                 SetCardsState(Me, True)
-                _entryIndex = _cardSet.GetEntryIndex()
+                _lessons = _cardSet.GetEntryIndex()
 
             Catch ex As OperationException
 
@@ -312,9 +312,9 @@ Namespace Flashcards3
             SetGridDataSource2(GetCardsGrid2(Me), Nothing)
             RefreshControl2(GetCardsGrid2(Me))
 
-            If _entryIndex IsNot Nothing Then
+            If _lessons IsNot Nothing Then
 
-                For Each entry As AppOptions In _entryIndex.Values
+                For Each entry As AppOptions In _lessons.Values
                     AddComboItem2(GetComboItems(GetLessonComboBox2(Me)), GetProviderItems(entry))
                 Next
 
@@ -350,7 +350,7 @@ Namespace Flashcards3
 
             Try
 
-                _cardTable = CType(GetCardItemAt(_cardSet, _entryIndex(CStr(GetComboBoxTextB(GetLessonComboBoxB2(Me)))).Timeout), DataTable)
+                _cardTable = CType(GetCardItemAt(_cardSet, _lessons(CStr(GetComboBoxTextB(GetLessonComboBoxB2(Me)))).Timeout), DataTable)
 
             Catch ex As OperationException
 

@@ -176,7 +176,7 @@ Partial Public Class CardBrowser
 #End Region
 
     Friend Function GetCardProvider() As Errors3.ErrorCode
-        Return CType(_cardProvider, Errors3.ErrorCode)
+        Return CType(_result, Errors3.ErrorCode)
     End Function
 
     Friend Sub SetCardStore(ByVal store As Interop.DataOperations)
@@ -190,7 +190,7 @@ Partial Public Class CardBrowser
         Me.ControlBox = False
         Me.MinimizeBox = False
         InvokeFormActionA(Me)
-        _hasPendingSave = True
+        _formLoaded = True
         InvokeFormActionB(Me)
         GetSubjectComboBox(Me).Focus()
     End Sub
@@ -222,11 +222,11 @@ Partial Public Class CardBrowser
     Private Sub HandleKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
         If e.KeyCode = Keys.ControlKey Or e.KeyCode = Keys.Control Then
-            _cardsDirty = True
+            _ctrlKeyDown = True
         End If
 
         If e.KeyCode = Keys.ShiftKey Or e.KeyCode = Keys.Shift Then
-            _initializing = True
+            _shiftKeyDown = True
         End If
 
     End Sub
@@ -234,11 +234,11 @@ Partial Public Class CardBrowser
     Private Sub HandleKeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
         If e.KeyCode = Keys.ControlKey Or e.KeyCode = Keys.Control Then
-            _cardsDirty = False
+            _ctrlKeyDown = False
         End If
 
         If e.KeyCode = Keys.ShiftKey Or e.KeyCode = Keys.Shift Then
-            _initializing = False
+            _shiftKeyDown = False
         End If
 
         Try

@@ -118,10 +118,10 @@ Partial Public Class CardBrowser
         If Not HasValidSelection(Me) Then
             Return Nothing
         End If
-        ' The combo texts must be keys of _cardEntries and _entryIndex. The SortedList indexer
+        ' The combo texts must be keys of _subjects and _lessons. The SortedList indexer
         ' throws KeyNotFoundException otherwise.
-        ApplySubjectFilter(Me._cardSet, Me._cardEntries(CStr(GetComboText(GetSubjectComboBox3(Me)))))
-        ApplyLessonFilter(Me._cardSet, Me._entryIndex(CStr(GetComboText(GetLessonComboBox3(Me)))))
+        ApplySubjectFilter(Me._cardSet, Me._subjects(CStr(GetComboText(GetSubjectComboBox3(Me)))))
+        ApplyLessonFilter(Me._cardSet, Me._lessons(CStr(GetComboText(GetLessonComboBox3(Me)))))
         editor = New Quiz.MainForm()
         Try
             SetAutoScroll(editor, False)
@@ -136,9 +136,9 @@ Partial Public Class CardBrowser
     End Function
 
     Private Sub ResizeColumns()
-        ' Sizing runs only while _hasPendingSave is set. UpdateLessonState still runs even if
+        ' Sizing runs only while _formLoaded is set. UpdateLessonState still runs even if
         ' sizing fails.
-        If Not Me._hasPendingSave Then Exit Sub
+        If Not Me._formLoaded Then Exit Sub
         Try
             ' With a form width of 240, the subject selector gets 120 and the lesson selector gets
             ' width 121 at left 119.
@@ -349,14 +349,14 @@ Partial Public Class CardBrowser
     End Sub
 
     ''' <summary>
-    ''' Three modes. With _cardsDirty set, a tap toggles that row and moves the anchor to it. With
-    ''' _initializing set, the selection becomes every row between _rangeStart and the tapped row.
+    ''' Three modes. With _ctrlKeyDown set, a tap toggles that row and moves the anchor to it. With
+    ''' _shiftKeyDown set, the selection becomes every row between _rangeStart and the tapped row.
     ''' Otherwise only the tapped row stays selected and becomes the new anchor.
     ''' </summary>
     Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
         SuspendControlLayout2(GetCardsGridD2(Me))
         Try
-            If Me._cardsDirty Then
+            If Me._ctrlKeyDown Then
                 If ListContains(Me._cardIndexes, GetGridRowIndex(GetCardsGridD2(Me))) Then
                     ListRemove(Me._cardIndexes, GetGridRowIndex(GetCardsGridD2(Me)))
                     GridUnselect(GetCardsGridD2(Me), GetGridRowIndex(GetCardsGridD2(Me)))
@@ -364,20 +364,20 @@ Partial Public Class CardBrowser
                     ListAdd(Me._cardIndexes, GetGridRowIndex(GetCardsGridD2(Me)))
                 End If
                 Me._rangeStart = GetGridRowIndex(GetCardsGridD2(Me))
-            ElseIf Me._initializing Then
+            ElseIf Me._shiftKeyDown Then
                 ' _rangeStart keeps its value in this branch, so repeated taps resize the range
                 ' from the same anchor. For example, anchor 5 then a tap on row 2 gives 5, 4, 3,
                 ' 2.
-                Me._cardCount = GetGridRowIndex(GetCardsGridD2(Me))
+                Me._rangeEnd = GetGridRowIndex(GetCardsGridD2(Me))
                 ListClear(Me._cardIndexes)
-                If Me._rangeStart <= Me._cardCount Then
-                    For i As Integer = Me._rangeStart To Me._cardCount
+                If Me._rangeStart <= Me._rangeEnd Then
+                    For i As Integer = Me._rangeStart To Me._rangeEnd
                         If Not ListContains(Me._cardIndexes, i) Then
                             ListAdd(Me._cardIndexes, i)
                         End If
                     Next
                 Else
-                    For j As Integer = Me._rangeStart To Me._cardCount Step -1
+                    For j As Integer = Me._rangeStart To Me._rangeEnd Step -1
                         If Not ListContains(Me._cardIndexes, j) Then
                             ListAdd(Me._cardIndexes, j)
                         End If

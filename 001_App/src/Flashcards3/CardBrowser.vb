@@ -46,16 +46,16 @@ Partial Public Class CardBrowser
 
 #Region " Declarations "
     Private _cardSet As Interop.DataOperations
-    Private _cardProvider As Power.PowerState
+    Private _result As Power.PowerState
     ''' <summary>
     ''' SortedList needs unique keys: adding a key that is already present throws, and enumeration
     ''' follows key order rather than insertion order.
     ''' </summary>
-    Private _cardEntries As SortedList(Of String, Queries.Subject)
+    Private _subjects As SortedList(Of String, Queries.Subject)
     ''' <summary>
     ''' Same unique-key and ordering rule as the list above.
     ''' </summary>
-    Private _entryIndex As SortedList(Of String, App.Settings.AppOptions)
+    Private _lessons As SortedList(Of String, App.Settings.AppOptions)
     Private _selectedLessonIndex As Integer
 
     ''' <summary>
@@ -65,13 +65,13 @@ Partial Public Class CardBrowser
     Dim _hardwareButton2 As Microsoft.WindowsCE.Forms.HardwareButton
 
     Dim _subjectChanging As Boolean = False
-    Private _hasPendingSave As Boolean = False
+    Private _formLoaded As Boolean = False
     Private _loadingCards As Boolean = False
-    Private _cardsDirty As Boolean = False
-    Private _initializing As Boolean = False
+    Private _ctrlKeyDown As Boolean = False
+    Private _shiftKeyDown As Boolean = False
     Private _cardIndexes As ArrayList = New ArrayList()
     Private _rangeStart As Integer = 0
-    Private _cardCount As Integer = 0
+    Private _rangeEnd As Integer = 0
     ''' <summary>
     ''' Starts as Nothing, so any code that reads it must cope with that until a table is assigned.
     ''' </summary>
