@@ -12,7 +12,7 @@ Namespace Flashcards3
     Partial Public Class CardBrowser
         Inherits Form
 
-        Private Sub SaveChanges(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleCancel(ByVal sender As Object, ByVal e As EventArgs)
             Try
 
                 ApplyRecordA(_cardSet, Nothing)
@@ -22,7 +22,7 @@ Namespace Flashcards3
 
             End Try
 
-            _cardProvider = PowerState.None
+            _result = PowerState.None
 
             Try
 
@@ -109,7 +109,7 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ReloadView(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleSelectAll(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormActionI(Me)
 
@@ -121,7 +121,7 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ImportData(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleDeleteCards(ByVal sender As Object, ByVal e As EventArgs)
 
             Try
 
@@ -135,7 +135,7 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ExportData(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleAddReverseCards(ByVal sender As Object, ByVal e As EventArgs)
 
             Try
 
@@ -149,7 +149,7 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ProcessQueue(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleActivateCards(ByVal sender As Object, ByVal e As EventArgs)
 
             Try
 
@@ -163,37 +163,37 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub OpenPage1(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel0(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexA(Me, 0)
 
         End Sub
 
-        Private Sub OpenPage2(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel1(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexB(Me, 1)
 
         End Sub
 
-        Private Sub OpenPage3(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel2(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexC(Me, 2)
 
         End Sub
 
-        Private Sub OpenPage4(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel3(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexD(Me, 3)
 
         End Sub
 
-        Private Sub OpenPage5(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel4(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexE(Me, 4)
 
         End Sub
 
-        Private Sub OpenPage6(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub HandleMoveToLevel5(ByVal sender As Object, ByVal e As EventArgs)
 
             InvokeFormIndexF(Me, 5)
 
@@ -203,13 +203,13 @@ Namespace Flashcards3
 
         End Sub
 
-        Private Sub ApplyDefaultFont()
+        Private Sub LoadSubjects()
 
             If _cardSet Is Nothing Then
                 Return
             End If
 
-            _cardEntries = _cardSet.GetTables()
+            _subjects = _cardSet.GetTables()
             InvokeFormActionN(Me)
 
             If GetRecordIntB(_cardSet) > -1 Then
@@ -261,21 +261,21 @@ Namespace Flashcards3
             End Try
         End Sub
 
-        Private Sub ShowEntries()
+        Private Sub ShowSubjects()
 
-            If Not _cardEntries Is Nothing Then
+            If Not _subjects Is Nothing Then
 
                 ClearComboItems(GetComboBoxItemsB(GetSubjectComboBoxC(Me)))
                 ClearComboItems(GetComboBoxItemsB(GetLessonComboBoxC(Me)))
 
-                For Each entry As Subject In _cardEntries.Values
+                For Each entry As Subject In _subjects.Values
                     AddComboItem(GetComboBoxItemsB(GetSubjectComboBoxC(Me)), GetEqValueB(entry))
                 Next
 
             End If
         End Sub
 
-        Private Sub LoadEntries()
+        Private Sub LoadLessons()
 
             If GetTextLength(GetComboBoxText(GetSubjectComboBox2(Me))) = 0 Then
                 Return
@@ -283,7 +283,7 @@ Namespace Flashcards3
 
             Try
 
-                AttachCardItem(_cardSet, _cardEntries(CStr(GetComboBoxText(GetSubjectComboBox2(Me)))))
+                AttachCardItem(_cardSet, _subjects(CStr(GetComboBoxText(GetSubjectComboBox2(Me)))))
 
             Catch ex As Exception
 
@@ -294,7 +294,7 @@ Namespace Flashcards3
             Try
 
                 SetCardsState(Me, True)
-                _entryIndex = _cardSet.GetEntryIndex()
+                _lessons = _cardSet.GetEntryIndex()
 
             Catch ex As OperationException
 
@@ -312,9 +312,9 @@ Namespace Flashcards3
             SetGridDataSource2(GetCardsGrid2(Me), Nothing)
             RefreshControl2(GetCardsGrid2(Me))
 
-            If _entryIndex IsNot Nothing Then
+            If _lessons IsNot Nothing Then
 
-                For Each entry As AppOptions In _entryIndex.Values
+                For Each entry As AppOptions In _lessons.Values
                     AddComboItem2(GetComboItems(GetLessonComboBox2(Me)), GetProviderItems(entry))
                 Next
 
@@ -350,7 +350,7 @@ Namespace Flashcards3
 
             Try
 
-                _cardTable = CType(GetCardItemAt(_cardSet, _entryIndex(CStr(GetComboBoxTextB(GetLessonComboBoxB2(Me)))).Timeout), DataTable)
+                _cardTable = CType(GetCardItemAt(_cardSet, _lessons(CStr(GetComboBoxTextB(GetLessonComboBoxB2(Me)))).Timeout), DataTable)
 
             Catch ex As OperationException
 
