@@ -6,14 +6,14 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
     Private _store As Interop.DataOperations
-    Private _dataStore As Logging.LogLevel
+    Private _closeResult As Logging.LogLevel
     Private _hasError As Boolean
     Private _prevHardwareButton As Microsoft.WindowsCE.Forms.HardwareButton
     Private _nextHardwareButton As Microsoft.WindowsCE.Forms.HardwareButton
 
-    Private _isModified As Boolean
-    Private _currentPath As String
-    Private _pendingPath As String
+    Private _isLoaded As Boolean
+    Private _questionSoundPath As String
+    Private _answerSoundPath As String
     Private _mediaHost As bi.PlaybackSession
     Private _parentForm As System.Windows.Forms.Form
 
@@ -26,7 +26,7 @@ Partial Public Class MainForm
     End Sub
 
     Friend Function GetDataStore() As Logging.LogLevel
-        Return _dataStore
+        Return _closeResult
     End Function
 
     Friend Sub ApplySettings(ByVal store As Interop.DataOperations)
@@ -123,7 +123,7 @@ Partial Public Class MainForm
         SetControlSize(GetQuestionPictureField(Me), GetControlSize(GetInputPictureField(Me)))
         SetControlLocation(GetQuestionPictureField(Me), GetControlLocation(GetInputPictureField(Me)))
         RefreshControl(Me)
-        _isModified = True
+        _isLoaded = True
         TriggerIrk(Me)
         TriggerIsu(Me)
         FocusControl2(Me)
@@ -242,20 +242,20 @@ Partial Public Class MainForm
             ResetInputStateTwo(Me)
 
             If IsControlFocusedThree(GetQuestionTextBoxThree(Me)) Then
-                _currentPath = CStr(GetSettingsValue())
-                If GetStringLength(_currentPath) = 0 Then
+                _questionSoundPath = CStr(GetSettingsValue())
+                If GetStringLength(_questionSoundPath) = 0 Then
                     Exit Sub
                 End If
-                If Not CheckFileExists(_currentPath) Then
+                If Not CheckFileExists(_questionSoundPath) Then
                     Exit Sub
                 End If
                 TriggerIreFive(Me)
             ElseIf IsControlFocusedThree(GetAnswerTextBoxThree(Me)) Then
-                _pendingPath = CStr(GetSettingsValue())
-                If GetStringLength(_pendingPath) = 0 Then
+                _answerSoundPath = CStr(GetSettingsValue())
+                If GetStringLength(_answerSoundPath) = 0 Then
                     Exit Sub
                 End If
-                If Not CheckFileExists(_pendingPath) Then
+                If Not CheckFileExists(_answerSoundPath) Then
                     Exit Sub
                 End If
                 TriggerIreFive(Me)
@@ -268,7 +268,7 @@ Partial Public Class MainForm
                 SetFormMenuThree(Me, GetMenuBarThree(Me))
             End If
 
-            SetControlVisibleThree(GetPlaySoundButtonTwo(Me), CheckFileExists(_currentPath) OrElse CheckFileExists(_pendingPath))
+            SetControlVisibleThree(GetPlaySoundButtonTwo(Me), CheckFileExists(_questionSoundPath) OrElse CheckFileExists(_answerSoundPath))
             SetButtonEnabledThree(GetPlaySoundButtonTwo(Me), IsControlVisibleThree(GetPlaySoundButtonTwo(Me)))
             SetButtonEnabledThree(GetRemoveSoundButton2(Me), IsButtonEnabledThree(GetPlaySoundButtonTwo(Me)))
 
@@ -291,11 +291,11 @@ Partial Public Class MainForm
             End Try
 
             If IsControlFocused2(GetQuestionText2(Me)) Then
-                If GetTextLength(_currentPath) > 0 Then
+                If GetTextLength(_questionSoundPath) > 0 Then
                     If Common.MessageDialogs.AskYesNoConfirm(CStr(FetchPrimaryItem()), CStr(FetchDefaultItem()), MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                         SetFormMenu3(Me, GetMainMenu2(Me))
-                        _currentPath = ""
-                        SetControlVisible3(GetPlaySoundButton2(Me), FileExists(_currentPath) OrElse FileExists(_pendingPath))
+                        _questionSoundPath = ""
+                        SetControlVisible3(GetPlaySoundButton2(Me), FileExists(_questionSoundPath) OrElse FileExists(_answerSoundPath))
                         SetSoundControlEnabled(GetPlaySoundButton2(Me), False)
                         SetSoundControlEnabled(GetRemoveSoundButton3(Me), IsSoundControlActive(GetPlaySoundButton2(Me)))
                         ResetQuestionState(Me)
@@ -304,11 +304,11 @@ Partial Public Class MainForm
                     Exit Sub
                 End If
             ElseIf IsControlFocused2(GetAnswerText2(Me)) Then
-                If GetTextLength(_pendingPath) > 0 Then
+                If GetTextLength(_answerSoundPath) > 0 Then
                     If Common.MessageDialogs.AskYesNoConfirm(CStr(FetchPrimaryItem()), CStr(FetchDefaultItem()), MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                         SetFormMenu3(Me, GetMainMenu2(Me))
-                        _pendingPath = ""
-                        SetControlVisible3(GetPlaySoundButton2(Me), FileExists(_currentPath) OrElse FileExists(_pendingPath))
+                        _answerSoundPath = ""
+                        SetControlVisible3(GetPlaySoundButton2(Me), FileExists(_questionSoundPath) OrElse FileExists(_answerSoundPath))
                         SetSoundControlEnabled(GetPlaySoundButton2(Me), False)
                         SetSoundControlEnabled(GetRemoveSoundButton3(Me), IsSoundControlActive(GetPlaySoundButton2(Me)))
                         ResetQuestionState(Me)

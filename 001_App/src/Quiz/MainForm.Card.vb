@@ -21,11 +21,11 @@ Partial Public Class MainForm
 
         ShowStoredPicture(Me.picInputQ, _activeItem.Server)
         ShowStoredPicture(Me.picInput, _activeItem.Address)
-        _currentPath = StoredMediaPath(_activeItem.Domain)
-        _pendingPath = StoredMediaPath(_activeItem.Path)
+        _questionSoundPath = StoredMediaPath(_activeItem.Domain)
+        _answerSoundPath = StoredMediaPath(_activeItem.Path)
 
         Me.cmdShowPicture.Visible = Me.picInputQ.Image IsNot Nothing OrElse Me.picInput.Image IsNot Nothing
-        Me.cmdPlaySound.Visible = _currentPath.Length > 0 OrElse _pendingPath.Length > 0
+        Me.cmdPlaySound.Visible = _questionSoundPath.Length > 0 OrElse _answerSoundPath.Length > 0
 
         RefreshControls()
         Return True

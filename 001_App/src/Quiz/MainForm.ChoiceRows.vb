@@ -6,14 +6,14 @@ Partial Public Class MainForm
    Inherits System.Windows.Forms.Form
 
 #Region "Declaration"
-    Private _cardLocation As Point
-    Private _questionLocation As Point
-    Private _descLocation As Point
-    Private _answerLocation As Point
-    Private _buttonPosition As Point
-    Private _labelPosition As Point
-    Private _checkLocation As Point
-    Private _hintPosition As Point
+    Private _answer1Location As Point
+    Private _answer2Location As Point
+    Private _answer3Location As Point
+    Private _answer4Location As Point
+    Private _answer5Location As Point
+    Private _answer6Location As Point
+    Private _answer7Location As Point
+    Private _answer8Location As Point
 #End Region
 
 
@@ -155,88 +155,88 @@ Partial Public Class MainForm
     ''' choice.
     ''' </summary>
     Private Sub SetStageTwo(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 2
+        _focusedField = 2
     End Sub
 
     Private Sub SetStageThree(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 3
+        _focusedField = 3
     End Sub
 
     Private Sub SetStageFour(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 4
+        _focusedField = 4
     End Sub
 
     Private Sub SetStageFive(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 5
+        _focusedField = 5
     End Sub
 
     Private Sub SetStageSix(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 6
+        _focusedField = 6
     End Sub
 
     Private Sub SetStageSeven(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 7
+        _focusedField = 7
     End Sub
 
     Private Sub SetStageEight(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 8
+        _focusedField = 8
     End Sub
 
     Private Sub SetStageNine(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 9
+        _focusedField = 9
     End Sub
 
     Private Sub SetStageTwoByKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 2
+        _focusedField = 2
     End Sub
 
     Private Sub SetStageThreeByKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 3
+        _focusedField = 3
     End Sub
 
     Private Sub SetStageFourByKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 4
+        _focusedField = 4
     End Sub
 
     Private Sub SetStageFiveByKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 5
+        _focusedField = 5
     End Sub
 
     Private Sub SetStageSixByKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 6
+        _focusedField = 6
     End Sub
 
     Private Sub SetStageSevenByKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 7
+        _focusedField = 7
     End Sub
 
     Private Sub SetStageEightByKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 8
+        _focusedField = 8
     End Sub
 
     Private Sub SetStageNineByKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        _pendingIndex = 9
+        _focusedField = 9
     End Sub
 
     Private Sub UpdatePositions()
         ' A Y of -100 means the tops have not been captured yet. The design-time tops of answer
         ' boxes 1 to 8 are stored once into the eight fields.
-        If _cardLocation.Y = -100 Then
-            _cardLocation.Y = GetControlTop3(GetAnswerText1Ref4(Me))
-            _questionLocation.Y = GetControlTop3(GetAnswerText2Ref5(Me))
-            _descLocation.Y = GetControlTop3(GetAnswerText3Ref5(Me))
-            _answerLocation.Y = GetControlTop3(GetAnswerText4Ref5(Me))
-            _buttonPosition.Y = GetControlTop3(GetAnswerText5Ref5(Me))
-            _labelPosition.Y = GetControlTop3(GetAnswerText6Ref5(Me))
-            _checkLocation.Y = GetControlTop3(GetAnswerText7Ref5(Me))
-            _hintPosition.Y = GetControlTop3(GetAnswerText8Ref5(Me))
+        If _answer1Location.Y = -100 Then
+            _answer1Location.Y = GetControlTop3(GetAnswerText1Ref4(Me))
+            _answer2Location.Y = GetControlTop3(GetAnswerText2Ref5(Me))
+            _answer3Location.Y = GetControlTop3(GetAnswerText3Ref5(Me))
+            _answer4Location.Y = GetControlTop3(GetAnswerText4Ref5(Me))
+            _answer5Location.Y = GetControlTop3(GetAnswerText5Ref5(Me))
+            _answer6Location.Y = GetControlTop3(GetAnswerText6Ref5(Me))
+            _answer7Location.Y = GetControlTop3(GetAnswerText7Ref5(Me))
+            _answer8Location.Y = GetControlTop3(GetAnswerText8Ref5(Me))
         End If
 
     End Sub
 
     Private Sub LayoutControls2()
         ' Nothing is laid out until UpdatePositions has captured the tops.
-        If _cardLocation.Y = -100 Then
+        If _answer1Location.Y = -100 Then
             Exit Sub
         End If
 
@@ -259,14 +259,14 @@ Partial Public Class MainForm
         SetAutoScrollPosition(GetMultipleChoicePanelRef(Me), New Point(0, 0))
         RefreshControl3(GetMultipleChoicePanelRef(Me))
 
-        SetControlTop3(GetAnswerText1Ref5(Me), _cardLocation.Y)
-        SetControlTop3(GetAnswerText2Ref6(Me), _questionLocation.Y)
-        SetControlTop3(GetAnswerText3Ref6(Me), _descLocation.Y)
-        SetControlTop3(GetAnswerText4Ref6(Me), _answerLocation.Y)
-        SetControlTop3(GetAnswerText5Ref6(Me), _buttonPosition.Y)
-        SetControlTop3(GetAnswerText6Ref6(Me), _labelPosition.Y)
-        SetControlTop3(GetAnswerText7Ref6(Me), _checkLocation.Y)
-        SetControlTop3(GetAnswerText8Ref6(Me), _hintPosition.Y)
+        SetControlTop3(GetAnswerText1Ref5(Me), _answer1Location.Y)
+        SetControlTop3(GetAnswerText2Ref6(Me), _answer2Location.Y)
+        SetControlTop3(GetAnswerText3Ref6(Me), _answer3Location.Y)
+        SetControlTop3(GetAnswerText4Ref6(Me), _answer4Location.Y)
+        SetControlTop3(GetAnswerText5Ref6(Me), _answer5Location.Y)
+        SetControlTop3(GetAnswerText6Ref6(Me), _answer6Location.Y)
+        SetControlTop3(GetAnswerText7Ref6(Me), _answer7Location.Y)
+        SetControlTop3(GetAnswerText8Ref6(Me), _answer8Location.Y)
 
         ' Each check box sits 1 pixel below the top of its answer box.
         SetControlTop3(GetAnswerCheck1Ref4(Me), GetControlTopRef(GetAnswerText1Ref5(Me)) + 1)

@@ -5,7 +5,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' True only while ResetFields is clearing the answer fields.
     ''' </summary>
-    Private _isActive As Boolean
+    Private _isClearingFields As Boolean
 
     ''' <summary>
     ''' Picks where focus lands from the media panel's visibility. Any exception is passed to
@@ -41,7 +41,7 @@ Partial Public Class MainForm
                 End If
             Else
                 FocusControl4(GetAnswerTextBoxB(Me))
-                _pendingIndex = 1
+                _focusedField = 1
             End If
 
         Catch ex As Exception
@@ -131,7 +131,7 @@ Partial Public Class MainForm
     Private Sub ResetFields()
         ' Held True across all the clears below and set False only after the last one. With no
         ' Try/Finally, an exception from a setter leaves it True.
-        _isActive = True
+        _isClearingFields = True
 
         SetControlText4(GetAnswerInputRef1(Me), "")
 
@@ -155,7 +155,7 @@ Partial Public Class MainForm
         SetControlText4(GetAnswerText7Ref2(Me), "")
         SetControlText4(GetAnswerText8Ref2(Me), "")
 
-        _isActive = False
+        _isClearingFields = False
     End Sub
 
     ''' <summary>

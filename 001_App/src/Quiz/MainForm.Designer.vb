@@ -26,10 +26,10 @@ Partial Public Class MainForm
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        _currentPath = ""
-        _pendingPath = ""
+        _questionSoundPath = ""
+        _answerSoundPath = ""
         ' UpdatePositions records the answer tops only while this marker is set.
-        _cardLocation.Y = -100
+        _answer1Location.Y = -100
         _mediaHost = New bi.PlaybackSession()
         Try
             _mediaPlayer = New WMPLib.WindowsMediaPlayer()

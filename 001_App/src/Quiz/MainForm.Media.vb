@@ -6,19 +6,19 @@ Namespace Quiz
         Inherits System.Windows.Forms.Form
 
         Private _activeItem As Domain.Card
-        Private _position As Integer
+        Private _answerBoxTop As Integer
         Private _mediaPlayer As WMPLib.WindowsMediaPlayer
-        Private _pendingIndex As Integer
+        Private _focusedField As Integer
 
         Private Sub StartPlayback(ByVal showMessages As Boolean)
             Try
                 If IsControlFocusedTwo2(GetQuestionTextValue(Me)) Then
-                    If GetTextLengthTwo(_currentPath) > 0 Then
+                    If GetTextLengthTwo(_questionSoundPath) > 0 Then
                         IsReadyForAnswer(Me)
-                        SetTextBufferValue(_mediaHost, _currentPath)
+                        SetTextBufferValue(_mediaHost, _questionSoundPath)
                         If GetTextBufferLength(_mediaHost) = 2 Then
                             If _mediaPlayer IsNot Nothing Then
-                                SetPlayerUrl(_mediaPlayer, _currentPath)
+                                SetPlayerUrl(_mediaPlayer, _questionSoundPath)
                                 PlayMedia(GetPlayerControls2(_mediaPlayer))
                                 _mediaHost.IsPlaying = True
                             End If
@@ -36,12 +36,12 @@ Namespace Quiz
                         SetFormMenuTwo2(Me, GetMainMenuTwo(Me))
                     End If
                 ElseIf IsControlFocusedTwo2(GetAnswerTextTwo(Me)) Then
-                    If GetTextLengthTwo(_pendingPath) > 0 Then
+                    If GetTextLengthTwo(_answerSoundPath) > 0 Then
                         IsReadyForAnswer(Me)
-                        SetTextBufferValue(_mediaHost, _pendingPath)
+                        SetTextBufferValue(_mediaHost, _answerSoundPath)
                         If GetTextBufferLength(_mediaHost) = 2 Then
                             If _mediaPlayer IsNot Nothing Then
-                                SetPlayerUrl(_mediaPlayer, _pendingPath)
+                                SetPlayerUrl(_mediaPlayer, _answerSoundPath)
                                 PlayMedia(GetPlayerControls2(_mediaPlayer))
                                 _mediaHost.IsPlaying = True
                             End If
@@ -152,7 +152,7 @@ Namespace Quiz
                     WaitForFinalizersTwo()
                 Catch ex As Exception
                 End Try
-                _dataStore = Logging.LogLevel.None
+                _closeResult = Logging.LogLevel.None
             Catch ex As Exception
                 ReportErrorTwo2(Me, ex, True)
                 SetFormMenuFour(Me, GetMainMenuFour(Me))
@@ -189,7 +189,7 @@ Namespace Quiz
                     If GetInputPanelThree(Me) IsNot Nothing Then
                         SetInputPanelEnabledTwo(GetInputPanelThree(Me), False)
                     End If
-                    _dataStore = Logging.LogLevel.Active
+                    _closeResult = Logging.LogLevel.Active
                     Try
                         SetInputPanelThree(Me, Nothing)
                         ClearMenuItemsTwo(GetMenuItemsTwo(GetMainMenuFive(Me)))
@@ -223,10 +223,10 @@ Namespace Quiz
                 If Not (GetScreenOrientation2() = ScreenOrientation.Angle90 Or GetScreenOrientation2() = ScreenOrientation.Angle270) Then
                     If Not isSquare Then
                         If IsInputPanelEnabled(GetInputPanel(Me)) Then
-                            If _position = 0 Then
-                                _position = GetControlTop(GetAnswerTextBox3(Me))
+                            If _answerBoxTop = 0 Then
+                                _answerBoxTop = GetControlTop(GetAnswerTextBox3(Me))
                             End If
-                            selectedIndex = _pendingIndex
+                            selectedIndex = _focusedField
                             Select Case selectedIndex
                                 Case 2 To 9
                                     SetControlTop(GetAnswerTextBox3(Me), CInt(RoundToNearest(GetInputPanelBounds(GetInputPanel(Me)).Top - GetControlHeight3(GetAnswerTextBox3(Me)) - GetControlHeight3(Me) * 0.09)))
@@ -240,8 +240,8 @@ Namespace Quiz
                             BringControlToFront3(GetAnswerTextBox3(Me))
                             BringControlToFront3(GetMultipleChoicePanel2(Me))
                         Else
-                            If _position <> 0 Then
-                                SetControlTop(GetAnswerTextBox3(Me), _position)
+                            If _answerBoxTop <> 0 Then
+                                SetControlTop(GetAnswerTextBox3(Me), _answerBoxTop)
                                 SetControlTop(GetMultipleChoicePanel2(Me), GetControlTop(GetAnswerTextBox3(Me)) + 1)
                             End If
                         End If
@@ -255,7 +255,7 @@ Namespace Quiz
             If questionFocused Then
                 FocusControl3(GetQuestionTextFour(Me))
             ElseIf IsControlVisible3(GetMultipleChoicePanel2(Me)) Then
-                Select Case _pendingIndex
+                Select Case _focusedField
                     Case 3
                         FocusControl3(GetAnswer2TextBox2(Me))
                     Case 4
@@ -297,8 +297,8 @@ Namespace Quiz
             SetControlTag2(GetInputPicture4(Me), Nothing)
             SetPictureImage(GetInputPicture4(Me), Nothing)
             SetControlVisible4(GetInputPicture4(Me), False)
-            _currentPath = ""
-            _pendingPath = ""
+            _questionSoundPath = ""
+            _answerSoundPath = ""
             SetControlVisible4(GetShowPictureButton2(Me), False)
             SetActionButtonEnabled(GetRemovePictureButton2(Me), False)
             SetControlVisible4(GetPlaySoundButton3(Me), False)
@@ -309,10 +309,10 @@ Namespace Quiz
             SetMenuItemEnabled2(GetSafeMenuItem2(Me), _
                 (GetStringLength2(GetControlText(GetQuestionField(Me))) > 0 _
                     OrElse GetPictureImage2(GetQuestionImageBox(Me)) IsNot Nothing _
-                    OrElse GetStringLength2(_currentPath) > 0) _
+                    OrElse GetStringLength2(_questionSoundPath) > 0) _
                 AndAlso (GetStringLength2(GetControlText(GetAnswerBox(Me))) > 0 _
                     OrElse GetPictureImage2(GetInputImageBox(Me)) IsNot Nothing _
-                    OrElse GetStringLength2(_pendingPath) > 0))
+                    OrElse GetStringLength2(_answerSoundPath) > 0))
             If GetStringLength2(GetControlText(GetQuestionField(Me))) = 0 AndAlso GetStringLength2(GetControlText(GetAnswerBox(Me))) = 0 Then
                 SetMenuItemEnabled2(GetSafeMenuItem2(Me), False)
             End If

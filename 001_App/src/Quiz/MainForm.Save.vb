@@ -11,9 +11,9 @@ Partial Public Class MainForm
 
     Dim _cardTable As DataTable
 
-    <VBFixedString(12)> Dim _questionCode As String
-    Dim _isPictureShown As Boolean
-    Dim _isHidden As Boolean
+    <VBFixedString(12)> Dim _levelText As String
+    Dim _isPortraitLayout As Boolean
+    Dim _isLandscapeLayout As Boolean
 
     Private Function ValidateAndSave() As Boolean
 
@@ -21,13 +21,13 @@ Partial Public Class MainForm
 
         Try
 
-            If Not (GetTextLength2(TrimString(GetControlValue(GetQuestionSource(Me)))) > 0 Or GetControlTag(GetQuestionPictureSource(Me)) IsNot Nothing Or GetTextLength2(_currentPath) > 4) Then
+            If Not (GetTextLength2(TrimString(GetControlValue(GetQuestionSource(Me)))) > 0 Or GetControlTag(GetQuestionPictureSource(Me)) IsNot Nothing Or GetTextLength2(_questionSoundPath) > 4) Then
                 'Frage fehlt
                 MessageDialogs.ShowInfo(FetchProvidedValueOne(), FetchProvidedValueTwo(), MessageBoxDefaultButton.Button1)
                 AssignFormMenu(Me, GetMenuBarSource(Me))
                 FocusTarget(GetQuestionSource(Me))
 
-            ElseIf Not (GetTextLength2(TrimString(GetControlValue(GetAnswerSource(Me)))) > 0 Or GetControlTag(GetInputPictureSource(Me)) IsNot Nothing Or GetTextLength2(_pendingPath) > 4) Then
+            ElseIf Not (GetTextLength2(TrimString(GetControlValue(GetAnswerSource(Me)))) > 0 Or GetControlTag(GetInputPictureSource(Me)) IsNot Nothing Or GetTextLength2(_answerSoundPath) > 4) Then
                 'Antwort fehlt
                 MessageDialogs.ShowInfo(FetchProvidedValueThree(), FetchProvidedValueFour(), MessageBoxDefaultButton.Button1)
                 AssignFormMenu(Me, GetMenuBarSource(Me))
@@ -158,14 +158,14 @@ Partial Public Class MainForm
             oldAnswerSound = ""
 
             'Ton zur Frage
-            If GetStringLength22(_currentPath) > 0 AndAlso FileExists2(_currentPath) Then
-                questionSoundName = GetFileNameOnly(_currentPath)
+            If GetStringLength22(_questionSoundPath) > 0 AndAlso FileExists2(_questionSoundPath) Then
+                questionSoundName = GetFileNameOnly(_questionSoundPath)
                 questionSoundStored = _activeItem.Domain
                 If CompareStringValues(_activeItem.Domain, questionSoundName, False) <> 0 Then
                     If GetStringLength22(oldQuestionSound) = 0 Then
                         oldQuestionSound = _activeItem.Domain
                     End If
-                    questionSoundStored = FindRecords(_store, _currentPath, True)
+                    questionSoundStored = FindRecords(_store, _questionSoundPath, True)
                 End If
                 If CompareStringValues(oldQuestionSound, questionSoundStored, False) = 0 Then
                     oldQuestionSound = ""
@@ -181,14 +181,14 @@ Partial Public Class MainForm
             End If
 
             'Ton zur Antwort
-            If GetStringLength22(_pendingPath) > 0 AndAlso FileExists2(_pendingPath) Then
-                answerSoundName = GetFileNameOnly(_pendingPath)
+            If GetStringLength22(_answerSoundPath) > 0 AndAlso FileExists2(_answerSoundPath) Then
+                answerSoundName = GetFileNameOnly(_answerSoundPath)
                 answerSoundStored = _activeItem.Path
                 If CompareStringValues(_activeItem.Path, answerSoundName, False) <> 0 Then
                     If GetStringLength22(oldAnswerSound) = 0 Then
                         oldAnswerSound = _activeItem.Path
                     End If
-                    answerSoundStored = FindRecords(_store, _pendingPath, True)
+                    answerSoundStored = FindRecords(_store, _answerSoundPath, True)
                 End If
                 If CompareStringValues(oldAnswerSound, answerSoundStored, False) = 0 Then
                     oldAnswerSound = ""
@@ -339,12 +339,12 @@ Partial Public Class MainForm
     Private Sub ShowStatus(ByVal level As Integer)
 
         If level > 0 Then
-            _questionCode = ConcatText(TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsADoAIAA="), IntToText(level))
+            _levelText = ConcatText(TextHelpers.DecodeBase64Unicode("TABlAHYAZQBsADoAIAA="), IntToText(level))
         Else
-            _questionCode = ""
+            _levelText = ""
         End If
 
-        SetControlText3(GetLevelLabelA(Me), _questionCode)
+        SetControlText3(GetLevelLabelA(Me), _levelText)
 
     End Sub 'ShowStatus
 
@@ -353,7 +353,7 @@ Partial Public Class MainForm
         Dim isSquare As Boolean
         Dim margin As Integer = CInt(RoundValue3(GetControlHeight4(GetShowPictureButtonB(Me)) / 8))
 
-        If Not _isModified Then
+        If Not _isLoaded Then
             Exit Sub
         End If
 
@@ -363,11 +363,11 @@ Partial Public Class MainForm
 
             If (GetScreenOrientationB() = ScreenOrientation.Angle90 Or GetScreenOrientationB() = ScreenOrientation.Angle270) OrElse isSquare Then
                 'Querformat
-                _isPictureShown = False
-                If _isHidden Then
+                _isPortraitLayout = False
+                If _isLandscapeLayout Then
                     Exit Sub
                 End If
-                _isHidden = True
+                _isLandscapeLayout = True
 
                 SetControlSizeB(GetPictureInputA(Me), New Size(GetWorkingAreaB(GetPrimaryScreenB()).Height, GetWorkingAreaB(GetPrimaryScreenB()).Height))
                 SetControlSizeB(GetPictureInputQA(Me), GetControlSize2(GetPictureInputA(Me)))
@@ -400,11 +400,11 @@ Partial Public Class MainForm
                 SetControlWidth3(GetMediaPanel(Me), GetControlWidth3(GetAnswerTextBox4(Me)) - 2)
             Else
                 'Hochformat
-                _isHidden = False
-                If _isPictureShown Then
+                _isLandscapeLayout = False
+                If _isPortraitLayout Then
                     Exit Sub
                 End If
-                _isPictureShown = True
+                _isPortraitLayout = True
 
                 SetControlSizeB(GetPictureInputA(Me), New Size(GetWorkingAreaB(GetPrimaryScreenB()).Width, GetWorkingAreaB(GetPrimaryScreenB()).Width))
                 SetControlSizeB(GetPictureInputQA(Me), GetControlSize2(GetPictureInputA(Me)))
@@ -475,18 +475,18 @@ Partial Public Class MainForm
 
     Private Sub HandleFieldChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        _pendingIndex = 0
+        _focusedField = 0
 
         SetMediaEnabledB(GetShowPictureButtonC(Me), GetPictureImageA(GetPictureInputQB(Me)) IsNot Nothing)
         SetMediaEnabledB(GetRemovePictureButtonB(Me), IsMediaEnabledB(GetShowPictureButtonC(Me)))
-        SetMediaEnabledB(GetPlaySoundButtonB(Me), GetTextLengthA(_currentPath) > 0)
+        SetMediaEnabledB(GetPlaySoundButtonB(Me), GetTextLengthA(_questionSoundPath) > 0)
         SetMediaEnabledB(GetRemoveSoundButtonB(Me), IsMediaEnabledB(GetPlaySoundButtonB(Me)))
 
     End Sub 'HandleFieldChanged
 
     Private Sub ResetState(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        _pendingIndex = 0
+        _focusedField = 0
 
     End Sub 'ResetState
 
@@ -496,18 +496,18 @@ Partial Public Class MainForm
 
     Private Sub HandleInputChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        _pendingIndex = 1
+        _focusedField = 1
 
         SetMediaEnabledC(GetShowPictureButtonD(Me), GetPictureImageB(GetPictureInputB(Me)) IsNot Nothing)
         SetMediaEnabledC(GetRemovePictureButtonC(Me), IsMediaEnabledC(GetShowPictureButtonD(Me)))
-        SetMediaEnabledC(GetPlaySoundButtonC(Me), GetTextLengthB(_pendingPath) > 0)
+        SetMediaEnabledC(GetPlaySoundButtonC(Me), GetTextLengthB(_answerSoundPath) > 0)
         SetMediaEnabledC(GetRemoveSoundButtonC(Me), IsMediaEnabledC(GetPlaySoundButtonC(Me)))
 
     End Sub 'HandleInputChanged
 
     Private Sub MarkDirty(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        _pendingIndex = 1
+        _focusedField = 1
 
     End Sub 'MarkDirty
 
