@@ -171,23 +171,23 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub ResetView(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnQuestionTextChanged(ByVal sender As Object, ByVal e As EventArgs)
         TriggerIre(Me)
     End Sub
 
-    Private Sub PrepareSession(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnAnswerTextChanged(ByVal sender As Object, ByVal e As EventArgs)
         TriggerIreTwo(Me)
     End Sub
 
-    Private Sub ShowPageOptions(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnQuestionPictureClicked(ByVal sender As Object, ByVal e As EventArgs)
         HideControl(GetQuestionPicture2(Me))
     End Sub
 
-    Private Sub ToggleOption(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnAnswerPictureClicked(ByVal sender As Object, ByVal e As EventArgs)
         HideControlTwo(GetInputPicture2(Me))
     End Sub
 
-    Private Sub SaveFiles(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRemovePictureClicked(ByVal sender As Object, ByVal e As EventArgs)
 
         Try
             If IsControlFocusedTwo(GetQuestionTextBoxTwo(Me)) Then
@@ -232,11 +232,11 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub ReloadFiles(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnInsertPictureClicked(ByVal sender As Object, ByVal e As EventArgs)
         TriggerIqx(Me)
     End Sub
 
-    Private Sub OpenFiles(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnInsertSoundClicked(ByVal sender As Object, ByVal e As EventArgs)
 
         Try
             ResetInputStateTwo(Me)
@@ -279,7 +279,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub ConfirmAndSave(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRemoveSoundClicked(ByVal sender As Object, ByVal e As EventArgs)
 
         Try
             ResetInputStateThree(Me)
@@ -330,7 +330,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub ReleaseResources(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnPlaySoundClicked(ByVal sender As Object, ByVal e As EventArgs)
         If _mediaHost.IsPlaying Then
             UpdateQuestionDisplay(Me)
         Else

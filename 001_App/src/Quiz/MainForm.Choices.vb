@@ -11,7 +11,7 @@ Partial Public Class MainForm
     ''' Picks where focus lands from the media panel's visibility. Any exception is passed to
     ''' ReportExceptionStateB instead of leaving this method.
     ''' </summary>
-    Private Sub RunMainLoop()
+    Private Sub ToggleChoicePanel()
         Try
             InvokeIrw(Me)
             ' Receives the inverse of the media panel's visibility, read before any focus change.
@@ -116,8 +116,8 @@ Partial Public Class MainForm
     ''' reads False while a parent is hidden, so the answer input can get tab index 1 even when True
     ''' was passed.
     ''' </summary>
-    Private Sub SetEnabled(ByVal enabled As Boolean)
-        SetControlVisible6(GetMultipleChoicePanel3(Me), enabled)
+    Private Sub SetChoicePanelVisible(ByVal showPanel As Boolean)
+        SetControlVisible6(GetMultipleChoicePanel3(Me), showPanel)
 
         If GetControlVisible2(GetMultipleChoicePanel3(Me)) Then
             ' Brought to the front so it is drawn over any overlapping controls while shown.
@@ -163,7 +163,7 @@ Partial Public Class MainForm
     ''' pair if its box is ticked and another if not, then followed by a fixed separator. Answers
     ''' blank after trimming are skipped, ticked or not. Always returns True.
     ''' </summary>
-    Private Function ValidateFields() As Boolean
+    Private Function CopyChoicesToAnswer() As Boolean
         Dim markup As String = ""
         Dim hasChecked As Boolean = False
 

@@ -213,25 +213,25 @@ Partial Public Class MainForm
         AddHandler Me.Load, AddressOf ArrangeLayout
         AddHandler Me.Resize, AddressOf RefreshView
         AddHandler Me.KeyDown, AddressOf HandleHardwareKey
-        AddHandler Me.miCancel.Click, AddressOf HandleFormClosed
-        AddHandler Me.miSave.Click, AddressOf HandleFormShown
+        AddHandler Me.miCancel.Click, AddressOf CancelAndClose
+        AddHandler Me.miSave.Click, AddressOf SaveAndClose
         AddHandler Me.InputPanel1.EnabledChanged, AddressOf UpdateDisplay
-        AddHandler Me.picInputQ.Click, AddressOf ShowPageOptions
-        AddHandler Me.picInput.Click, AddressOf ToggleOption
-        AddHandler Me.cmdInsertSound.Click, AddressOf OpenFiles
-        AddHandler Me.cmdPlaySound.Click, AddressOf ReleaseResources
-        AddHandler Me.cmdRemoveSound.Click, AddressOf ConfirmAndSave
-        AddHandler Me.cmdInsertPicture.Click, AddressOf ReloadFiles
-        AddHandler Me.cmdShowPicture.Click, AddressOf UpdateLayout
-        AddHandler Me.cmdRemovePicture.Click, AddressOf SaveFiles
-        AddHandler Me.cmdMC_Template.Click, AddressOf HandleShown
-        AddHandler Me.txtQuestion.TextChanged, AddressOf ResetView
-        AddHandler Me.txtQuestion.GotFocus, AddressOf HandleFieldChanged
-        AddHandler Me.txtQuestion.Click, AddressOf ResetState
+        AddHandler Me.picInputQ.Click, AddressOf OnQuestionPictureClicked
+        AddHandler Me.picInput.Click, AddressOf OnAnswerPictureClicked
+        AddHandler Me.cmdInsertSound.Click, AddressOf OnInsertSoundClicked
+        AddHandler Me.cmdPlaySound.Click, AddressOf OnPlaySoundClicked
+        AddHandler Me.cmdRemoveSound.Click, AddressOf OnRemoveSoundClicked
+        AddHandler Me.cmdInsertPicture.Click, AddressOf OnInsertPictureClicked
+        AddHandler Me.cmdShowPicture.Click, AddressOf OnShowPictureClicked
+        AddHandler Me.cmdRemovePicture.Click, AddressOf OnRemovePictureClicked
+        AddHandler Me.cmdMC_Template.Click, AddressOf OnMcTemplateClicked
+        AddHandler Me.txtQuestion.TextChanged, AddressOf OnQuestionTextChanged
+        AddHandler Me.txtQuestion.GotFocus, AddressOf OnQuestionGotFocus
+        AddHandler Me.txtQuestion.Click, AddressOf OnQuestionClicked
         AddHandler Me.txtQuestion.KeyDown, AddressOf HandleKeyDown
-        AddHandler Me.txtAnswer.TextChanged, AddressOf PrepareSession
-        AddHandler Me.txtAnswer.GotFocus, AddressOf HandleInputChanged
-        AddHandler Me.txtAnswer.Click, AddressOf MarkDirty
+        AddHandler Me.txtAnswer.TextChanged, AddressOf OnAnswerTextChanged
+        AddHandler Me.txtAnswer.GotFocus, AddressOf OnAnswerGotFocus
+        AddHandler Me.txtAnswer.Click, AddressOf OnAnswerClicked
         AddHandler Me.txtAnswer.KeyUp, AddressOf HandleKeyUp
         AddHandler Me.txtAnswer1.GotFocus, AddressOf SetStageTwo
         AddHandler Me.txtAnswer2.GotFocus, AddressOf SetStageThree

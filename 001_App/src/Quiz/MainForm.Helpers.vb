@@ -3,11 +3,11 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
     Friend Shared Sub ApplyCardEditState(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, MainForm).UpdateButtons(value)
+        DirectCast(form, MainForm).SetWaitCursor(value)
     End Sub
 
     Friend Shared Sub ApplyIrvState(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, MainForm).SetEnabled(value)
+        DirectCast(form, MainForm).SetChoicePanelVisible(value)
     End Sub
 
     Friend Shared Sub AssignFormMenu(ByVal form As Object, ByVal menu As Object)
@@ -227,11 +227,11 @@ Partial Public Class MainForm
     End Function
 
     Friend Shared Sub ForwardSenderEvent(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
-        DirectCast(form, MainForm).HandleFormClosed(sender, DirectCast(e, System.EventArgs))
+        DirectCast(form, MainForm).CancelAndClose(sender, DirectCast(e, System.EventArgs))
     End Sub
 
     Friend Shared Sub ForwardSenderEventTwo(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
-        DirectCast(form, MainForm).HandleFormShown(sender, DirectCast(e, System.EventArgs))
+        DirectCast(form, MainForm).SaveAndClose(sender, DirectCast(e, System.EventArgs))
     End Sub
 
     Friend Shared Function GetAnswer1CheckBox2(ByVal form As Object) As Object
@@ -1688,11 +1688,11 @@ Partial Public Class MainForm
     End Function
 
     Friend Shared Sub InvokeIrt(ByVal form As Object)
-        DirectCast(form, MainForm).RunMainLoop()
+        DirectCast(form, MainForm).ToggleChoicePanel()
     End Sub
 
     Friend Shared Sub InvokeIrv(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, MainForm).SetEnabled(value)
+        DirectCast(form, MainForm).SetChoicePanelVisible(value)
     End Sub
 
     Friend Shared Sub InvokeIrw(ByVal form As Object)
@@ -1708,7 +1708,7 @@ Partial Public Class MainForm
     End Sub
 
     Friend Shared Function IsAnswerComplete(ByVal form As Object) As Boolean
-        Return DirectCast(form, MainForm).ValidateFields()
+        Return DirectCast(form, MainForm).CopyChoicesToAnswer()
     End Function
 
     Friend Shared Function IsButtonEnabledThree(ByVal button As Object) As Boolean
@@ -1956,7 +1956,7 @@ Partial Public Class MainForm
     End Sub
 
     Friend Shared Sub SetAnswerFormState(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, MainForm).SetEnabled(value)
+        DirectCast(form, MainForm).SetChoicePanelVisible(value)
     End Sub
 
     Friend Shared Sub SetAutoScrollPosition(ByVal control As Object, ByVal value As System.Drawing.Point)
@@ -2236,15 +2236,15 @@ Partial Public Class MainForm
     End Sub
 
     Friend Shared Sub SetInputState(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, MainForm).SetEnabled(value)
+        DirectCast(form, MainForm).SetChoicePanelVisible(value)
     End Sub
 
     Friend Shared Sub SetInputStateTwo(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, MainForm).SetEnabled(value)
+        DirectCast(form, MainForm).SetChoicePanelVisible(value)
     End Sub
 
     Friend Shared Sub SetIrlFlag(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, MainForm).UpdateButtons(value)
+        DirectCast(form, MainForm).SetWaitCursor(value)
     End Sub
 
     Friend Shared Sub SetKeyPreview(ByVal form As Object, ByVal value As Boolean)

@@ -95,7 +95,7 @@ Namespace Quiz
             End Try
         End Sub
 
-        Private Sub UpdateLayout()
+        Private Sub OnShowPictureClicked()
             Try
                 If IsControlVisibleThree2(GetQuestionPicture3(Me)) Then
                     HideControl2(GetQuestionPicture3(Me))
@@ -139,7 +139,7 @@ Namespace Quiz
             End Try
         End Sub
 
-        Private Sub HandleFormClosed(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub CancelAndClose(ByVal sender As Object, ByVal e As EventArgs)
             Try
                 UpdateQuestionDisplayTwo(Me)
                 If GetInputPanelTwo(Me) IsNot Nothing Then
@@ -173,7 +173,7 @@ Namespace Quiz
             CloseForm(Me)
         End Sub
 
-        Private Sub HandleFormShown(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub SaveAndClose(ByVal sender As Object, ByVal e As EventArgs)
             Try
                 UpdateQuestionDisplayThree(Me)
                 IsAnswerComplete(Me)
@@ -318,7 +318,7 @@ Namespace Quiz
             End If
         End Sub
 
-        Private Function NormalizePath(ByVal text As String) As String
+        Private Function NormalizeText(ByVal text As String) As String
             Dim count As Integer
             Dim result As String
             Dim position As Integer

@@ -459,7 +459,7 @@ Partial Public Class MainForm
 
     End Sub 'LayoutControls
 
-    Private Sub UpdateButtons(ByVal busy As Boolean)
+    Private Sub SetWaitCursor(ByVal busy As Boolean)
 
         If busy Then
             SetCurrentCursor(GetWaitCursor())
@@ -471,9 +471,9 @@ Partial Public Class MainForm
 
         RefreshControl2(Me)
 
-    End Sub 'UpdateButtons
+    End Sub 'SetWaitCursor
 
-    Private Sub HandleFieldChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnQuestionGotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
 
         _focusedField = 0
 
@@ -482,19 +482,19 @@ Partial Public Class MainForm
         SetMediaEnabledB(GetPlaySoundButtonB(Me), GetTextLengthA(_questionSoundPath) > 0)
         SetMediaEnabledB(GetRemoveSoundButtonB(Me), IsMediaEnabledB(GetPlaySoundButtonB(Me)))
 
-    End Sub 'HandleFieldChanged
+    End Sub 'OnQuestionGotFocus
 
-    Private Sub ResetState(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnQuestionClicked(ByVal sender As Object, ByVal e As System.EventArgs)
 
         _focusedField = 0
 
-    End Sub 'ResetState
+    End Sub 'OnQuestionClicked
 
     Private Sub HandleKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
     End Sub 'HandleKeyDown
 
-    Private Sub HandleInputChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnAnswerGotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
 
         _focusedField = 1
 
@@ -503,23 +503,23 @@ Partial Public Class MainForm
         SetMediaEnabledC(GetPlaySoundButtonC(Me), GetTextLengthB(_answerSoundPath) > 0)
         SetMediaEnabledC(GetRemoveSoundButtonC(Me), IsMediaEnabledC(GetPlaySoundButtonC(Me)))
 
-    End Sub 'HandleInputChanged
+    End Sub 'OnAnswerGotFocus
 
-    Private Sub MarkDirty(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnAnswerClicked(ByVal sender As Object, ByVal e As System.EventArgs)
 
         _focusedField = 1
 
-    End Sub 'MarkDirty
+    End Sub 'OnAnswerClicked
 
     Private Sub HandleKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
     End Sub 'HandleKeyUp
 
-    Private Sub HandleShown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnMcTemplateClicked(ByVal sender As Object, ByVal e As System.EventArgs)
 
         InvokeIrt(Me)
 
-    End Sub 'HandleShown
+    End Sub 'OnMcTemplateClicked
 
 End Class
 End Namespace
