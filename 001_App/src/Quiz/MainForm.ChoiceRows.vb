@@ -18,39 +18,39 @@ Partial Public Class MainForm
 
 
     Private Function ParseSegments(ByVal card As Domain.Card) As Boolean
-        Dim Chuoi As String
+        Dim answerText As String
         Dim hasGroup As Boolean = False
         Dim isList As Boolean = False
-        Dim kq As Boolean = False
-        Dim MangTin() As String
+        Dim result As Boolean = False
+        Dim pieces() As String
         Dim arrSeparators As Char()
-        Dim kqCT2 As String
-        Dim iCheck As Integer
-        Dim mauthu As String
+        Dim choicesText As String
+        Dim slot As Integer
+        Dim choiceText As String
         Dim isCorrect As Boolean
 
-        Chuoi = TrimStringAlt(card.Label)
+        answerText = TrimStringAlt(card.Label)
         SetAnswerFormState(Me, False)
 
-        If GetStringLengthRef(Chuoi) > 0 Then
+        If GetStringLengthRef(answerText) > 0 Then
             ' The card counts as a group only when it starts with one of the two start markers and
             ' the matching end marker is found at index 3 or later, so a start marker with nothing
             ' after it is not enough.
-            If (StringStartsWith(Chuoi, TextHelpers.DecodeBase64Unicode("ewAqACMA")) AndAlso StringIndexOf(Chuoi, TextHelpers.DecodeBase64Unicode("IwAqAH0A")) >= 3) OrElse (StringStartsWith(Chuoi, TextHelpers.DecodeBase64Unicode("ewAqAD4A")) AndAlso StringIndexOf(Chuoi, TextHelpers.DecodeBase64Unicode("PAAqAH0A")) >= 3) Then
+            If (StringStartsWith(answerText, TextHelpers.DecodeBase64Unicode("ewAqACMA")) AndAlso StringIndexOf(answerText, TextHelpers.DecodeBase64Unicode("IwAqAH0A")) >= 3) OrElse (StringStartsWith(answerText, TextHelpers.DecodeBase64Unicode("ewAqAD4A")) AndAlso StringIndexOf(answerText, TextHelpers.DecodeBase64Unicode("PAAqAH0A")) >= 3) Then
                 hasGroup = True
-                kq = True
+                result = True
             End If
 
             ' The list form uses shorter markers, so the end marker only has to appear at index 2
             ' or later. A list card is split on a single character later on, not on whole
             ' separators.
-            If Not hasGroup AndAlso StringStartsWith(Chuoi, TextHelpers.DecodeBase64Unicode("ewAjAA==")) AndAlso StringIndexOf(Chuoi, TextHelpers.DecodeBase64Unicode("IwB9AA==")) >= 2 Then
+            If Not hasGroup AndAlso StringStartsWith(answerText, TextHelpers.DecodeBase64Unicode("ewAjAA==")) AndAlso StringIndexOf(answerText, TextHelpers.DecodeBase64Unicode("IwB9AA==")) >= 2 Then
                 hasGroup = True
-                kq = True
+                result = True
                 isList = True
-            ElseIf StringStartsWith(Chuoi, TextHelpers.DecodeBase64Unicode("ewA+AA==")) AndAlso StringIndexOf(Chuoi, TextHelpers.DecodeBase64Unicode("PAB9AA==")) >= 2 Then
+            ElseIf StringStartsWith(answerText, TextHelpers.DecodeBase64Unicode("ewA+AA==")) AndAlso StringIndexOf(answerText, TextHelpers.DecodeBase64Unicode("PAB9AA==")) >= 2 Then
                 hasGroup = True
-                kq = True
+                result = True
                 isList = True
             End If
         End If
@@ -58,85 +58,85 @@ Partial Public Class MainForm
         ' The marker rewrite only applies to the non-list form. List cards keep their markers so
         ' the single-character split below still finds them.
         If Not isList Then
-            Chuoi = StringReplace(StringReplace(Chuoi, TextHelpers.DecodeBase64Unicode("ewAqAA=="), TextHelpers.DecodeBase64Unicode("ewA=")), TextHelpers.DecodeBase64Unicode("KgB9AA=="), TextHelpers.DecodeBase64Unicode("fQA="))
+            answerText = StringReplace(StringReplace(answerText, TextHelpers.DecodeBase64Unicode("ewAqAA=="), TextHelpers.DecodeBase64Unicode("ewA=")), TextHelpers.DecodeBase64Unicode("KgB9AA=="), TextHelpers.DecodeBase64Unicode("fQA="))
         End If
 
         ' With no recognised group this returns False, and the answer form stays in the state set
         ' above.
         If Not hasGroup Then
-            Return kq
+            Return result
         End If
 
         arrSeparators = New Char() {ConvertStringToChar(TextHelpers.DecodeBase64Unicode("fQA="))}
         ' The looked-up text is cut to run from the first opening marker through the last closing
         ' marker. The +1 keeps that closing marker.
-        kqCT2 = QueryReportSource(_store, TrimStringAlt(Chuoi))
-        kqCT2 = SubstringFrom(kqCT2, StringIndexOf(kqCT2, TextHelpers.DecodeBase64Unicode("ewA=")))
-        kqCT2 = SubstringRange(kqCT2, 0, StringLastIndexOf(kqCT2, TextHelpers.DecodeBase64Unicode("fQA=")) + 1)
+        choicesText = QueryReportSource(_store, TrimStringAlt(answerText))
+        choicesText = SubstringFrom(choicesText, StringIndexOf(choicesText, TextHelpers.DecodeBase64Unicode("ewA=")))
+        choicesText = SubstringRange(choicesText, 0, StringLastIndexOf(choicesText, TextHelpers.DecodeBase64Unicode("fQA=")) + 1)
 
         If isList Then
-            MangTin = SplitStringByChars(kqCT2, arrSeparators)
-        ElseIf StringIndexOf(kqCT2, TextHelpers.DecodeBase64Unicode("fQANAAoAewA=")) > 1 Then
-            MangTin = SplitStringVisualBasic(kqCT2, TextHelpers.DecodeBase64Unicode("fQANAAoAewA="), -1, CompareMethod.Binary)
-        ElseIf StringIndexOf(kqCT2, ConcatFourObjects(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(13)), ConvertCharToString(ConvertIntToChar(10)), TextHelpers.DecodeBase64Unicode("ewA="))) > 1 Then
-            MangTin = SplitStringVisualBasic(kqCT2, ConcatFourObjects(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(13)), ConvertCharToString(ConvertIntToChar(10)), TextHelpers.DecodeBase64Unicode("ewA=")), -1, CompareMethod.Binary)
-        ElseIf StringIndexOf(kqCT2, ConcatThreeStrings(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(13)), TextHelpers.DecodeBase64Unicode("ewA="))) > 1 Then
-            MangTin = SplitStringVisualBasic(kqCT2, ConcatThreeStrings(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(13)), TextHelpers.DecodeBase64Unicode("ewA=")), -1, CompareMethod.Binary)
-        ElseIf StringIndexOf(kqCT2, ConcatThreeStrings(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(10)), TextHelpers.DecodeBase64Unicode("ewA="))) > 1 Then
-            MangTin = SplitStringVisualBasic(kqCT2, ConcatThreeStrings(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(10)), TextHelpers.DecodeBase64Unicode("ewA=")), -1, CompareMethod.Binary)
+            pieces = SplitStringByChars(choicesText, arrSeparators)
+        ElseIf StringIndexOf(choicesText, TextHelpers.DecodeBase64Unicode("fQANAAoAewA=")) > 1 Then
+            pieces = SplitStringVisualBasic(choicesText, TextHelpers.DecodeBase64Unicode("fQANAAoAewA="), -1, CompareMethod.Binary)
+        ElseIf StringIndexOf(choicesText, ConcatFourObjects(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(13)), ConvertCharToString(ConvertIntToChar(10)), TextHelpers.DecodeBase64Unicode("ewA="))) > 1 Then
+            pieces = SplitStringVisualBasic(choicesText, ConcatFourObjects(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(13)), ConvertCharToString(ConvertIntToChar(10)), TextHelpers.DecodeBase64Unicode("ewA=")), -1, CompareMethod.Binary)
+        ElseIf StringIndexOf(choicesText, ConcatThreeStrings(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(13)), TextHelpers.DecodeBase64Unicode("ewA="))) > 1 Then
+            pieces = SplitStringVisualBasic(choicesText, ConcatThreeStrings(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(13)), TextHelpers.DecodeBase64Unicode("ewA=")), -1, CompareMethod.Binary)
+        ElseIf StringIndexOf(choicesText, ConcatThreeStrings(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(10)), TextHelpers.DecodeBase64Unicode("ewA="))) > 1 Then
+            pieces = SplitStringVisualBasic(choicesText, ConcatThreeStrings(TextHelpers.DecodeBase64Unicode("fQA="), ConvertCharToString(ConvertIntToChar(10)), TextHelpers.DecodeBase64Unicode("ewA=")), -1, CompareMethod.Binary)
         Else
-            MangTin = SplitStringVisualBasic(kqCT2, TextHelpers.DecodeBase64Unicode("fQB7AA=="), -1, CompareMethod.Binary)
+            pieces = SplitStringVisualBasic(choicesText, TextHelpers.DecodeBase64Unicode("fQB7AA=="), -1, CompareMethod.Binary)
         End If
 
-        If MangTin.Length > 0 Then
-            iCheck = 0
-            mauthu = ""
-            For Labb_index As Integer = 0 To MangTin.Length - 1
-                MangTin(Labb_index) = TrimStringAlt(MangTin(Labb_index))
-                If GetStringLengthRef(MangTin(Labb_index)) > 0 Then
+        If pieces.Length > 0 Then
+            slot = 0
+            choiceText = ""
+            For pieceIndex As Integer = 0 To pieces.Length - 1
+                pieces(pieceIndex) = TrimStringAlt(pieces(pieceIndex))
+                If GetStringLengthRef(pieces(pieceIndex)) > 0 Then
                     ' Splitting strips the marker characters at the cut points. Pieces longer than
                     ' 3 characters get them back, so the correct-answer prefix test below sees
                     ' whole markers.
-                    If GetStringLengthRef(MangTin(Labb_index)) > 3 AndAlso Not StringStartsWith(MangTin(Labb_index), TextHelpers.DecodeBase64Unicode("ewA=")) Then
-                        MangTin(Labb_index) = ConcatTwoObjects(TextHelpers.DecodeBase64Unicode("ewA="), MangTin(Labb_index))
+                    If GetStringLengthRef(pieces(pieceIndex)) > 3 AndAlso Not StringStartsWith(pieces(pieceIndex), TextHelpers.DecodeBase64Unicode("ewA=")) Then
+                        pieces(pieceIndex) = ConcatTwoObjects(TextHelpers.DecodeBase64Unicode("ewA="), pieces(pieceIndex))
                     End If
-                    If GetStringLengthRef(MangTin(Labb_index)) > 3 AndAlso Not StringEndsWith(MangTin(Labb_index), TextHelpers.DecodeBase64Unicode("fQA=")) Then
-                        MangTin(Labb_index) = ConcatTwoObjects(MangTin(Labb_index), TextHelpers.DecodeBase64Unicode("fQA="))
+                    If GetStringLengthRef(pieces(pieceIndex)) > 3 AndAlso Not StringEndsWith(pieces(pieceIndex), TextHelpers.DecodeBase64Unicode("fQA=")) Then
+                        pieces(pieceIndex) = ConcatTwoObjects(pieces(pieceIndex), TextHelpers.DecodeBase64Unicode("fQA="))
                     End If
 
-                    isCorrect = StringStartsWith(MangTin(Labb_index), TextHelpers.DecodeBase64Unicode("ewAjAA=="))
+                    isCorrect = StringStartsWith(pieces(pieceIndex), TextHelpers.DecodeBase64Unicode("ewAjAA=="))
                     ' The displayed text is the piece with all four marker strings removed. Only a
                     ' piece that starts with the first of them is marked correct.
-                    mauthu = TrimStringAlt(StringReplace(StringReplace(StringReplace(StringReplace(MangTin(Labb_index), TextHelpers.DecodeBase64Unicode("ewAjAA=="), ""), TextHelpers.DecodeBase64Unicode("IwB9AA=="), ""), TextHelpers.DecodeBase64Unicode("ewA+AA=="), ""), TextHelpers.DecodeBase64Unicode("PAB9AA=="), ""))
+                    choiceText = TrimStringAlt(StringReplace(StringReplace(StringReplace(StringReplace(pieces(pieceIndex), TextHelpers.DecodeBase64Unicode("ewAjAA=="), ""), TextHelpers.DecodeBase64Unicode("IwB9AA=="), ""), TextHelpers.DecodeBase64Unicode("ewA+AA=="), ""), TextHelpers.DecodeBase64Unicode("PAB9AA=="), ""))
 
                     ' Pieces that are empty after stripping take no slot, so the options fill
                     ' slots 1 to 8 with no gaps. Any piece past the eighth is dropped.
-                    If GetStringLengthRef(mauthu) > 0 Then
-                        iCheck = iCheck + 1
-                        Select Case iCheck
+                    If GetStringLengthRef(choiceText) > 0 Then
+                        slot = slot + 1
+                        Select Case slot
                             Case 1
-                                SetControlTextRef3(GetAnswerText1Ref3(Me), mauthu)
+                                SetControlTextRef3(GetAnswerText1Ref3(Me), choiceText)
                                 SetCheckBoxCheckedRef(GetAnswerCheck1Ref3(Me), isCorrect)
                             Case 2
-                                SetControlTextRef3(GetAnswerText2Ref4(Me), mauthu)
+                                SetControlTextRef3(GetAnswerText2Ref4(Me), choiceText)
                                 SetCheckBoxCheckedRef(GetAnswerCheck2Ref3(Me), isCorrect)
                             Case 3
-                                SetControlTextRef3(GetAnswerText3Ref4(Me), mauthu)
+                                SetControlTextRef3(GetAnswerText3Ref4(Me), choiceText)
                                 SetCheckBoxCheckedRef(GetAnswerCheck3Ref3(Me), isCorrect)
                             Case 4
-                                SetControlTextRef3(GetAnswerText4Ref4(Me), mauthu)
+                                SetControlTextRef3(GetAnswerText4Ref4(Me), choiceText)
                                 SetCheckBoxCheckedRef(GetAnswerCheck4Ref3(Me), isCorrect)
                             Case 5
-                                SetControlTextRef3(GetAnswerText5Ref4(Me), mauthu)
+                                SetControlTextRef3(GetAnswerText5Ref4(Me), choiceText)
                                 SetCheckBoxCheckedRef(GetAnswerCheck5Ref3(Me), isCorrect)
                             Case 6
-                                SetControlTextRef3(GetAnswerText6Ref4(Me), mauthu)
+                                SetControlTextRef3(GetAnswerText6Ref4(Me), choiceText)
                                 SetCheckBoxCheckedRef(GetAnswerCheck6Ref3(Me), isCorrect)
                             Case 7
-                                SetControlTextRef3(GetAnswerText7Ref4(Me), mauthu)
+                                SetControlTextRef3(GetAnswerText7Ref4(Me), choiceText)
                                 SetCheckBoxCheckedRef(GetAnswerCheck7Ref3(Me), isCorrect)
                             Case 8
-                                SetControlTextRef3(GetAnswerText8Ref4(Me), mauthu)
+                                SetControlTextRef3(GetAnswerText8Ref4(Me), choiceText)
                                 SetCheckBoxCheckedRef(GetAnswerCheck8Ref3(Me), isCorrect)
                         End Select
                     End If
@@ -147,7 +147,7 @@ Partial Public Class MainForm
             SetAnswerFormState(Me, True)
         End If
 
-        Return kq
+        Return result
     End Function
 
     ''' <summary>
@@ -284,7 +284,7 @@ Partial Public Class MainForm
     'text based wrap
     Private Function WrapText(ByRef tb As TextBox) As Boolean
 
-        Dim kq As Boolean = False
+        Dim heightChanged As Boolean = False
         Dim Graphic1 As Graphics
         Dim measureImage As Image
         Dim word() As String
@@ -334,7 +334,7 @@ Partial Public Class MainForm
         ' Returns True when the computed height differs from the current height, even when the
         ' height actually set is raised to the check box minimum.
         If texth <> GetControlHeightRef(tb) Then
-            kq = True
+            heightChanged = True
         End If
 
         If texth <= GetControlHeightRef(GetAnswerCheck1Ref5(Me)) Then
@@ -343,7 +343,7 @@ Partial Public Class MainForm
             SetHeight(tb, texth)
         End If
 
-        Return kq
+        Return heightChanged
     End Function
 #End Region
 
