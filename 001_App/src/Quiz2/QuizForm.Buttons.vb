@@ -3,19 +3,19 @@ Partial Public Class QuizForm
     Inherits System.Windows.Forms.Form
 
     Private _cardDatabase As Interop.DataOperations
-    Private _cardCollection As Results.ResultKind
+    Private _closeResult As Results.ResultKind
     Private _hasError As Boolean
     Private _batchNumber As Integer
     Private _cardCount As Integer
     Private _hardwareButtonOne As Microsoft.WindowsCE.Forms.HardwareButton
     Private _hardwareButtonTwo As Microsoft.WindowsCE.Forms.HardwareButton
-    Private _isModified As Boolean
-    Private _questionText As String
-    Private _answerText As String
+    Private _isLoaded As Boolean
+    Private _answerSoundPath As String
+    Private _questionSoundPath As String
     Private _mediaItem As bi.PlaybackSession
 
     Friend Function GetPageView() As Errors3.ErrorCode
-        Return CType(_cardCollection, Errors3.ErrorCode)
+        Return CType(_closeResult, Errors3.ErrorCode)
     End Function
 
     Friend Sub SetItem(ByVal cardDatabase As Interop.DataOperations)
@@ -79,7 +79,7 @@ Partial Public Class QuizForm
         SetPictureSizeMode(GetQuestionPictureBox(Me), GetPictureSizeMode(GetPicInputControl(Me)))
         SetControlSize(GetQuestionPictureBox(Me), GetControlSize(GetPicInputControl(Me)))
         SetControlLocation(GetQuestionPictureBox(Me), GetControlLocation(GetPicInputControl(Me)))
-        _isModified = True
+        _isLoaded = True
         ApplyLayout(Me)
         SetTextBoxMultiline(GetAnswerTextBox1(Me), Licensing.ProductConfig.IsVerbose)
         SetTextBoxMultiline(GetAnswerTextBox2(Me), Licensing.ProductConfig.IsVerbose)
@@ -196,20 +196,20 @@ Partial Public Class QuizForm
         Try
             RefreshLoxStateB(Me)
             If GetControlFocusedC(GetQuestionTextBoxC(Me)) Then
-                _answerText = CStr(GetCurrentSource())
-                If GetStringLength(_answerText) = 0 Then
+                _questionSoundPath = CStr(GetCurrentSource())
+                If GetStringLength(_questionSoundPath) = 0 Then
                     Return
                 End If
-                If Not FileExists(_answerText) Then
+                If Not FileExists(_questionSoundPath) Then
                     Return
                 End If
                 RefreshPictureStateC(Me)
             ElseIf GetControlFocusedC(GetAnswerTextBoxD(Me)) Then
-                _questionText = CStr(GetCurrentSource())
-                If GetStringLength(_questionText) = 0 Then
+                _answerSoundPath = CStr(GetCurrentSource())
+                If GetStringLength(_answerSoundPath) = 0 Then
                     Return
                 End If
-                If Not FileExists(_questionText) Then
+                If Not FileExists(_answerSoundPath) Then
                     Return
                 End If
                 RefreshPictureStateC(Me)
@@ -221,7 +221,7 @@ Partial Public Class QuizForm
                 End If
                 SetFormMenuC(Me, GetMainMenuBarC(Me))
             End If
-            SetControlVisibleC(GetPlaySoundButtonB(Me), FileExists(_answerText) OrElse FileExists(_questionText))
+            SetControlVisibleC(GetPlaySoundButtonB(Me), FileExists(_questionSoundPath) OrElse FileExists(_answerSoundPath))
             SetButtonEnabledC(GetPlaySoundButtonB(Me), GetControlVisibleC(GetPlaySoundButtonB(Me)))
             SetButtonEnabledC(GetRemoveSoundButtonB(Me), IsButtonEnabledC(GetPlaySoundButtonB(Me)))
         Catch ex As Exception
@@ -239,22 +239,22 @@ Partial Public Class QuizForm
             Catch ex As Exception
             End Try
             If IsControlFocused(GetQuestionText(Me)) Then
-                If GetTextLength(_answerText) > 0 Then
+                If GetTextLength(_questionSoundPath) > 0 Then
                     If Common.MessageDialogs.AskYesNoConfirm(CStr(FetchPrimaryResource()), CStr(FetchSecondaryResource()), System.Windows.Forms.MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
                         AssignMenu(Me, GetMainMenu2(Me))
-                        _answerText = ""
-                        SetControlVisible2(GetPlaySoundButton2(Me), FileExists2(_answerText) OrElse FileExists2(_questionText))
+                        _questionSoundPath = ""
+                        SetControlVisible2(GetPlaySoundButton2(Me), FileExists2(_questionSoundPath) OrElse FileExists2(_answerSoundPath))
                         SetSoundButtonState(GetPlaySoundButton2(Me), False)
                         SetSoundButtonState(GetRemoveSoundButton2(Me), IsSoundButtonActive(GetPlaySoundButton2(Me)))
                     End If
                     AssignMenu(Me, GetMainMenu2(Me))
                 End If
             ElseIf IsControlFocused(GetAnswerText(Me)) Then
-                If GetTextLength(_questionText) > 0 Then
+                If GetTextLength(_answerSoundPath) > 0 Then
                     If Common.MessageDialogs.AskYesNoConfirm(CStr(FetchPrimaryResource()), CStr(FetchSecondaryResource()), System.Windows.Forms.MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
                         AssignMenu(Me, GetMainMenu2(Me))
-                        _questionText = ""
-                        SetControlVisible2(GetPlaySoundButton2(Me), FileExists2(_answerText) OrElse FileExists2(_questionText))
+                        _answerSoundPath = ""
+                        SetControlVisible2(GetPlaySoundButton2(Me), FileExists2(_questionSoundPath) OrElse FileExists2(_answerSoundPath))
                         SetSoundButtonState(GetPlaySoundButton2(Me), False)
                         SetSoundButtonState(GetRemoveSoundButton2(Me), IsSoundButtonActive(GetPlaySoundButton2(Me)))
                     End If

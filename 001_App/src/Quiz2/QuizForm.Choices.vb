@@ -5,19 +5,19 @@ Partial Public Class QuizForm
 	''' <summary>
 	''' True only while ResetInputFields is clearing the fields.
 	''' </summary>
-	Dim _isCaptureActive As Boolean
+	Dim _isClearingFields As Boolean
 	''' <summary>
 	''' Only the Y of these points is used. Each holds the recorded top of one answer row, 1 to 8 in
-	''' declaration order, and -100 in _originPoint.Y means none are recorded.
+	''' declaration order, and -100 in _answer1Location.Y means none are recorded.
 	''' </summary>
-	Dim _originPoint As System.Drawing.Point
-	Dim _cornerPoint As System.Drawing.Point
-	Dim _leftPoint As System.Drawing.Point
-	Dim _rightPoint As System.Drawing.Point
-	Dim _bottomPoint As System.Drawing.Point
-	Dim _cmdLocationTwo As System.Drawing.Point
-	Dim _centerPoint As System.Drawing.Point
-	Dim _cmdLocationFour As System.Drawing.Point
+	Dim _answer1Location As System.Drawing.Point
+	Dim _answer2Location As System.Drawing.Point
+	Dim _answer3Location As System.Drawing.Point
+	Dim _answer4Location As System.Drawing.Point
+	Dim _answer5Location As System.Drawing.Point
+	Dim _answer6Location As System.Drawing.Point
+	Dim _answer7Location As System.Drawing.Point
+	Dim _answer8Location As System.Drawing.Point
 
     ''' <summary>
     ''' The panel takes its colour from AnswerTextB first, and the checks and texts then copy the
@@ -89,7 +89,7 @@ Partial Public Class QuizForm
     ''' stays True.
     ''' </summary>
     Private Sub ResetInputFields()
-        _isCaptureActive = True
+        _isClearingFields = True
         SetTextB(GetAnswerTextD(Me), "")
         SetChecked(GetAnswerCheck1B(Me), False)
         SetChecked(GetAnswerCheck2B(Me), False)
@@ -107,7 +107,7 @@ Partial Public Class QuizForm
         SetTextB(GetAnswerText6D(Me), "")
         SetTextB(GetAnswerText7D(Me), "")
         SetTextB(GetAnswerText8D(Me), "")
-        _isCaptureActive = False
+        _isClearingFields = False
     End Sub
 
 	''' <summary>
@@ -204,39 +204,39 @@ Partial Public Class QuizForm
     End Function
 
     ''' <summary>
-    ''' Each row's focus handler records that row's stage, 2 to 9, in _layoutMode. The matching key
+    ''' Each row's focus handler records that row's stage, 2 to 9, in _focusedField. The matching key
     ''' handler below sets the same value, so either event leaves the same mode.
     ''' </summary>
     Private Sub OnFocusStageTwo(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 2
+        _focusedField = 2
     End Sub
 
     Private Sub OnFocusStageThree(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 3
+        _focusedField = 3
     End Sub
 
     Private Sub OnFocusStageFour(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 4
+        _focusedField = 4
     End Sub
 
     Private Sub OnFocusStageFive(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 5
+        _focusedField = 5
     End Sub
 
     Private Sub OnFocusStageSix(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 6
+        _focusedField = 6
     End Sub
 
     Private Sub OnFocusStageSeven(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 7
+        _focusedField = 7
     End Sub
 
     Private Sub OnFocusStageEight(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 8
+        _focusedField = 8
     End Sub
 
     Private Sub OnFocusStageNine(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 9
+        _focusedField = 9
     End Sub
 
     ''' <summary>
@@ -244,50 +244,50 @@ Partial Public Class QuizForm
     ''' places.
     ''' </summary>
     Private Sub OnKeyStageTwo(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 2
+        _focusedField = 2
     End Sub
 
     Private Sub OnKeyStageThree(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 3
+        _focusedField = 3
     End Sub
 
     Private Sub OnKeyStageFour(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 4
+        _focusedField = 4
     End Sub
 
     Private Sub OnKeyStageFive(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 5
+        _focusedField = 5
     End Sub
 
     Private Sub OnKeyStageSix(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 6
+        _focusedField = 6
     End Sub
 
     Private Sub OnKeyStageSeven(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 7
+        _focusedField = 7
     End Sub
 
     Private Sub OnKeyStageEight(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 8
+        _focusedField = 8
     End Sub
 
     Private Sub OnKeyStageNine(ByVal sender As Object, ByVal e As System.EventArgs)
-        _layoutMode = 9
+        _focusedField = 9
     End Sub
 
 	Private Sub UpdatePointPositions()
         ' -100 marks the row tops as not yet recorded. They are read only on the first call that
         ' finds this value, so later calls keep the first positions even after the boxes have been
         ' moved or resized.
-        If (_originPoint.Y = -100) Then
-            _originPoint.Y = ReadControlTop(GetAnswerText1E(Me))
-            _cornerPoint.Y = ReadControlTop(ReadAnswerBox2(Me))
-            _leftPoint.Y = ReadControlTop(ReadAnswerBox3(Me))
-            _rightPoint.Y = ReadControlTop(ReadAnswerBox4(Me))
-            _bottomPoint.Y = ReadControlTop(ReadAnswerBox5(Me))
-            _cmdLocationTwo.Y = ReadControlTop(ReadAnswerBox6(Me))
-            _centerPoint.Y = ReadControlTop(ReadAnswerBox7(Me))
-            _cmdLocationFour.Y = ReadControlTop(ReadAnswerBox8(Me))
+        If (_answer1Location.Y = -100) Then
+            _answer1Location.Y = ReadControlTop(GetAnswerText1E(Me))
+            _answer2Location.Y = ReadControlTop(ReadAnswerBox2(Me))
+            _answer3Location.Y = ReadControlTop(ReadAnswerBox3(Me))
+            _answer4Location.Y = ReadControlTop(ReadAnswerBox4(Me))
+            _answer5Location.Y = ReadControlTop(ReadAnswerBox5(Me))
+            _answer6Location.Y = ReadControlTop(ReadAnswerBox6(Me))
+            _answer7Location.Y = ReadControlTop(ReadAnswerBox7(Me))
+            _answer8Location.Y = ReadControlTop(ReadAnswerBox8(Me))
         End If
 	End Sub
 
@@ -295,7 +295,7 @@ Partial Public Class QuizForm
         Dim ht As Integer
         ' Until UpdatePointPositions has recorded the tops there is nothing to restore, so the
         ' layout is left as it is.
-        If (_originPoint.Y = -100) Then
+        If (_answer1Location.Y = -100) Then
             Return
         End If
         ' Every answer box shrinks back to the height of the first check box, undoing any growth
@@ -314,14 +314,14 @@ Partial Public Class QuizForm
         ' offset.
         AssignScrollPosition(ReadMultipleChoicePanel(Me), New System.Drawing.Point(0, 0))
         RefreshControl2(ReadMultipleChoicePanel(Me))
-        AssignControlTop(ReadAnswerBox1(Me), _originPoint.Y)
-        AssignControlTop(FetchAnswerBox2(Me), _cornerPoint.Y)
-        AssignControlTop(FetchAnswerBox3(Me), _leftPoint.Y)
-        AssignControlTop(FetchAnswerBox4(Me), _rightPoint.Y)
-        AssignControlTop(FetchAnswerBox5(Me), _bottomPoint.Y)
-        AssignControlTop(FetchAnswerBox6(Me), _cmdLocationTwo.Y)
-        AssignControlTop(FetchAnswerBox7(Me), _centerPoint.Y)
-        AssignControlTop(FetchAnswerBox8(Me), _cmdLocationFour.Y)
+        AssignControlTop(ReadAnswerBox1(Me), _answer1Location.Y)
+        AssignControlTop(FetchAnswerBox2(Me), _answer2Location.Y)
+        AssignControlTop(FetchAnswerBox3(Me), _answer3Location.Y)
+        AssignControlTop(FetchAnswerBox4(Me), _answer4Location.Y)
+        AssignControlTop(FetchAnswerBox5(Me), _answer5Location.Y)
+        AssignControlTop(FetchAnswerBox6(Me), _answer6Location.Y)
+        AssignControlTop(FetchAnswerBox7(Me), _answer7Location.Y)
+        AssignControlTop(FetchAnswerBox8(Me), _answer8Location.Y)
         ' Each check box sits one pixel below its box. The top is read back from the box after it
         ' is assigned, so the check follows the restored position.
         AssignControlTop(ReadAnswerCheck1(Me), PeekControlTop(ReadAnswerBox1(Me)) + 1)

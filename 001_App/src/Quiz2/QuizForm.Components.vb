@@ -23,10 +23,10 @@ Partial Public Class QuizForm
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        _answerText = ""
-        _questionText = ""
+        _questionSoundPath = ""
+        _answerSoundPath = ""
         ' UpdatePointPositions records the row tops only while this marker is set.
-        _originPoint.Y = -100
+        _answer1Location.Y = -100
         _mediaItem = New bi.PlaybackSession()
         Try
             _mediaPlayer = New WMPLib.WindowsMediaPlayer()

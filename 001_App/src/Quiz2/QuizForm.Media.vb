@@ -3,20 +3,20 @@ Partial Public Class QuizForm
     Inherits System.Windows.Forms.Form
 
 #Region "Properties"
-    Private _pictureIndex As Integer
+    Private _answerBoxTop As Integer
     Private _mediaPlayer As WMPLib.WindowsMediaPlayer
-    Private _layoutMode As Integer
+    Private _focusedField As Integer
 #End Region
 
     Private Sub OpenMedia(ByVal showMessages As Boolean)
         Try
             If IsFocusedControl(GetQuestionBox(Me)) Then
-                If MeasureText(_answerText) > 0 Then
+                If MeasureText(_questionSoundPath) > 0 Then
                     IsCaptureReady(Me)
-                    SetAnswerValue(_mediaItem, _answerText)
+                    SetAnswerValue(_mediaItem, _questionSoundPath)
                     If GetAnswerLength(_mediaItem) = 2 Then
                         If _mediaPlayer IsNot Nothing Then
-                            SetMediaUrl(_mediaPlayer, _answerText)
+                            SetMediaUrl(_mediaPlayer, _questionSoundPath)
                             PlayMedia(GetMediaControls2(_mediaPlayer))
                             _mediaItem.nla = True
                         End If
@@ -34,12 +34,12 @@ Partial Public Class QuizForm
                     AttachMenu(Me, GetMenuBar(Me))
                 End If
             ElseIf IsFocusedControl(GetAnswerBox(Me)) Then
-                If MeasureText(_questionText) > 0 Then
+                If MeasureText(_answerSoundPath) > 0 Then
                     IsCaptureReady(Me)
-                    SetAnswerValue(_mediaItem, _questionText)
+                    SetAnswerValue(_mediaItem, _answerSoundPath)
                     If GetAnswerLength(_mediaItem) = 2 Then
                         If _mediaPlayer IsNot Nothing Then
-                            SetMediaUrl(_mediaPlayer, _questionText)
+                            SetMediaUrl(_mediaPlayer, _answerSoundPath)
                             PlayMedia(GetMediaControls2(_mediaPlayer))
                             _mediaItem.nla = True
                         End If
@@ -149,7 +149,7 @@ Partial Public Class QuizForm
         If GetInputPanel(Me) IsNot Nothing Then
             SetInputPanelEnabled(GetInputPanel(Me), False)
         End If
-        _cardCollection = Results.ResultKind.None
+        _closeResult = Results.ResultKind.None
         Try
             AssignInputPanel(Me, Nothing)
             ClearMenuItems(GetMenuItems2(GetMenuContainer(Me)))
@@ -173,8 +173,8 @@ Partial Public Class QuizForm
         End If
         HasPendingWork(Me)
         Try
-            If GetTrimmedLength(TrimText(GetControlText(GetQuestionEntry(Me)))) > 0 Or GetControlTag(GetQuestionPicture(Me)) IsNot Nothing Or GetTrimmedLength(_answerText) > 4 Then
-                If GetTrimmedLength(TrimText(GetControlText(GetAnswerControl(Me)))) > 0 Or GetControlTag(GetInputPicture(Me)) IsNot Nothing Or GetTrimmedLength(_questionText) > 4 Then
+            If GetTrimmedLength(TrimText(GetControlText(GetQuestionEntry(Me)))) > 0 Or GetControlTag(GetQuestionPicture(Me)) IsNot Nothing Or GetTrimmedLength(_questionSoundPath) > 4 Then
+                If GetTrimmedLength(TrimText(GetControlText(GetAnswerControl(Me)))) > 0 Or GetControlTag(GetInputPicture(Me)) IsNot Nothing Or GetTrimmedLength(_answerSoundPath) > 4 Then
                     If GetTrimmedLength(TrimText(GetControlText(GetQuestionEntry(Me)))) = 0 And GetTrimmedLength(TrimText(GetControlText(GetAnswerControl(Me)))) = 0 Then
                         Common.MessageDialogs.ShowInfo(CStr(FetchEntryResource()), CStr(FetchQueuedResource()), MessageBoxDefaultButton.Button1)
                         AssignFormMenu(Me, GetMainMenuHolder(Me))
@@ -212,10 +212,10 @@ Partial Public Class QuizForm
             If Not (GetScreenOrientation2() = Microsoft.WindowsCE.Forms.ScreenOrientation.Angle90 Or GetScreenOrientation2() = Microsoft.WindowsCE.Forms.ScreenOrientation.Angle270) Then
                 If Not isSquare Then
                     If IsInputPanelEnabled(GetInputPanelHandle(Me)) Then
-                        If _pictureIndex = 0 Then
-                            _pictureIndex = GetControlTop(GetAnswerBox2(Me))
+                        If _answerBoxTop = 0 Then
+                            _answerBoxTop = GetControlTop(GetAnswerBox2(Me))
                         End If
-                        mode = _layoutMode
+                        mode = _focusedField
                         Select Case mode
                             Case 2 To 9
                                 bounds = GetInputPanelBounds(GetInputPanelHandle(Me))
@@ -231,8 +231,8 @@ Partial Public Class QuizForm
                         BringControlToFront2(GetAnswerBox2(Me))
                         BringControlToFront2(GetMainPanel(Me))
                     Else
-                        If _pictureIndex <> 0 Then
-                            SetControlTop(GetAnswerBox2(Me), _pictureIndex)
+                        If _answerBoxTop <> 0 Then
+                            SetControlTop(GetAnswerBox2(Me), _answerBoxTop)
                             SetControlTop(GetMainPanel(Me), GetControlTop(GetAnswerBox2(Me)) + 1)
                         End If
                     End If
@@ -244,7 +244,7 @@ Partial Public Class QuizForm
         If questionFocused Then
             FocusControl4(GetQuestionBoxText(Me))
         ElseIf IsControlVisible2(GetMainPanel(Me)) Then
-            Select Case _layoutMode
+            Select Case _focusedField
                 Case 3
                     FocusControl4(GetAnswerBox22(Me))
                 Case 4
@@ -288,8 +288,8 @@ Partial Public Class QuizForm
         SetControlTag2(GetInputPicture2(Me), Nothing)
         SetPictureImage2(GetInputPicture2(Me), Nothing)
         SetControlVisible3(GetInputPicture2(Me), False)
-        _answerText = ""
-        _questionText = ""
+        _questionSoundPath = ""
+        _answerSoundPath = ""
         SetControlVisible3(GetShowPictureButton2(Me), False)
         ApplyStateFlag(GetRemovePictureButton2(Me), False)
         SetControlVisible3(GetPlaySoundButton3(Me), False)

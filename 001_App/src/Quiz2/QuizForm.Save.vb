@@ -8,8 +8,8 @@ Partial Public Class QuizForm
     Private _cardTable As DataTable
 
 
-    Private _isAnswerVisible As Boolean
-    Private _isEditMode As Boolean
+    Private _isPortraitLayout As Boolean
+    Private _isLandscapeLayout As Boolean
 
 #End Region
     ''' <summary>
@@ -148,8 +148,8 @@ Partial Public Class QuizForm
 
             RunStepK(Me, True)
 
-            If GetTextLength2(_questionText) >= 0 Then
-                answerSound = QueryDeckByName(_cardDatabase, _questionText, True)
+            If GetTextLength2(_answerSoundPath) >= 0 Then
+                answerSound = QueryDeckByName(_cardDatabase, _answerSoundPath, True)
                 ' A stored sound id is used only if it has at least 32 characters. Anything
                 ' shorter is stored as an empty string.
                 If GetTextLength2(answerSound) >= 32 Then
@@ -160,8 +160,8 @@ Partial Public Class QuizForm
             Else
                 card.Path = ""
             End If
-            If GetTextLength2(_answerText) >= 0 Then
-                questionSound = QueryDeckByName(_cardDatabase, _answerText, True)
+            If GetTextLength2(_questionSoundPath) >= 0 Then
+                questionSound = QueryDeckByName(_cardDatabase, _questionSoundPath, True)
                 If GetTextLength2(questionSound) >= 32 Then
                     card.Domain = questionSound
                 Else
@@ -274,7 +274,7 @@ Partial Public Class QuizForm
 
     ''' <summary>
     ''' Lays the form out side by side for landscape or square screens and stacked for portrait.
-    ''' _isEditMode and _isAnswerVisible record which layout is in place, so each branch runs only
+    ''' _isLandscapeLayout and _isPortraitLayout record which layout is in place, so each branch runs only
     ''' once per orientation change.
     ''' </summary>
     Private Sub LayoutControls()
@@ -283,7 +283,7 @@ Partial Public Class QuizForm
         ' button gives a 5 px unit.
         Dim unit As Integer = CInt(RoundValueAlt(GetControlHeightValue(GetShowPictureButtonRef(Me)) / 8))
 
-        If Not Me._isModified Then
+        If Not Me._isLoaded Then
             Exit Sub
         End If
 
@@ -297,11 +297,11 @@ Partial Public Class QuizForm
 
                 ' Clearing the portrait flag makes the next switch back to portrait run its layout
                 ' again.
-                Me._isAnswerVisible = False
-                If Me._isEditMode Then
+                Me._isPortraitLayout = False
+                If Me._isLandscapeLayout Then
                     Exit Sub
                 End If
-                Me._isEditMode = True
+                Me._isLandscapeLayout = True
 
                 ' Picture boxes become squares with sides equal to the working-area height, so
                 ' they fit the shorter screen side.
@@ -340,11 +340,11 @@ Partial Public Class QuizForm
                 SetControlHeight3(GetMainPanelItem(Me), GetControlHeightValue(GetAnswerBoxContent(Me)) - 2)
                 SetControlWidth3(GetMainPanelItem(Me), GetControlWidth3(GetAnswerBoxContent(Me)) - 2)
             Else
-                Me._isEditMode = False
-                If Me._isAnswerVisible Then
+                Me._isLandscapeLayout = False
+                If Me._isPortraitLayout Then
                     Exit Sub
                 End If
-                Me._isAnswerVisible = True
+                Me._isPortraitLayout = True
 
                 ' In portrait the picture boxes are squares sized to the working-area width.
                 SetControlSize2(GetInputPictureValue(Me), New Size(GetScreenWorkingArea(GetPrimaryScreen4()).Width, GetScreenWorkingArea(GetPrimaryScreen4()).Width))
@@ -420,22 +420,22 @@ Partial Public Class QuizForm
     End Sub
 
     ''' <summary>
-    ''' Sets _layoutMode to 0 and enables the answer-side media buttons. Each remove button follows
+    ''' Sets _focusedField to 0 and enables the question-side media buttons. Each remove button follows
     ''' the state of its matching show or play button, so the show and play buttons must be set
     ''' first.
     ''' </summary>
     Private Sub HandleControlStateChanged(ByVal sender As Object, ByVal e As EventArgs)
 
-        _layoutMode = 0
+        _focusedField = 0
         SetMediaEnabledA(GetShowPictureButtonA(Me), GetPictureImageA(GetPicInputQ2(Me)) IsNot Nothing)
         SetMediaEnabledA(GetRemovePictureButtonA(Me), IsMediaReadyA(GetShowPictureButtonA(Me)))
-        SetMediaEnabledA(GetPlaySoundButtonA(Me), GetTextLengthA(_answerText) > 0)
+        SetMediaEnabledA(GetPlaySoundButtonA(Me), GetTextLengthA(_questionSoundPath) > 0)
         SetMediaEnabledA(GetRemoveSoundButtonA(Me), IsMediaReadyA(GetPlaySoundButtonA(Me)))
 
     End Sub
     Private Sub OnPlaybackStopped(ByVal sender As Object, ByVal e As EventArgs)
 
-        _layoutMode = 0
+        _focusedField = 0
 
     End Sub
 
@@ -446,20 +446,20 @@ Partial Public Class QuizForm
 
 
     ''' <summary>
-    ''' Mirrors the handler above for the question side with _layoutMode set to 1.
+    ''' Mirrors the handler above for the answer side with _focusedField set to 1.
     ''' </summary>
     Private Sub HandleMenuOpening(ByVal sender As Object, ByVal e As EventArgs)
 
-        Me._layoutMode = 1
+        Me._focusedField = 1
         SetMediaEnabledB(GetShowPictureButtonB2(Me), GetPictureImageB2(GetPicInput2(Me)) IsNot Nothing)
         SetMediaEnabledB(GetRemovePictureButtonB2(Me), IsMediaReadyB(GetShowPictureButtonB2(Me)))
-        SetMediaEnabledB(GetPlaySoundButtonB2(Me), GetTextLengthB(_questionText) > 0)
+        SetMediaEnabledB(GetPlaySoundButtonB2(Me), GetTextLengthB(_answerSoundPath) > 0)
         SetMediaEnabledB(GetRemoveSoundButtonB2(Me), IsMediaReadyB(GetPlaySoundButtonB2(Me)))
 
     End Sub
     Private Sub OnPlaybackStarted(ByVal sender As Object, ByVal e As EventArgs)
 
-        Me._layoutMode = 1
+        Me._focusedField = 1
     End Sub
 
     Private Sub HandleKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
@@ -501,7 +501,7 @@ Partial Public Class QuizForm
                 End If
             Else
                 FocusControl5(GetAnswerTextA(Me))
-                Me._layoutMode = 1
+                Me._focusedField = 1
             End If
         Catch ex As Exception
 
