@@ -42,7 +42,7 @@ Partial Public Class QuizForm
         FocusControl(GetQuestionTextBox(Me))
     End Sub
 
-    Private Overloads Sub OnResize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoaded(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim imageOffset As Byte
         SetControlCaption(Me, ErrorHandling2.ErrorReporter.npi)
         SetControlBackground(Me, GetThemeColor())
@@ -140,15 +140,15 @@ Partial Public Class QuizForm
         RefreshPictureStateB(Me)
     End Sub
 
-    Private Sub OnMoveNext(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnQuestionPictureClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         HideControl(GetQuestionPictureBoxB(Me))
     End Sub
 
-    Private Sub OnMovePrevious(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnAnswerPictureClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         HideControlB(GetInputPictureBox(Me))
     End Sub
 
-    Private Sub OnSaveRequested(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnRemovePictureClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             If GetControlFocusedB(GetQuestionTextBoxB(Me)) Then
                 If GetPictureImageB(GetQuestionPictureBoxD(Me)) IsNot Nothing Then
@@ -188,11 +188,11 @@ Partial Public Class QuizForm
         End Try
     End Sub
 
-    Private Sub OnRefresh(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnShowPictureClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         RefreshQuestionState(Me)
     End Sub
 
-    Private Sub OnLoadSettings(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnInsertSoundClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             RefreshLoxStateB(Me)
             If GetControlFocusedC(GetQuestionTextBoxC(Me)) Then
@@ -230,7 +230,7 @@ Partial Public Class QuizForm
         End Try
     End Sub
 
-    Private Overloads Sub OnClosing(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnRemoveSoundClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             CloseForm(Me)
             Try
@@ -274,7 +274,7 @@ Partial Public Class QuizForm
         End Try
     End Sub
 
-    Private Sub OnIdle(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnPlaySoundClicked(ByVal sender As Object, ByVal e As System.EventArgs)
         If _mediaItem.nla Then
             ShutDownForm(Me)
         Else

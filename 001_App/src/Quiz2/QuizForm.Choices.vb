@@ -23,7 +23,7 @@ Partial Public Class QuizForm
     ''' The panel takes its colour from AnswerTextB first, and the checks and texts then copy the
     ''' panel. Doing the panel later would leave the rows with its old colour.
     ''' </summary>
-    Private Sub RunInputStateMachine()
+    Private Sub SetUpChoiceBoxes()
         SetBackColor(GetPanMCB(Me), GetBackColor(GetAnswerTextB(Me)))
         SetBackColor(GetAnswerCheck1A(Me), GetBackColor(GetPanMCB(Me)))
         SetBackColor(GetAnswerCheck2A(Me), GetBackColor(GetPanMCB(Me)))
@@ -73,7 +73,7 @@ Partial Public Class QuizForm
     ''' The branch reads the panel's visibility back instead of using showPanel. Whichever of the
     ''' panel or AnswerTextC is shown gets tab index 1.
     ''' </summary>
-    Private Sub ApplyCaptureMode(ByVal showPanel As Boolean)
+    Private Sub SetChoicePanelVisible(ByVal showPanel As Boolean)
         SetVisible(GetPanMCC(Me), showPanel)
         If IsVisibleC(GetPanMCC(Me)) Then
             BringToFrontB(GetPanMCC(Me))
@@ -116,7 +116,7 @@ Partial Public Class QuizForm
 	''' with a line break. Answers that are blank or only whitespace are left out. Returns True in
 	''' every case.
 	''' </summary>
-	Private Function ValidateInputFields() As Boolean
+	Private Function CopyChoicesToAnswer() As Boolean
 		Dim s As String = ""
 		Dim hasCorrectAnswer As Boolean = False
         ' Trimming happens before the length test, so surrounding spaces neither count toward it

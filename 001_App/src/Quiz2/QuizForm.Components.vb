@@ -279,29 +279,29 @@ Partial Public Class QuizForm
     ''' Joins each handler to the control and event its name and body stand for.
     ''' </summary>
     Private Sub WireEvents()
-        AddHandler Me.Load, AddressOf OnResize
+        AddHandler Me.Load, AddressOf OnFormLoaded
         AddHandler Me.Activated, AddressOf OnActivated
         AddHandler Me.Resize, AddressOf OnActivated
         AddHandler Me.KeyDown, AddressOf OnKeyDown
         AddHandler Me.GotFocus, AddressOf OnGotFocus
         AddHandler Me.LostFocus, AddressOf OnLostFocus
-        AddHandler Me.miCancel.Click, AddressOf ReleaseResources
-        AddHandler Me.miSave.Click, AddressOf OnPlaybackTick
+        AddHandler Me.miCancel.Click, AddressOf CancelAndClose
+        AddHandler Me.miSave.Click, AddressOf SaveCard
         AddHandler Me.InputPanel1.EnabledChanged, AddressOf OnLayoutChanged
-        AddHandler Me.picInputQ.Click, AddressOf OnMoveNext
-        AddHandler Me.picInput.Click, AddressOf OnMovePrevious
-        AddHandler Me.cmdInsertSound.Click, AddressOf OnLoadSettings
+        AddHandler Me.picInputQ.Click, AddressOf OnQuestionPictureClicked
+        AddHandler Me.picInput.Click, AddressOf OnAnswerPictureClicked
+        AddHandler Me.cmdInsertSound.Click, AddressOf OnInsertSoundClicked
         AddHandler Me.cmdInsertPicture.Click, AddressOf OnInsertPicture
-        AddHandler Me.cmdPlaySound.Click, AddressOf OnIdle
-        AddHandler Me.cmdRemoveSound.Click, AddressOf OnClosing
-        AddHandler Me.cmdShowPicture.Click, AddressOf OnRefresh
-        AddHandler Me.cmdRemovePicture.Click, AddressOf OnSaveRequested
-        AddHandler Me.cmdMC_Template.Click, AddressOf OnReloadRequested
-        AddHandler Me.txtQuestion.GotFocus, AddressOf HandleControlStateChanged
-        AddHandler Me.txtQuestion.Click, AddressOf OnPlaybackStopped
+        AddHandler Me.cmdPlaySound.Click, AddressOf OnPlaySoundClicked
+        AddHandler Me.cmdRemoveSound.Click, AddressOf OnRemoveSoundClicked
+        AddHandler Me.cmdShowPicture.Click, AddressOf OnShowPictureClicked
+        AddHandler Me.cmdRemovePicture.Click, AddressOf OnRemovePictureClicked
+        AddHandler Me.cmdMC_Template.Click, AddressOf OnMcTemplateClicked
+        AddHandler Me.txtQuestion.GotFocus, AddressOf OnQuestionGotFocus
+        AddHandler Me.txtQuestion.Click, AddressOf OnQuestionClicked
         AddHandler Me.txtQuestion.KeyDown, AddressOf HandleKeyDown
-        AddHandler Me.txtAnswer.GotFocus, AddressOf HandleMenuOpening
-        AddHandler Me.txtAnswer.Click, AddressOf OnPlaybackStarted
+        AddHandler Me.txtAnswer.GotFocus, AddressOf OnAnswerGotFocus
+        AddHandler Me.txtAnswer.Click, AddressOf OnAnswerClicked
         AddHandler Me.txtAnswer.KeyUp, AddressOf HandleKeyUp
         AddHandler Me.txtAnswer1.GotFocus, AddressOf OnFocusStageTwo
         AddHandler Me.txtAnswer2.GotFocus, AddressOf OnFocusStageThree

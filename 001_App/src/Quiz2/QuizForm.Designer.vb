@@ -204,7 +204,7 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Sub HandleQuestionEvent(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
-        DirectCast(form, QuizForm).ReleaseResources(sender, DirectCast(e, System.EventArgs))
+        DirectCast(form, QuizForm).CancelAndClose(sender, DirectCast(e, System.EventArgs))
     End Sub
 
     Friend Shared Function GetQuestionLimitB() As Integer
@@ -212,7 +212,7 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Sub HandleAnswerEvent(ByVal form As Object, ByVal sender As Object, ByVal e As Object)
-        DirectCast(form, QuizForm).OnPlaybackTick(sender, DirectCast(e, System.EventArgs))
+        DirectCast(form, QuizForm).SaveCard(sender, DirectCast(e, System.EventArgs))
     End Sub
 
     Friend Shared Sub RecordVbErrorC(ByVal ex As Object)
@@ -272,7 +272,7 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Sub RefreshLoxState(ByVal form As Object)
-        DirectCast(form, QuizForm).PollPlaybackState()
+        DirectCast(form, QuizForm).StopPlayback()
     End Sub
 
     Friend Shared Function GetScreenOrientation() As Microsoft.WindowsCE.Forms.ScreenOrientation
@@ -528,11 +528,11 @@ Partial Class QuizForm
     End Function
 
     Friend Shared Sub RefreshQuestionState(ByVal form As Object)
-        DirectCast(form, QuizForm).CenterControls()
+        DirectCast(form, QuizForm).TogglePicture()
     End Sub
 
     Friend Shared Sub RefreshLoxStateB(ByVal form As Object)
-        DirectCast(form, QuizForm).PollPlaybackState()
+        DirectCast(form, QuizForm).StopPlayback()
     End Sub
 
     Friend Shared Function GetQuestionTextBoxC(ByVal form As Object) As Object

@@ -745,31 +745,31 @@ Partial Public Class QuizForm
     ' Form steps: name|(extra param)|method call.
 
     Friend Shared Sub ApplyLpkFlag(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, QuizForm).UpdateSyncState(value)
+        DirectCast(form, QuizForm).SetWaitCursor(value)
     End Sub
 
     Friend Shared Sub RunStepK(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, QuizForm).UpdateSyncState(value)
+        DirectCast(form, QuizForm).SetWaitCursor(value)
     End Sub
 
     Friend Shared Sub CloseForm(ByVal form As Object)
-        DirectCast(form, QuizForm).PollPlaybackState()
+        DirectCast(form, QuizForm).StopPlayback()
     End Sub
 
     Friend Shared Sub CloseFormNow(ByVal form As Object)
-        DirectCast(form, QuizForm).PollPlaybackState()
+        DirectCast(form, QuizForm).StopPlayback()
     End Sub
 
     Friend Shared Sub CloseFormSafely(ByVal form As Object)
-        DirectCast(form, QuizForm).PollPlaybackState()
+        DirectCast(form, QuizForm).StopPlayback()
     End Sub
 
     Friend Shared Sub ShutDownForm(ByVal form As Object)
-        DirectCast(form, QuizForm).PollPlaybackState()
+        DirectCast(form, QuizForm).StopPlayback()
     End Sub
 
     Friend Shared Sub IsCaptureReady(ByVal form As Object)
-        DirectCast(form, QuizForm).PollPlaybackState()
+        DirectCast(form, QuizForm).StopPlayback()
     End Sub
 
     Friend Shared Sub RunLokStep(ByVal form As Object)
@@ -789,11 +789,11 @@ Partial Public Class QuizForm
     End Sub
 
     Friend Shared Sub RunLptStep(ByVal form As Object)
-        DirectCast(form, QuizForm).RunInputStateMachine()
+        DirectCast(form, QuizForm).SetUpChoiceBoxes()
     End Sub
 
     Friend Shared Sub RunStepTwo(ByVal form As Object)
-        DirectCast(form, QuizForm).RunInputStateMachine()
+        DirectCast(form, QuizForm).SetUpChoiceBoxes()
     End Sub
 
     Friend Shared Sub RunLpvStep(ByVal form As Object)
@@ -833,11 +833,11 @@ Partial Public Class QuizForm
     End Sub
 
     Friend Shared Sub SetLpuState(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, QuizForm).ApplyCaptureMode(value)
+        DirectCast(form, QuizForm).SetChoicePanelVisible(value)
     End Sub
 
     Friend Shared Sub SetStepEnabled(ByVal form As Object, ByVal value As Boolean)
-        DirectCast(form, QuizForm).ApplyCaptureMode(value)
+        DirectCast(form, QuizForm).SetChoicePanelVisible(value)
     End Sub
 
     Friend Shared Sub RefreshHint(ByVal form As Object)
@@ -845,11 +845,11 @@ Partial Public Class QuizForm
     End Sub
 
     Friend Shared Sub RunStepOne(ByVal form As Object)
-        DirectCast(form, QuizForm).RunStartupSequence()
+        DirectCast(form, QuizForm).ToggleChoicePanel()
     End Sub
 
     Friend Shared Function HasPendingWork(ByVal form As Object) As Boolean
-        Return Not DirectCast(form, QuizForm).panMC.Visible OrElse DirectCast(form, QuizForm).ValidateInputFields()
+        Return Not DirectCast(form, QuizForm).panMC.Visible OrElse DirectCast(form, QuizForm).CopyChoicesToAnswer()
     End Function
 
     ' Generic control helpers.

@@ -72,7 +72,7 @@ Partial Public Class QuizForm
         End Try
     End Sub
 
-    Private Sub PollPlaybackState()
+    Private Sub StopPlayback()
         Try
             If _mediaItem.nla Then
                 If GetAnswerTotal(_mediaItem) = 2 Then
@@ -95,7 +95,7 @@ Partial Public Class QuizForm
         End Try
     End Sub
 
-    Private Sub CenterControls()
+    Private Sub TogglePicture()
         Try
             If IsQuestionImageVisible(GetQuestionImage(Me)) Then
                 HideControl2(GetQuestionImage(Me))
@@ -143,7 +143,7 @@ Partial Public Class QuizForm
         End Try
     End Sub
 
-    Private Sub ReleaseResources(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CancelAndClose(ByVal sender As Object, ByVal e As System.EventArgs)
         CloseFormSafely(Me)
         SetMeterActive(_cardDatabase, True)
         If GetInputPanel(Me) IsNot Nothing Then
@@ -161,7 +161,7 @@ Partial Public Class QuizForm
         CloseWindow(Me)
     End Sub
 
-    Private Sub OnPlaybackTick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SaveCard(ByVal sender As Object, ByVal e As System.EventArgs)
         CloseFormNow(Me)
         If _mediaPlayer IsNot Nothing Then
             If GetPlayerState(_mediaPlayer) <> WMPLib.WMPPlayState.wmppsStopped Then

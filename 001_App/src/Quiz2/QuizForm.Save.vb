@@ -19,7 +19,7 @@ Partial Public Class QuizForm
     ''' matches, so longer text is converted only in part. On any exception the input comes back
     ''' unchanged.
     ''' </summary>
-    Private Function DecodeText(ByVal text As String) As String
+    Private Function NormalizeText(ByVal text As String) As String
         Dim count As Integer
         Dim result As String
         Dim position As Integer
@@ -407,7 +407,7 @@ Partial Public Class QuizForm
 
     End Sub
 
-    Private Sub UpdateSyncState(ByVal busy As Boolean)
+    Private Sub SetWaitCursor(ByVal busy As Boolean)
         If busy Then
             SetCurrentCursor(GetWaitCursor())
             ShowCursor()
@@ -424,7 +424,7 @@ Partial Public Class QuizForm
     ''' the state of its matching show or play button, so the show and play buttons must be set
     ''' first.
     ''' </summary>
-    Private Sub HandleControlStateChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnQuestionGotFocus(ByVal sender As Object, ByVal e As EventArgs)
 
         _focusedField = 0
         SetMediaEnabledA(GetShowPictureButtonA(Me), GetPictureImageA(GetPicInputQ2(Me)) IsNot Nothing)
@@ -433,7 +433,7 @@ Partial Public Class QuizForm
         SetMediaEnabledA(GetRemoveSoundButtonA(Me), IsMediaReadyA(GetPlaySoundButtonA(Me)))
 
     End Sub
-    Private Sub OnPlaybackStopped(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnQuestionClicked(ByVal sender As Object, ByVal e As EventArgs)
 
         _focusedField = 0
 
@@ -448,7 +448,7 @@ Partial Public Class QuizForm
     ''' <summary>
     ''' Mirrors the handler above for the answer side with _focusedField set to 1.
     ''' </summary>
-    Private Sub HandleMenuOpening(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnAnswerGotFocus(ByVal sender As Object, ByVal e As EventArgs)
 
         Me._focusedField = 1
         SetMediaEnabledB(GetShowPictureButtonB2(Me), GetPictureImageB2(GetPicInput2(Me)) IsNot Nothing)
@@ -457,7 +457,7 @@ Partial Public Class QuizForm
         SetMediaEnabledB(GetRemoveSoundButtonB2(Me), IsMediaReadyB(GetPlaySoundButtonB2(Me)))
 
     End Sub
-    Private Sub OnPlaybackStarted(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnAnswerClicked(ByVal sender As Object, ByVal e As EventArgs)
 
         Me._focusedField = 1
     End Sub
@@ -466,7 +466,7 @@ Partial Public Class QuizForm
     End Sub
 
 
-    Private Sub OnReloadRequested(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnMcTemplateClicked(ByVal sender As Object, ByVal e As EventArgs)
         RunStepOne(Me)
     End Sub
 
@@ -475,7 +475,7 @@ Partial Public Class QuizForm
     ''' Runs first setup. When the panel is visible, any non-empty text in the eight answer fields
     ''' selects RunStepThree, otherwise RunStepFour runs.
     ''' </summary>
-    Private Sub RunStartupSequence()
+    Private Sub ToggleChoicePanel()
         Try
 
             RunStepTwo(Me)
