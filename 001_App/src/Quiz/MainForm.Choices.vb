@@ -5,13 +5,13 @@ Partial Public Class MainForm
     ''' <summary>
     ''' True only while ResetFields is clearing the answer fields.
     ''' </summary>
-    Private _isActive As Boolean
+    Private _isClearingFields As Boolean
 
     ''' <summary>
     ''' Picks where focus lands from the media panel's visibility. Any exception is passed to
     ''' ReportExceptionStateB instead of leaving this method.
     ''' </summary>
-    Private Sub RunMainLoop()
+    Private Sub ToggleChoicePanel()
         Try
             InvokeIrw(Me)
             ' Receives the inverse of the media panel's visibility, read before any focus change.
@@ -41,7 +41,7 @@ Partial Public Class MainForm
                 End If
             Else
                 FocusControl4(GetAnswerTextBoxB(Me))
-                _pendingIndex = 1
+                _focusedField = 1
             End If
 
         Catch ex As Exception
@@ -116,8 +116,8 @@ Partial Public Class MainForm
     ''' reads False while a parent is hidden, so the answer input can get tab index 1 even when True
     ''' was passed.
     ''' </summary>
-    Private Sub SetEnabled(ByVal enabled As Boolean)
-        SetControlVisible6(GetMultipleChoicePanel3(Me), enabled)
+    Private Sub SetChoicePanelVisible(ByVal showPanel As Boolean)
+        SetControlVisible6(GetMultipleChoicePanel3(Me), showPanel)
 
         If GetControlVisible2(GetMultipleChoicePanel3(Me)) Then
             ' Brought to the front so it is drawn over any overlapping controls while shown.
@@ -131,7 +131,7 @@ Partial Public Class MainForm
     Private Sub ResetFields()
         ' Held True across all the clears below and set False only after the last one. With no
         ' Try/Finally, an exception from a setter leaves it True.
-        _isActive = True
+        _isClearingFields = True
 
         SetControlText4(GetAnswerInputRef1(Me), "")
 
@@ -155,7 +155,7 @@ Partial Public Class MainForm
         SetControlText4(GetAnswerText7Ref2(Me), "")
         SetControlText4(GetAnswerText8Ref2(Me), "")
 
-        _isActive = False
+        _isClearingFields = False
     End Sub
 
     ''' <summary>
@@ -163,7 +163,7 @@ Partial Public Class MainForm
     ''' pair if its box is ticked and another if not, then followed by a fixed separator. Answers
     ''' blank after trimming are skipped, ticked or not. Always returns True.
     ''' </summary>
-    Private Function ValidateFields() As Boolean
+    Private Function CopyChoicesToAnswer() As Boolean
         Dim markup As String = ""
         Dim hasChecked As Boolean = False
 
