@@ -112,6 +112,12 @@ Public Class CardEditorTests
         Type(_form.txtAnswer, "Hund")
         Save(DialogResult.No)
         Assert.AreEqual(1, _data.LoadCard(id).Retries, "level back to 1")
+
+        Open(id)
+        _data.RemoveCards(New Long() {id})
+        Type(_form.txtAnswer, "die Hunde")
+        Save(DialogResult.No, DialogResult.OK)
+        Assert.AreNotEqual(Logging.LogLevel.Active, _form.GetDataStore(), "a card gone from the lesson is not reported saved")
     End Sub
 
     <Test>

@@ -281,7 +281,7 @@ Partial Public Class MainForm
                 If updateResult < 1 Then
                     failed = True
                 End If
-            ElseIf Not insertResult = updateResult And insertResult = 0 And updateResult = 0 Then
+            ElseIf insertResult = 0 Or updateResult = 0 Then
                 failed = True
             End If
 
