@@ -49,6 +49,7 @@ Public Class ImportForm
 							dc.SetCurrentItem(params.bov)
 						Catch ex As Exception
 							ErrorHandling2.ErrorReporter.LogError(Me, ex, TextHelpers.DecodeBase64Unicode("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABTAHQAYQByAHQAZgBlAG4AcwB0AGUAcgBzAC4A"))
+							Exit While
 						End Try
 
 						Select Case params.bou

@@ -29,6 +29,7 @@ Public Class ImportJob
                             Me._helpers.SetCurrentItem(pair.Resource)
                         Catch ex As Exception
                             aj.AppServices.adj(Me, ex, Utilities.DecodeBase64Text("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAQQBuAHoAZQBpAGcAZQBuACAAZABlAHMAIABTAHQAYQByAHQAZgBlAG4AcwB0AGUAcgBzAC4A"))
+                            Exit While
                         End Try
                         Select Case pair.Settings
 
