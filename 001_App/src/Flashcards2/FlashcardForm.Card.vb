@@ -299,6 +299,7 @@ Partial Public Class FlashcardForm
             result = GetCardResultFor(_cardDeck, isCorrect)
         Catch ex As Exception
             LogErrorWithDetail(Me, ex, GetSettingsTertiary())
+            Return
         End Try
         SetQuestionIndex(Me, result.Count)
         SetStageIndex(Me, result.Limit)

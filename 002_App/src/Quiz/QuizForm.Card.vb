@@ -31,6 +31,7 @@ Partial Public Class QuizForm
             oFillData = CreateAnswerHandle(_campaign, oTiype)
         Catch ex As Exception
             LogFormError(Me, ex, Utilities.DecodeBase64Text("RgBlAGgAbABlAHIAIABiAGUAaQBtACAAdgBlAHIAcwBjAGgAaQBlAGIAZQBuACAAZABlAHMAIABMAGUAdgBlAGwAcwAgAGUAaQBuAGUAcgAgAEsAYQByAHQAZQAuAA=="))
+            Return
         End Try
 
         SetFormCounter(Me, oFillData.Row)
