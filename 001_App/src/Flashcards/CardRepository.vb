@@ -309,6 +309,7 @@ Partial Friend Class CardRepository
         ibi = Nothing
 
         LoadCardsByIds = New Generic.Dictionary(Of Integer, Domain.Card)
+        If kob.Length = 0 Then Exit Function
 
         sn = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIAAqACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQAIAA=")
 

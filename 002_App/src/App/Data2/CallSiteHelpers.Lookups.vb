@@ -256,6 +256,7 @@ Namespace App.Data2
             Dim itemList As New Dictionary(Of Integer, Catalog.UserSettings)
             Dim index As Integer = 0
             Dim strSQL As String = Utilities.DecodeBase64Text("UwBFAEwARQBDAFQAIAAqACAARgBSAE8ATQAgAHQAYQBiAEMAYQByAGQAIAA=")
+            If ids.Length = 0 Then Return itemList
 
             For Each id As Long In ids
                 If index = 0 Then
