@@ -132,6 +132,7 @@ Public Class DataLayerTests
         _repository.BuildRecordScript(reversed)
         Assert.That(_repository.FindCard(CInt(reversed.Position)).Title, [Is].EqualTo("dog"))
         Assert.That(_repository.FindCard(CInt(reversed.Position)).Compressed, [Is].True)
+        Assert.That(_repository.LoadCardsByIds(New Long() {}).Count, [Is].EqualTo(0), "no ids, no cards")
 
         ' Activating a level-0 card moves it to level 1; moving goes to any level.
         Assert.That(_repository.BuildParameterizedRows({card.Position}, {0}, 1), [Is].EqualTo(1))
@@ -188,6 +189,7 @@ Public Class DataLayerTests
         Assert.That(read.Count, [Is].EqualTo(1))
         Assert.That(read.Values(0).Segment06, [Is].EqualTo(12))
         Assert.That(read.Values(0).Segment02, [Is].EqualTo(_userId))
+        Assert.That(_repository.ReadStatisticsByPeriod(_userId, record.CreatedAt, record.CreatedAt).Count, [Is].EqualTo(1), "a session on the period's last day")
     End Sub
 
     <Test>

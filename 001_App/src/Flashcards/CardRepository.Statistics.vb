@@ -73,7 +73,7 @@ Namespace Flashcards
             sql = TextHelpers.DecodeBase64Unicode("UwBFAEwARQBDAFQAIAAqACAARgBSAE8ATQAgAHQAYQBiAFMAdABhAHQAaQBzAHQAaQBjACAA")
             sql = sql & TextHelpers.DecodeBase64Unicode("IABXAEgARQBSAEUAIABbAFUAcwBlAHIASQBkAF0AIAA9ACAA") & userId
             sql = sql & TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsAUwB0AGEAcgB0AFQAaQBtAGUAXQAgAD4APQAgACcA") & FormatDate(fromDate.Date) & TextHelpers.DecodeBase64Unicode("JwA=")
-            sql = sql & TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsARQBuAGQAVABpAG0AZQBdACAAPAA9ACAAJwA=") & FormatDate(toDate.Date) & TextHelpers.DecodeBase64Unicode("JwA=")
+            sql = sql & TextHelpers.DecodeBase64Unicode("IABBAE4ARAAgAFsARQBuAGQAVABpAG0AZQBdACAAPAA9ACAAJwA=") & FormatDateTime(toDate.Date.AddDays(1).AddSeconds(-1)) & TextHelpers.DecodeBase64Unicode("JwA=")
 
             sql &= TextHelpers.DecodeBase64Unicode("IABPAFIARABFAFIAIABCAFkAIABTAHQAYQByAHQAVABpAG0AZQA=")
 

@@ -59,7 +59,7 @@ Partial Friend Class CallSiteHelpers
         s = Utilities.DecodeBase64Text("UwBFAEwARQBDAFQAIAAqACAARgBSAE8ATQAgAHQAYQBiAFMAdABhAHQAaQBzAHQAaQBjACAA")
         s &= Utilities.DecodeBase64Text("IABXAEgARQBSAEUAIABbAFUAcwBlAHIASQBkAF0AIAA9ACAA") & CStr(userId)
         s &= Utilities.DecodeBase64Text("IABBAE4ARAAgAFsAUwB0AGEAcgB0AFQAaQBtAGUAXQAgAD4APQAgACcA") & FormatStartOfDay(fromDate.Date) & Utilities.DecodeBase64Text("JwA=")
-        s &= Utilities.DecodeBase64Text("IABBAE4ARAAgAFsARQBuAGQAVABpAG0AZQBdACAAPAA9ACAAJwA=") & FormatStartOfDay(toDate.Date) & Utilities.DecodeBase64Text("JwA=")
+        s &= Utilities.DecodeBase64Text("IABBAE4ARAAgAFsARQBuAGQAVABpAG0AZQBdACAAPAA9ACAAJwA=") & FormatDateTime(toDate.Date.AddDays(1).AddSeconds(-1)) & Utilities.DecodeBase64Text("JwA=")
         s &= Utilities.DecodeBase64Text("IABPAFIARABFAFIAIABCAFkAIABTAHQAYQByAHQAVABpAG0AZQA=")
 
         dt = _database.blj(s)
