@@ -16,10 +16,10 @@ Namespace App.Data
                 settings.LastUpdated = settings.LastUpdated.AddMinutes(3)
             End If
 
-            ' Runs only when hour, minute and second are all nonzero, so 10:00:30 stays unchanged.
-            If settings.TodayDate.Hour <> 0 AndAlso settings.TodayDate.Minute <> 0 AndAlso settings.TodayDate.Second <> 0 Then
-                ' CDate parses this day, month, year text using the current culture.
-                settings.TodayDate = CDate(settings.TodayDate.Day.ToString & Utilities.DecodeBase64Text("LgA=") & settings.TodayDate.Month.ToString & Utilities.DecodeBase64Text("LgA=") & settings.TodayDate.Year.ToString)
+            ' Runs when any of hour, minute and second is nonzero, so 10:00:30 becomes 00:00:00.
+            If settings.TodayDate.Hour <> 0 OrElse settings.TodayDate.Minute <> 0 OrElse settings.TodayDate.Second <> 0 Then
+                ' The date is built from its year, month and day numbers, the same in every culture.
+                settings.TodayDate = New Date(settings.TodayDate.Year, settings.TodayDate.Month, settings.TodayDate.Day)
             End If
         End Sub
 
